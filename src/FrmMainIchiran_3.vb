@@ -1,0 +1,35 @@
+Option Strict Off
+Option Explicit On
+
+Imports System.Data.SqlClient
+Imports FarPoint.Win.Spread
+
+Partial Public Class frmMainIchiran
+    Inherits System.Windows.Forms.Form
+
+    Friend Class c
+
+        Public u As String
+
+        Public Function MatchesKey1(sKey As String) As Boolean
+            ' Visual Basic string equality treats Nothing as an empty string, so an unset u
+            ' matches a Nothing or empty key.
+            Return sKey = u
+        End Function
+
+        Public Function MatchesKey2(sKey As String) As Boolean
+            Return sKey = u
+        End Function
+
+        Public Function MatchesKey3(sKey As String) As Boolean
+            Return sKey = u
+        End Function
+
+        Public Function MatchesKey4(sKey As String) As Boolean
+            Return sKey = u
+        End Function
+
+    End Class
+
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class frmMainSettei
+    Inherits System.Windows.Forms.Form
+
+End Class

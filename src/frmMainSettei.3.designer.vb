@@ -1,0 +1,63 @@
+Partial Class frmMainSettei
+	Inherits System.Windows.Forms.Form
+#Region "Windows フォーム デザイナで生成されたコード "
+
+	Friend WithEvents Panel1 As System.Windows.Forms.Panel
+	Friend WithEvents SSRibbon4_0 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents SSRibbon4_5 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents SSRibbon4_4 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents SSRibbon4_3 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents SSRibbon4_2 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents SSRibbon4_1 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents SSPanel3_2 As System.Windows.Forms.Panel
+	Friend WithEvents SSRibbon5_5 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents SSRibbon5_4 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents SSRibbon6_1 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents SSRibbon6_0 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents SSRibbon5_3 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents SSRibbon5_2 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents SSRibbon5_1 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents SSRibbon5_0 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents vaSpread1_0 As FarPoint.Win.Spread.FpSpread
+	Friend WithEvents vaSpread1_0_Sheet1 As FarPoint.Win.Spread.SheetView
+	Friend WithEvents SSCommand1_2 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents SSPanel3_3 As System.Windows.Forms.Panel
+	Friend WithEvents SSFrame2_3 As System.Windows.Forms.GroupBox
+	Friend WithEvents SSPanel1_3 As System.Windows.Forms.Label
+	Friend WithEvents txtRS232C As GrapeCity.Win.Editors.GcTextBox
+	Friend WithEvents SSPanel1_1 As System.Windows.Forms.Label
+	Friend WithEvents SSPanel3_0 As System.Windows.Forms.Panel
+	Friend WithEvents SSCommand1_0 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents SSFrame1_1 As System.Windows.Forms.GroupBox
+	Friend WithEvents SSFrame2_1 As System.Windows.Forms.GroupBox
+	Friend WithEvents txtJkoumoku_3 As GrapeCity.Win.Editors.GcTextBox
+	Friend WithEvents SSPanel6_0 As System.Windows.Forms.Label
+	Friend WithEvents chkHyouji_0 As GrapeCity.Win.Buttons.GcCheckBox
+	Friend WithEvents chkHyouji_6 As GrapeCity.Win.Buttons.GcCheckBox
+	Friend WithEvents chkHyouji_3 As GrapeCity.Win.Buttons.GcCheckBox
+	Friend WithEvents chkHyouji_2 As GrapeCity.Win.Buttons.GcCheckBox
+	Friend WithEvents chkHyouji_18 As GrapeCity.Win.Buttons.GcCheckBox
+	Friend WithEvents chkHyouji_17 As GrapeCity.Win.Buttons.GcCheckBox
+	Friend WithEvents chkHyouji_16 As GrapeCity.Win.Buttons.GcCheckBox
+	Friend WithEvents chkHyouji_15 As GrapeCity.Win.Buttons.GcCheckBox
+	Friend WithEvents chkHyouji_14 As GrapeCity.Win.Buttons.GcCheckBox
+	Friend WithEvents chkHyouji_10 As GrapeCity.Win.Buttons.GcCheckBox
+	Friend WithEvents chkHyouji_9 As GrapeCity.Win.Buttons.GcCheckBox
+	Friend WithEvents chkHyouji_7 As GrapeCity.Win.Buttons.GcCheckBox
+	Friend WithEvents txtJkoumoku_6 As GrapeCity.Win.Editors.GcTextBox
+	Friend WithEvents SSPanel6_3 As System.Windows.Forms.Label
+	Friend WithEvents txtJkoumoku_5 As GrapeCity.Win.Editors.GcTextBox
+	Friend WithEvents SSPanel6_2 As System.Windows.Forms.Label
+	Friend WithEvents txtJkoumoku_4 As GrapeCity.Win.Editors.GcTextBox
+	Friend WithEvents SSPanel6_1 As System.Windows.Forms.Label
+	Friend WithEvents SSPanel3_1 As System.Windows.Forms.Panel
+	Friend WithEvents SSFrame2_0 As System.Windows.Forms.GroupBox
+	Friend WithEvents txtTitle_0 As GrapeCity.Win.Editors.GcTextBox
+	Friend WithEvents SSPanel5_0 As System.Windows.Forms.Label
+	Friend WithEvents SSCommand1_1 As GrapeCity.Win.Buttons.GcShapeButton
+	Friend WithEvents SSFrame2_2 As System.Windows.Forms.GroupBox
+	Friend WithEvents txtTitle_3 As GrapeCity.Win.Editors.GcTextBox
+	Friend WithEvents SSPanel5_3 As System.Windows.Forms.Label
+	Friend WithEvents txtTitle_2 As GrapeCity.Win.Editors.GcTextBox
+#End Region
+End Class

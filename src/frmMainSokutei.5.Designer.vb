@@ -1,0 +1,54 @@
+Partial Class frmMainSokutei
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents cmdKensaku1_0 As GrapeCity.Win.Buttons.GcShapeButton
+    Public WithEvents cmdKensaku1_1 As GrapeCity.Win.Buttons.GcShapeButton
+    Public WithEvents cmdKensaku1_2 As GrapeCity.Win.Buttons.GcShapeButton
+    Public WithEvents cmdKensaku1_3 As GrapeCity.Win.Buttons.GcShapeButton
+    Private WithEvents SSRibbon4_0 As GrapeCity.Win.Buttons.GcShapeButton
+    Private WithEvents SSRibbon4_3 As GrapeCity.Win.Buttons.GcShapeButton
+    Private WithEvents SSRibbon4_2 As GrapeCity.Win.Buttons.GcShapeButton
+    Private WithEvents SSRibbon4_1 As GrapeCity.Win.Buttons.GcShapeButton
+    Private WithEvents optSmode_0 As GrapeCity.Win.Buttons.GcRadioButton
+    Private WithEvents optSmode_2 As GrapeCity.Win.Buttons.GcRadioButton
+    Private WithEvents optSmode_1 As GrapeCity.Win.Buttons.GcRadioButton
+    Private WithEvents chkOmote As GrapeCity.Win.Buttons.GcCheckBox
+    Private WithEvents chkOmote2 As GrapeCity.Win.Buttons.GcCheckBox
+    Private WithEvents chkAtumi As GrapeCity.Win.Buttons.GcCheckBox
+    Private WithEvents chkDoukatu As GrapeCity.Win.Buttons.GcCheckBox
+    Private WithEvents SSRibbon1_0 As GrapeCity.Win.Buttons.GcShapeButton
+    Public WithEvents SSActiveTabs2_Seimai As GrapeCity.Win.Containers.GcTabControl
+    Private WithEvents SSActiveTabPanel_SeimaiChu As GrapeCity.Win.Containers.GcTabPage
+    Private WithEvents SSActiveTabPanel_SeimaiShou As GrapeCity.Win.Containers.GcTabPage
+    Private WithEvents SSRibbon1_2 As GrapeCity.Win.Buttons.GcShapeButton
+    Public WithEvents SSRibbon1_1 As GrapeCity.Win.Buttons.GcShapeButton
+    Private WithEvents SSRibbon1_7 As GrapeCity.Win.Buttons.GcShapeButton
+    Private WithEvents SSRibbon1_6 As GrapeCity.Win.Buttons.GcShapeButton
+    Private WithEvents SSRibbon1_4 As GrapeCity.Win.Buttons.GcShapeButton
+    Private WithEvents SSRibbon1_3 As GrapeCity.Win.Buttons.GcShapeButton
+    Public WithEvents SSActiveTabs2_Genmai As GrapeCity.Win.Containers.GcTabControl
+    Private WithEvents SSActiveTabPanel_GenmaiShuyou As GrapeCity.Win.Containers.GcTabPage
+    Public WithEvents SSActiveTabPanel_GenmaiChu As GrapeCity.Win.Containers.GcTabPage
+    Private WithEvents SSActiveTabPanel_GenmaiShou As GrapeCity.Win.Containers.GcTabPage
+    Public WithEvents optSeiryu As GrapeCity.Win.Buttons.GcRadioButton
+    Public WithEvents optZenryu As GrapeCity.Win.Buttons.GcRadioButton
+    Private WithEvents SSActiveTabs3 As GrapeCity.Win.Containers.GcTabControl
+    Private WithEvents SSActiveTabPanel7 As GrapeCity.Win.Containers.GcTabPage
+    Private WithEvents SSActiveTabPanel8 As GrapeCity.Win.Containers.GcTabPage
+    Private WithEvents SSActiveTabPanel9 As GrapeCity.Win.Containers.GcTabPage
+    Private WithEvents SSActiveTabPanel10 As GrapeCity.Win.Containers.GcTabPage
+    Private WithEvents SSActiveTabPanel2_0 As GrapeCity.Win.Containers.GcTabPage
+    Private WithEvents Shaishutubutton As GrapeCity.Win.Buttons.GcShapeButton
+    Private WithEvents Ssokuteibutton As GrapeCity.Win.Buttons.GcShapeButton
+    Private WithEvents DropDownButton2 As GrapeCity.Win.Editors.DropDownButton
+    Private WithEvents GcShortcut1 As GrapeCity.Win.Editors.GcShortcut
+    Private WithEvents DropDownButton3 As GrapeCity.Win.Editors.DropDownButton
+    Public WithEvents chkCode As GrapeCity.Win.Buttons.GcCheckBox
+    Private WithEvents DropDownButton9 As GrapeCity.Win.Editors.DropDownButton
+    Private WithEvents DropDownButton11 As GrapeCity.Win.Editors.DropDownButton
+    Private WithEvents DropDownButton10 As GrapeCity.Win.Editors.DropDownButton
+    Private WithEvents DropDownButton12 As GrapeCity.Win.Editors.DropDownButton
+    Private WithEvents DropDownButton13 As GrapeCity.Win.Editors.DropDownButton
+    Private WithEvents DropDownButton26 As GrapeCity.Win.Editors.DropDownButton
+    Public WithEvents SSActiveTabs2_Jyouzou As GrapeCity.Win.Containers.GcTabControl
+End Class
