@@ -19,27 +19,27 @@ Public Class Class_KomeKantei
     ''' <summary>
     ''' 米鑑定ユニットの記録ファイルが格納されているURI
     ''' </summary>
-    Private Const sURI_FileList As String = "http://192.168.5.1:11080/results/records"
+    Private Shared ReadOnly sURI_FileList As String = "http://" & Class_LAN.GetDeviceAddress("KomeKantei", "192.168.5.1") & ":11080/results/records"
 
     ''' <summary>
     ''' 米鑑定ユニットの記録ファイルの格納されているフォルダパス
     ''' </summary>
-    Private Const sURI_FilePath As String = "http://192.168.5.1:11080/results/"
+    Private Shared ReadOnly sURI_FilePath As String = "http://" & Class_LAN.GetDeviceAddress("KomeKantei", "192.168.5.1") & ":11080/results/"
 
     ''' <summary>
     ''' 米鑑定ユニットの収穫テーブル格納URI
     ''' </summary>
-    Private Const sURI_Database As String = "http://192.168.5.1:11180/alvotec/database"
+    Private Shared ReadOnly sURI_Database As String = "http://" & Class_LAN.GetDeviceAddress("KomeKantei", "192.168.5.1") & ":11180/alvotec/database"
 
     ''' <summary>
     ''' 米鑑定機の起動を示すファイル
     ''' </summary>
-    Private Const sURI_LanExist As String = "http://192.168.5.1:11180/alvotec/database/logindex.idx"
+    Private Shared ReadOnly sURI_LanExist As String = "http://" & Class_LAN.GetDeviceAddress("KomeKantei", "192.168.5.1") & ":11180/alvotec/database/logindex.idx"
 
     ''' <summary>
     ''' 米鑑定機が動いているときに最後に書き込んだ収穫テーブルファイルの名前を書き込んでいる
     ''' </summary>
-    Private Const sURI_AscEnding As String = "http://192.168.5.1:11180/alvotec/database/ascending.bin"
+    Private Shared ReadOnly sURI_AscEnding As String = "http://" & Class_LAN.GetDeviceAddress("KomeKantei", "192.168.5.1") & ":11180/alvotec/database/ascending.bin"
 
 #End Region
 
@@ -112,7 +112,7 @@ Public Class Class_KomeKantei
             Dim t As New Task(
                              Sub()
                                  Try
-                                     mClient.Connect("192.168.5.1", 10450)
+                                     mClient.Connect(Class_LAN.GetDeviceAddress("KomeKantei", "192.168.5.1"), 10450)
                                      is_connect = True
                                  Catch ex As Exception
                                  End Try

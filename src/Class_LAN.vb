@@ -6,7 +6,7 @@ Public Class Class_LAN
     'LAN 画像保存クラス 
     '*******************************************************
 
-    Private Shared sURI_Database As String = "http://192.168.7.2/alvotec/database"
+    Private Shared sURI_Database As String = "http://" & GetDeviceAddress("Kokuryu", "192.168.7.2") & "/alvotec/database"
     Private Shared sURI_LanExist As String = sURI_Database & "/logindex.idx"
     Private Shared sURI_AscEnding As String = sURI_Database & "/ascending.bin"
 
@@ -20,6 +20,15 @@ Public Class Class_LAN
             sURI_Database = value
         End Set
     End Property
+
+    ''' <summary>
+    ''' Device address from alvotec.ini [LAN] sKey, or sDefault when the key is missing.
+    ''' </summary>
+    Public Shared Function GetDeviceAddress(ByVal sKey As String, ByVal sDefault As String) As String
+        Dim sbAddress As New System.Text.StringBuilder(100)
+        modS0012.GetPrivateProfileString("LAN", sKey, sDefault, sbAddress, sbAddress.Capacity, Application.StartupPath & "\alvotec.ini")
+        Return sbAddress.ToString()
+    End Function
 
     ''' <summary>
     ''' LANの存在を確認
@@ -40,7 +49,7 @@ Public Class Class_LAN
             '' pingを実行する場合
             '' -w XXXX 待ち時間ms
             '' -n XX 送信回数
-            objPingProcess.StartInfo.Arguments = "/c ping 192.168.7.2 -w 500 -n 1"
+            objPingProcess.StartInfo.Arguments = "/c ping " & GetDeviceAddress("Kokuryu", "192.168.7.2") & " -w 500 -n 1"
 
             'ping 実行開始
             objPingProcess.Start()

@@ -17,7 +17,7 @@ Partial Public Class Class_kokuryu
     Protected m_nCurMeasAll As Integer                      '// 現在の測定時測定回数
     Protected m_nCurMeasAvg As Integer                      '// 現在の測定時平均回数
 
-    Private Const sURI_Database As String = "http://192.168.7.2/vendor/database"
+    Private Shared ReadOnly sURI_Database As String = "http://" & Class_LAN.GetDeviceAddress("Kokuryu", "192.168.7.2") & "/vendor/database"
     Private Const IKKATSU_ONE_DATA_SIZE As Integer = 865
 
     '### コンストラクタ処理

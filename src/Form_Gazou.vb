@@ -9,7 +9,6 @@ Partial Public Class Form_Gazou
     ''' not track, so each such handle must be freed exactly once; it returns IntPtr.Zero on success
     ''' and the same handle on failure.
     ''' </summary>
-    Private Declare Function GlobalFree Lib "kernel32.dll" (ByVal hMem As IntPtr) As IntPtr
 
     'Windows フォーム デザイナーで必要です。
 

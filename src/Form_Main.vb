@@ -15,9 +15,6 @@ Public Class Form_Main
 
     Public FormOpenFlg As Boolean
 
-    Public Declare Function GetDiskFreeSpaceEx Lib "kernel32" Alias "GetDiskFreeSpaceExA" (ByVal lpRootPathName As String, ByRef _
-        lpFreeBytesAvailableToCaller As Integer, ByRef lpTotalNumberOfBytes As Integer, _
-        ByRef lpTotalNumberOfFreeBytes As ULong) As Integer
 
 #Region "API"
 	'ディスク

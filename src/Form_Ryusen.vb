@@ -9,7 +9,6 @@ Public Class Form_Ryusen
 
     Private blnFormLoad As Boolean              'フォームロード処理中である事を示すフラグ
 
-    Private Declare Function GlobalFree Lib "kernel32.dll" (ByVal hMem As IntPtr) As IntPtr
 
     Private Sub Form_Ryusen_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 

@@ -3,7 +3,6 @@ Partial Public Class frmS003
     ''' GlobalFree returns IntPtr.Zero on success and the same handle on failure, and a freed handle
     ''' must not be used again.
     ''' </summary>
-    Private Declare Function GlobalFree Lib "kernel32.dll" (ByVal hMem As IntPtr) As IntPtr
     ''' <summary>
     ''' These arrays stay Nothing until ReDim, so indexing them first throws.
     ''' </summary>

@@ -302,7 +302,6 @@ Partial Public Class frmS0034
     ''' GlobalFree returns zero on success and the passed handle on failure. A handle must not be
     ''' used again once it has been freed.
     ''' </summary>
-    Private Declare Function GlobalFree Lib "kernel32.dll" (ByVal hMem As IntPtr) As IntPtr
     Dim Count1 As Long
     Dim Count2 As Long
     Dim Nintei As Boolean

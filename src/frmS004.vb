@@ -19,7 +19,6 @@ Public Class frmS004
 
 
     ' メモリー解放 API
-    Private Declare Function GlobalFree Lib "kernel32" (ByVal hMem As IntPtr) As IntPtr
 
     Private Sub frmS004_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '初期処理

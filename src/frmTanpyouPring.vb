@@ -147,7 +147,6 @@ Partial Public Class frmTanpyouPring
 
     End Sub
 
-    Private Declare Function GlobalFree Lib "kernel32.dll" (ByVal hMem As IntPtr) As IntPtr
 
     Dim fontSet As Font
     Dim PenStyle As Pen
