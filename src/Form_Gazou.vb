@@ -4,11 +4,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class Form_Gazou
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' GlobalFree releases a handle from the Win32 global heap, which the garbage collector does
-    ''' not track, so each such handle must be freed exactly once; it returns IntPtr.Zero on success
-    ''' and the same handle on failure.
-    ''' </summary>
 
     'Windows フォーム デザイナーで必要です。
 

@@ -1,9 +1,5 @@
 Partial Public Class frmS003
     ''' <summary>
-    ''' GlobalFree returns IntPtr.Zero on success and the same handle on failure, and a freed handle
-    ''' must not be used again.
-    ''' </summary>
-    ''' <summary>
     ''' These arrays stay Nothing until ReDim, so indexing them first throws.
     ''' </summary>
     Dim Sibori1() As String          '画面印照ｵﾌﾟｼｮﾝ　Frame 指定行用

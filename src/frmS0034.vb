@@ -298,10 +298,6 @@ Partial Public Class frmS0034
     Friend WithEvents Option4_0 As GrapeCity.Win.Buttons.GcRadioButton
     Friend WithEvents Option2_0 As GrapeCity.Win.Buttons.GcRadioButton
 
-    ''' <summary>
-    ''' GlobalFree returns zero on success and the passed handle on failure. A handle must not be
-    ''' used again once it has been freed.
-    ''' </summary>
     Dim Count1 As Long
     Dim Count2 As Long
     Dim Nintei As Boolean

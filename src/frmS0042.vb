@@ -1,9 +1,5 @@
 Public Class frmS0042
 
-	''' <summary>
-	''' Releases the global memory that GetHdevmode and GetHdevnames hand to the caller; the printer
-	''' settings do not free it themselves.
-	''' </summary>
 
 	Private PreviewForm As frmS0021 = New frmS0021 '印刷プレビュー画面作成
 	Private fontSet As System.Drawing.Font       '描く文字の様式

@@ -1,12 +1,5 @@
 Module modS0012
 
-    ''' <summary>
-    ''' Returns nDefault when the key or the file is missing.
-    ''' </summary>
-    ''' <summary>
-    ''' nSize must not exceed the StringBuilder capacity; longer values are cut off, and the return
-    ''' is the number of characters copied.
-    ''' </summary>
     Public Declare Auto Function SetWindowPos Lib "user32" (ByVal hWnd As Integer, ByVal hWndInsertAfter As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
     Public Declare Auto Function GetWindowLong Lib "user32" (ByVal hWnd As Integer, ByVal nIndex As Integer) As Integer
     Public Declare Auto Function SetWindowLong Lib "user32" (ByVal hWnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
