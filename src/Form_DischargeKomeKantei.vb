@@ -54,9 +54,9 @@ Public Class Form_DischargeKomeKantei
                     SSRibbon_Stop.Enabled = True
 
                     Select Case m_Sokutei.Discharge_StopWait()
-                        Case Class_KomeKantei.DISCHARGE_STATUS.DISCHARGE_SUCCESS
+                        Case Class_KomeKantei.DISCHARGE_STATUS.SUCCESS
                             mState = STATE.SUCCESS
-                        Case Class_KomeKantei.DISCHARGE_STATUS.DISCHARGE_FAILED
+                        Case Class_KomeKantei.DISCHARGE_STATUS.FAILED
                             mState = STATE.FAILED
                     End Select
                 ' Entered once a stop has been accepted. It polls the same way until discharge
@@ -65,9 +65,9 @@ Public Class Form_DischargeKomeKantei
 
 
                     Select Case m_Sokutei.Discharge_StopWait()
-                        Case Class_KomeKantei.DISCHARGE_STATUS.DISCHARGE_SUCCESS
+                        Case Class_KomeKantei.DISCHARGE_STATUS.SUCCESS
                             mState = STATE.SUCCESS
-                        Case Class_KomeKantei.DISCHARGE_STATUS.DISCHARGE_FAILED
+                        Case Class_KomeKantei.DISCHARGE_STATUS.FAILED
                             mState = STATE.FAILED
                     End Select
 

@@ -85,7 +85,7 @@ Public Class Form_Main
 			End If
 
 			'ＬＡＮ確立チェック
-			Call CP001.Class_LAN.Communication_CheckExistLAN()
+			Call Class_LAN.Communication_CheckExistLAN()
 
 			'データベース更新処理・・フォーム不可視なのでここに作成
 			Dim blnErr As Boolean = False

@@ -96,7 +96,7 @@ Partial Public Class frmMainSettei
             'Form_Mainクラスの変数の初期値を条件とします。
 
             ''DB作成対象フォルダ
-            If Right(filePath4, 1) <> "\" Then
+            If Strings.Right(filePath4, 1) <> "\" Then
                 ' Both paths are given one trailing backslash so "C:\Data" and "C:\Data\" compare
                 ' equal below. Any other difference in how a path is written counts as a change.
                 str2 = filePath4 & "\"
@@ -104,7 +104,7 @@ Partial Public Class frmMainSettei
                 str2 = filePath4
             End If
             ''画面の保存先フォルダ
-            If Right(txtDirname.Text, 1) <> "\" Then
+            If Strings.Right(txtDirname.Text, 1) <> "\" Then
                 str3 = txtDirname.Text & "\"
             Else
                 str3 = txtDirname.Text
@@ -235,13 +235,13 @@ Partial Public Class frmMainSettei
 
             If str2 = str3 Then
 
-                If Right(filePath4, 1) <> "\" Then
+                If Strings.Right(filePath4, 1) <> "\" Then
                     str2 = filePath4 & "\"
                 Else
                     str2 = filePath4
                 End If
                 ''画面の保存先フォルダ
-                If Right(txtNewDBFolder.Text, 1) <> "\" Then
+                If Strings.Right(txtNewDBFolder.Text, 1) <> "\" Then
                     str3 = txtNewDBFolder.Text & "\"
                 Else
                     str3 = txtNewDBFolder.Text

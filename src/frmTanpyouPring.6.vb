@@ -371,7 +371,7 @@ Partial Public Class frmTanpyouPring
                 ' however many rows are enabled above. The box runs from Y 173 to 195, inside the
                 ' frame that ends at Y 196.
                 g1.DrawString("メ" & "　" & "モ :", fontSet, Brushes.Black, 17, 169, Align)
-                g1.DrawRectangle(PenStyle, 17.5, 173, 58, 22) '外枠(四角)
+                g1.DrawRectangle(PenStyle, 17.5F, 173, 58, 22) '外枠(四角)
 
                 g1.DrawString(dic("メモ"), fontSet, Brushes.Black, New RectangleF(17.5, 174, 58, 21), Align)
             End If
@@ -578,7 +578,7 @@ Partial Public Class frmTanpyouPring
 
             If blnhmemo = True Then
                 g1.DrawString("メ" & "　" & "モ :", fontSet, Brushes.Black, 17, 165, Align)
-                g1.DrawRectangle(PenStyle, 17.5, 170, 58, 22) '外枠(四角)
+                g1.DrawRectangle(PenStyle, 17.5F, 170, 58, 22) '外枠(四角)
 
                 g1.DrawString(dic("メモ"), fontSet, Brushes.Black, New RectangleF(17.5, 171, 58, 21), Align)
             End If

@@ -149,8 +149,8 @@ Partial Public Class frmTanpyouPring
 
 
     Dim fontSet As Font
-    Dim PenStyle As Pen
-    Dim Align As StringFormat
+    Dim PenStyle As Pen = New Pen(Color.Black)
+    Dim Align As StringFormat = New StringFormat()
     Dim Count1, Count2 As Integer
 
     Private Nintei As Boolean
@@ -424,7 +424,7 @@ Partial Public Class frmTanpyouPring
         If GraphGazo = 0 Then
             If frmMainSokutei.optZenryu.Checked = True Then
 
-                InsatuGraph(e, RsG1, RsG2, RsG3)
+                InsatuGraph(e, RsG1, RsG2, RsG3, False)
             Else
                 ' The extra True is passed whenever optZenryu is not checked.
                 InsatuGraph(e, RsG1, RsG2, RsG3, True)
