@@ -152,7 +152,7 @@ Partial Public Class frmMainIchiran
 
     End Sub
 
-    Private Sub vaSpread1_ColumnWidthChanged(sender As Object, e As FarPoint.Win.Spread.ColumnWidthChangedEventArgs)
+    Private Sub vaSpread1_ColumnWidthChanged(sender As Object, e As FarPoint.Win.Spread.ColumnWidthChangedEventArgs) Handles vaSpread1.ColumnWidthChanged
         '------------------------------------------------------------------
         '機能：カラム幅を変更したときにデータベースに値を保持する
         '------------------------------------------------------------------

@@ -17,7 +17,7 @@ Partial Public Class frmMainIchiran
   '条          件：
   '戻    り    値：
   '********************************************************************************
-  Private Sub frmS0014_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub frmS0014_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
     ' アイコン設定
@@ -142,7 +142,7 @@ PensFin:
 
   End Sub
 
-  Private Sub frmS0014_KeyDown(sender As Object, e As KeyEventArgs)
+  Private Sub frmS0014_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
     Select Case e.KeyCode
       Case Keys.F4
 

@@ -37,7 +37,7 @@ Partial Public Class frmMainKensaku
         arrFixItems.Add(5004, New String() {})
         arrFixItems.Add(0, New String() {"aMain.サンプルNo", "aMain.受付番号", "a食味判定.食味測定受付番号", "cMain.受付コード", "bMain.測定日付", "b食味判定.食味値測定日", "*", "bMain.受付日付",
                                          "aMain.年産", "dMain.品位コード", "eMain.品種コード", "aMain.ロットNo", "bMain.自由日付", "vMain.自由項目小数点１", "vMain.自由項目小数点２", "fMain.自由項目１コード", "gMain.自由項目２コード", "hMain.自由項目３コード", "iMain.自由項目４コード", "aMain.測定粒数", "A米鑑定.受付番号", "B米鑑定.測定日付"})
-        arrFixItems.Add(1000, New String() {"k中完全粒", "k中粉状質粒", "k中被害粒", "k中着色粒", "k中砕粒", "k中異種・異物"})
+        arrFixItems.Add(1000, New String() {"k中完全粒", "k中粉状質粒", "k中被害粒", "k中着色粒", "k中砕粒", "k中異種異物"})
         arrFixItems.Add(1020, New String() {"v食味判定.食味値", "v食味判定.タンパク質", "v食味判定.水分", "v食味判定.アミロース"})
         arrFixItems.Add(1040, New String() {"k完全粒", "k胴割粒", "k全粉状質粒", "k半粉状質粒", "k背腹白粒", "k損傷粒", "kその他被害粒", "k部分着色粒", "k全面着色粒", "k砕粒", "k異種", "k異物"})
         arrFixItems.Add(1080, New String() {"v長さ分布.長さ平均値", "v幅分布.幅平均値", "v厚み分布.厚み平均値", "v白度分布.白度平均値"})
