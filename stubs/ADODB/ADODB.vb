@@ -1,0 +1,397 @@
+' Stand-in for ADODB (ActiveX Data Objects, COM): Connection, Recordset, Fields, Field and the enums
+' the program uses, over SQLite (Mono.Data.Sqlite). The .mdb named by "Data Source=" is an SQLite file;
+' the Jet SQL the program sends is translated where SQLite reads it otherwise.
+Imports System.Collections.Generic
+Imports System.Globalization
+Imports System.Linq
+Imports System.Text.RegularExpressions
+Imports Mono.Data.Sqlite
+
+Namespace ADODB
+    Public Enum CursorTypeEnum
+        adOpenKeyset = 1
+        adOpenDynamic = 2
+        adOpenStatic = 3
+    End Enum
+
+    Public Enum LockTypeEnum
+        adLockUnspecified = -1
+        adLockPessimistic = 2
+        adLockOptimistic = 3
+    End Enum
+
+    Public Enum CommandTypeEnum
+        adCmdUnspecified = -1
+        adCmdText = 1
+        adCmdTable = 2
+    End Enum
+
+    Public Enum ObjectStateEnum
+        adStateClosed = 0
+        adStateOpen = 1
+    End Enum
+
+    Public Enum DataTypeEnum
+        adSmallInt = 2
+        adInteger = 3
+        adSingle = 4
+        adDouble = 5
+        adCurrency = 6
+        adDate = 7
+        adBoolean = 11
+        adUnsignedTinyInt = 17
+        adVarWChar = 202
+        adLongVarWChar = 203
+    End Enum
+
+    Public Class Connection
+        Public Property ConnectionString As String = ""
+        Friend Db As SqliteConnection
+
+        Public ReadOnly Property State As ObjectStateEnum
+            Get
+                Return If(Db Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
+            End Get
+        End Property
+
+        Public Sub Open(Optional ConnectionString As String = "")
+            If ConnectionString <> "" Then Me.ConnectionString = ConnectionString
+            Connect(False)
+        End Sub
+
+        ' Opens the SQLite file of the connection string; only ADOX's Catalog.Create makes a new one.
+        Friend Sub Connect(create As Boolean)
+            If Db IsNot Nothing Then Throw New InvalidOperationException("Operation is not allowed when the object is open.")
+            Db = New SqliteConnection("Data Source=" & Path & If(create, "", ";FailIfMissing=True"))
+            Db.Open()
+            Counters()
+        End Sub
+
+        Friend ReadOnly Property Path As String
+            Get
+                Return Regex.Match(ConnectionString, "data source\s*=\s*([^;]+)", RegexOptions.IgnoreCase).Groups(1).Value.Trim().Replace("\", "/")
+            End Get
+        End Property
+
+        ' COUNTER columns number themselves, as Jet's AutoNumber does.
+        Friend Sub Counters()
+            For Each r In Rows("SELECT m.name, p.name FROM sqlite_master m, pragma_table_info(m.name) p WHERE m.type='table' AND upper(p.type)='COUNTER'")
+                Dim t = "[" & CStr(r(0)) & "]", c = "[" & CStr(r(1)) & "]"
+                Run("CREATE TEMP TRIGGER IF NOT EXISTS [" & CStr(r(0)) & "~" & CStr(r(1)) & "] AFTER INSERT ON main." & t & " WHEN NEW." & c & " IS NULL BEGIN UPDATE " & t & " SET " & c & "=(SELECT IFNULL(MAX(" & c & "),0)+1 FROM " & t & ") WHERE rowid=NEW.rowid; END")
+            Next
+        End Sub
+
+        Friend Function Cmd(sql As String, ParamArray a() As Object) As SqliteCommand
+            Dim c = Db.CreateCommand()
+            c.CommandText = sql
+            For j = 0 To a.Length - 1
+                c.Parameters.AddWithValue("@p" & j, Jet.Raw(a(j)))
+            Next
+            Return c
+        End Function
+
+        Friend Function Run(sql As String, ParamArray a() As Object) As Integer
+            Using c = Cmd(sql, a)
+                Return c.ExecuteNonQuery()
+            End Using
+        End Function
+
+        Private Function Rows(sql As String) As List(Of Object())
+            Dim l As New List(Of Object())
+            Using c = Cmd(sql), r = c.ExecuteReader()
+                While r.Read()
+                    Dim v(r.FieldCount - 1) As Object
+                    r.GetValues(v)
+                    l.Add(v)
+                End While
+            End Using
+            Return l
+        End Function
+
+        Public Function Execute(CommandText As String, Optional ByRef RecordsAffected As Object = Nothing, Optional Options As Integer = -1) As Recordset
+            Dim rs As New Recordset
+            If Regex.IsMatch(CommandText, "^\s*SELECT\b", RegexOptions.IgnoreCase) Then
+                rs.Open(CommandText, Me)
+            Else
+                RecordsAffected = Run(Jet.Sql(CommandText))
+            End If
+            Return rs
+        End Function
+
+        Public Sub BeginTrans()
+            Run("BEGIN")
+        End Sub
+
+        Public Sub CommitTrans()
+            Run("COMMIT")
+        End Sub
+
+        Public Sub RollbackTrans()
+            Run("ROLLBACK")
+        End Sub
+
+        Public Sub Close()
+            If Db Is Nothing Then Throw New InvalidOperationException("Operation is not allowed when the object is closed.")
+            Db.Close()
+            Db = Nothing
+        End Sub
+    End Class
+
+    ' All rows are read at Open, so no reader holds the file; a recordset over one table keeps each
+    ' row's rowid and writes AddNew, field assignments and Update back to that table.
+    Public Class Recordset
+        Friend Names As New List(Of String), Types As New List(Of DataTypeEnum)
+        Private Data As List(Of Object()), Cn As Connection, Tbl As String
+        Private Pos As Integer, Adding As Boolean, Dirty As New List(Of Integer)
+
+        Public Sub Open(Source As Object, ActiveConnection As Connection, Optional CursorType As Integer = -1, Optional LockType As Integer = -1, Optional Options As Integer = -1)
+            If Data IsNot Nothing Then Throw New InvalidOperationException("Operation is not allowed when the object is open.")
+            Dim s = Trim(CStr(Source))
+            If Options = CommandTypeEnum.adCmdTable OrElse Not Regex.IsMatch(s, "\s") Then s = "SELECT * FROM [" & s.Trim("["c, "]"c) & "]"
+            s = Jet.Sql(s)
+            Dim m = Regex.Match(s, "^\s*SELECT\s+(?!DISTINCT\b)(.+?)\s+FROM\s+(\[[^\]]+\]|[^\s,;()\[]+)\s*(;|WHERE\b|ORDER\b|$)", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+            Tbl = If(m.Success, m.Groups(2).Value.Trim("["c, "]"c), Nothing)
+            If Tbl IsNot Nothing Then s = "SELECT rowid," & s.Substring(s.IndexOf("SELECT", StringComparison.OrdinalIgnoreCase) + 6)
+            Dim k = If(Tbl Is Nothing, 0, 1)
+            Data = New List(Of Object())
+            Using c = ActiveConnection.Cmd(s), r = c.ExecuteReader()
+                For i = k To r.FieldCount - 1
+                    Names.Add(r.GetName(i))
+                    Types.Add(Jet.TypeOfDecl(r.GetDataTypeName(i)))
+                Next
+                ' A name that several tables give is "Table.Column", as Jet names the fields of a join.
+                Dim n = Names.ToArray(), st As System.Data.DataTable = Nothing
+                For i = 0 To n.Length - 1
+                    Dim ni = n(i)
+                    If n.Count(Function(x) String.Equals(x, ni, StringComparison.OrdinalIgnoreCase)) > 1 Then
+                        If st Is Nothing Then st = r.GetSchemaTable()
+                        Names(i) = CStr(st.Rows(i + k)("BaseTableName")) & "." & n(i)
+                    End If
+                Next
+                While r.Read()
+                    Dim v(Names.Count) As Object
+                    For i = 0 To Names.Count - 1
+                        v(i) = Jet.Coerce(If(Types(i) = DataTypeEnum.adDate AndAlso Not r.IsDBNull(i + k), r.GetString(i + k), r.GetValue(i + k)), Types(i))
+                    Next
+                    If k = 1 Then v(Names.Count) = r.GetInt64(0)
+                    Data.Add(v)
+                End While
+            End Using
+            Cn = ActiveConnection
+            Pos = 0
+        End Sub
+
+        Public ReadOnly Property State As ObjectStateEnum
+            Get
+                Return If(Data Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
+            End Get
+        End Property
+
+        Public ReadOnly Property EOF As Boolean
+            Get
+                Return Pos >= Data.Count
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordCount As Integer
+            Get
+                Return Data.Count
+            End Get
+        End Property
+
+        Public ReadOnly Property Fields As Fields
+            Get
+                If Data Is Nothing Then Throw New InvalidOperationException("Operation is not allowed when the object is closed.")
+                Return New Fields With {.Rs = Me}
+            End Get
+        End Property
+
+        Default Public ReadOnly Property Item(Index As Object) As Field
+            Get
+                Return Fields(Index)
+            End Get
+        End Property
+
+        Friend Property Value(i As Integer) As Object
+            Get
+                Return Data(Pos)(i)
+            End Get
+            Set(v As Object)
+                Data(Pos)(i) = Jet.Coerce(v, Types(i))
+                If Not Dirty.Contains(i) Then Dirty.Add(i)
+            End Set
+        End Property
+
+        Public Sub MoveFirst()
+            Pos = 0
+        End Sub
+
+        Public Sub MoveNext()
+            If Pos < Data.Count Then Pos += 1
+        End Sub
+
+        Public Sub AddNew()
+            Dim v(Names.Count) As Object
+            For i = 0 To Names.Count - 1
+                v(i) = DBNull.Value
+            Next
+            Data.Add(v)
+            Pos = Data.Count - 1
+            Adding = True
+        End Sub
+
+        Public Sub Update()
+            If Tbl Is Nothing Then Throw New InvalidOperationException("Current Recordset does not support updating.")
+            Dim v = Data(Pos), a = Dirty.Select(Function(i) v(i)).ToArray()
+            If Adding Then
+                Cn.Run("INSERT INTO [" & Tbl & "] (" & String.Join(",", Dirty.Select(Function(i) "[" & Names(i) & "]")) & ") VALUES (" & String.Join(",", Dirty.Select(Function(i, j) "@p" & j)) & ")", a)
+                Using c = Cn.Cmd("SELECT last_insert_rowid()")
+                    v(Names.Count) = c.ExecuteScalar()
+                End Using
+            ElseIf a.Length > 0 Then
+                Cn.Run("UPDATE [" & Tbl & "] SET " & String.Join(",", Dirty.Select(Function(i, j) "[" & Names(i) & "]=@p" & j)) & " WHERE rowid=" & CStr(v(Names.Count)), a)
+            End If
+            Dirty.Clear()
+            Adding = False
+        End Sub
+
+        Public Sub Close()
+            If Data Is Nothing Then Throw New InvalidOperationException("Operation is not allowed when the object is closed.")
+            Data = Nothing
+            Names.Clear()
+            Types.Clear()
+            Dirty.Clear()
+            Adding = False
+        End Sub
+    End Class
+
+    Public Class Fields
+        Implements IEnumerable
+        Friend Rs As Recordset
+
+        Default Public ReadOnly Property Item(Index As Object) As Field
+            Get
+                Dim i = If(TypeOf Index Is String, Rs.Names.FindIndex(Function(n) String.Equals(n, CStr(Index), StringComparison.OrdinalIgnoreCase)), CInt(Index))
+                If i < 0 OrElse i >= Rs.Names.Count Then Throw New IndexOutOfRangeException("Item cannot be found in the collection corresponding to the requested name or ordinal: " & CStr(Index))
+                Return New Field With {.Rs = Rs, .I = i}
+            End Get
+        End Property
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return Rs.Names.Count
+            End Get
+        End Property
+
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return Enumerable.Range(0, Count).Select(Function(i) Item(i)).GetEnumerator()
+        End Function
+    End Class
+
+    Public Class Field
+        Friend Rs As Recordset, I As Integer
+
+        Public ReadOnly Property Name As String
+            Get
+                Return Rs.Names(I)
+            End Get
+        End Property
+
+        Public ReadOnly Property Type As DataTypeEnum
+            Get
+                If Rs.Types(I) <> 0 Then Return Rs.Types(I)
+                Return If(TypeOf Value Is Double, DataTypeEnum.adDouble, If(TypeOf Value Is String, DataTypeEnum.adVarWChar, DataTypeEnum.adInteger))
+            End Get
+        End Property
+
+        Public Property Value As Object
+            Get
+                Return Rs.Value(I)
+            End Get
+            Set(v As Object)
+                Rs.Value(I) = v
+            End Set
+        End Property
+    End Class
+
+    ' Jet SQL to SQLite, and values between ADO's types and what the file holds (dates as
+    ' 'yyyy-MM-dd[ HH:mm:ss]' text, Yes/No as -1/0).
+    Friend Module Jet
+        Friend Function Sql(s As String) As String
+            Dim u = Regex.Match(s, "^\s*UPDATE\s+(\[[^\]]+\]|[^\s\[]+)", RegexOptions.IgnoreCase).Groups(1).Value.Trim("["c, "]"c)
+            Return Regex.Replace(s, "'(?:[^']|'')*'|#([^#']*)#|(\[[^\]]*\]|[\w\u0080-\uFFFF]+)(\.?)",
+                Function(m)
+                    If m.Groups(1).Success Then Return "'" & Raw(Date.Parse(m.Groups(1).Value, CultureInfo.InvariantCulture)).ToString() & "'"
+                    If Not m.Groups(2).Success Then Return m.Value
+                    ' UPDATE t SET t.[c] = ...: SQLite takes no table name before a SET column.
+                    If m.Groups(3).Value = "." Then Return If(String.Equals(m.Groups(2).Value.Trim("["c, "]"c), u, StringComparison.OrdinalIgnoreCase), "", m.Value)
+                    Select Case m.Value.ToUpperInvariant()
+                        Case "TRUE", "YES"
+                            Return "-1"
+                        Case "FALSE"
+                            Return "0"
+                    End Select
+                    Return m.Value
+                End Function)
+        End Function
+
+        Friend Function TypeOfDecl(d As String) As DataTypeEnum
+            Select Case Regex.Replace(If(d, ""), "\(.*", "").Trim().ToUpperInvariant()
+                Case "COUNTER", "LONG", "INTEGER"
+                    Return DataTypeEnum.adInteger
+                Case "SHORT"
+                    Return DataTypeEnum.adSmallInt
+                Case "BYTE"
+                    Return DataTypeEnum.adUnsignedTinyInt
+                Case "DOUBLE"
+                    Return DataTypeEnum.adDouble
+                Case "SINGLE"
+                    Return DataTypeEnum.adSingle
+                Case "CURRENCY"
+                    Return DataTypeEnum.adCurrency
+                Case "TEXT"
+                    Return DataTypeEnum.adVarWChar
+                Case "MEMO"
+                    Return DataTypeEnum.adLongVarWChar
+                Case "DATETIME"
+                    Return DataTypeEnum.adDate
+                Case "YESNO"
+                    Return DataTypeEnum.adBoolean
+            End Select
+            Return 0
+        End Function
+
+        Friend Function Coerce(v As Object, t As DataTypeEnum) As Object
+            If v Is Nothing OrElse IsDBNull(v) Then Return If(t = DataTypeEnum.adBoolean, CObj(False), DBNull.Value)
+            Select Case t
+                Case DataTypeEnum.adSmallInt
+                    Return CShort(v)
+                Case DataTypeEnum.adInteger
+                    Return CInt(v)
+                Case DataTypeEnum.adUnsignedTinyInt
+                    Return CByte(v)
+                Case DataTypeEnum.adDouble
+                    Return CDbl(v)
+                Case DataTypeEnum.adSingle
+                    Return CSng(v)
+                Case DataTypeEnum.adCurrency
+                    Return CDec(v)
+                Case DataTypeEnum.adVarWChar, DataTypeEnum.adLongVarWChar
+                    Return CStr(v)
+                Case DataTypeEnum.adDate
+                    Return If(TypeOf v Is String, Date.Parse(CStr(v), CultureInfo.InvariantCulture), CDate(v))
+                Case DataTypeEnum.adBoolean
+                    Return CBool(v)
+            End Select
+            If TypeOf v Is Long AndAlso CLng(v) >= Integer.MinValue AndAlso CLng(v) <= Integer.MaxValue Then Return CInt(v)
+            Return v
+        End Function
+
+        Friend Function Raw(v As Object) As Object
+            If TypeOf v Is Date Then Return CDate(v).ToString(If(CDate(v).TimeOfDay.Ticks = 0, "yyyy-MM-dd", "yyyy-MM-dd HH:mm:ss"), CultureInfo.InvariantCulture)
+            If TypeOf v Is Boolean Then Return If(CBool(v), -1, 0)
+            If TypeOf v Is Decimal Then Return CDbl(v)
+            Return v
+        End Function
+    End Module
+End Namespace
