@@ -322,7 +322,9 @@ Namespace ADODB
             Return Regex.Replace(s, "'(?:[^']|'')*'|#([^#']*)#|(\[[^\]]*\]|[\w\u0080-\uFFFF]+)(\.?)",
                 Function(m)
                     If m.Groups(1).Success Then Return "'" & Raw(Date.Parse(m.Groups(1).Value, CultureInfo.InvariantCulture)).ToString() & "'"
-                    If Not m.Groups(2).Success Then Return m.Value
+                    ' A date written as text is stored as Jet would store it in a date column.
+                    Dim d As Date
+                    If Not m.Groups(2).Success Then Return If(Regex.IsMatch(m.Value, "^'\d{1,4}/\d{1,2}/\d{1,4}( \d{1,2}:\d{2}(:\d{2})?( [AP]M)?)?'$") AndAlso Date.TryParse(m.Value.Trim("'"c), CultureInfo.InvariantCulture, DateTimeStyles.None, d), "'" & Raw(d).ToString() & "'", m.Value)
                     ' UPDATE t SET t.[c] = ...: SQLite takes no table name before a SET column.
                     If m.Groups(3).Value = "." Then Return If(String.Equals(m.Groups(2).Value.Trim("["c, "]"c), u, StringComparison.OrdinalIgnoreCase), "", m.Value)
                     Select Case m.Value.ToUpperInvariant()
