@@ -152,8 +152,9 @@ Namespace ADODB
             Dim m = Regex.Match(s, "^\s*SELECT\s+(?!DISTINCT\b)(.+?)\s+FROM\s+(\[[^\]]+\]|[^\s,;()\[]+)\s*(;|WHERE\b|ORDER\b|$)", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
             Tbl = If(m.Success, m.Groups(2).Value.Trim("["c, "]"c), Nothing)
             If Tbl IsNot Nothing Then s = "SELECT rowid," & s.Substring(s.IndexOf("SELECT", StringComparison.OrdinalIgnoreCase) + 6)
-            Dim k = If(Tbl Is Nothing, 0, 1)
-            Data = New List(Of Object())
+            Dim k = If(Tbl Is Nothing, 0, 1), d As New List(Of Object())
+            Names.Clear()
+            Types.Clear()
             Using c = ActiveConnection.Cmd(s), r = c.ExecuteReader()
                 For i = k To r.FieldCount - 1
                     Names.Add(r.GetName(i))
@@ -173,10 +174,11 @@ Namespace ADODB
                     For i = 0 To Names.Count - 1
                         v(i) = Jet.Coerce(If(Types(i) = DataTypeEnum.adDate AndAlso Not r.IsDBNull(i + k), r.GetString(i + k), r.GetValue(i + k)), Types(i))
                     Next
-                    If k = 1 Then v(Names.Count) = r.GetInt64(0)
-                    Data.Add(v)
+                    If k = 1 Then v(Names.Count) = r.GetValue(0)
+                    d.Add(v)
                 End While
             End Using
+            Data = d
             Cn = ActiveConnection
             Pos = 0
         End Sub
@@ -258,8 +260,6 @@ Namespace ADODB
         Public Sub Close()
             If Data Is Nothing Then Throw New InvalidOperationException("Operation is not allowed when the object is closed.")
             Data = Nothing
-            Names.Clear()
-            Types.Clear()
             Dirty.Clear()
             Adding = False
         End Sub
