@@ -13,9 +13,9 @@ Module modFnc
         Return CStr(v)
     End Function
 
-    Public Function fncNullDataD(ByVal v As Object, ByVal def As Object) As Double
-        If IsNullData(v) OrElse Not IsNumeric(v) Then Return CDbl(def)
-        Return CDbl(v)
+    Public Function fncNullDataD(ByVal v As Object, ByVal def As Object) As Decimal
+        If IsNullData(v) OrElse Not IsNumeric(v) Then Return CDec(def)
+        Return CDec(v)
     End Function
 
     Public Function fncNullDataL(ByVal v As Object, ByVal def As Object) As Long
