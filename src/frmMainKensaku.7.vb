@@ -85,7 +85,7 @@ Partial Public Class frmMainKensaku
         Hash.Add(1080, New String() {"v長さ平均", "v幅平均", "v厚み平均", "v白度平均"})
         Hash.Add(1100, New String() {"v整粒長さ平均", "v整粒幅平均", "v整粒厚み平均", "v整粒白度平均"})
         Hash.Add(1120, New String() {If(cmdsw1 = 0, "*", "j胴割測定有無"), "j特徴量有無", "a検量線番号", "a機体番号", "aソフトNo", "a総平均回数", "a現平均回数"})
-        If cmdsw1 < 2 Then Hash.Add(1140, New String() {"v容積重", "v米鑑定水分"})
+        If cmdsw1 < 2 Then Hash.Add(1140, New String() {"v米鑑定容積重", "v米鑑定水分"})
         Return Hash
     End Function
 
