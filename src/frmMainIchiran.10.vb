@@ -481,9 +481,9 @@ Partial Public Class frmMainIchiran
         With frmMainSokutei
             .lblSoftNo.Text = ""
             .txtSampleno.Text = ""
-            fnc_UketukeTextSet("")                          '2010/08/20 キャッチアイ追加
+            .fnc_UketukeTextSet("")                          '2010/08/20 キャッチアイ追加
             .txtUketukecd.Text = ""
-            fnc_SokuteiDateTextSet("")                      '2010/08/20 キャッチアイ追加
+            .fnc_SokuteiDateTextSet("")                      '2010/08/20 キャッチアイ追加
             .txtUketukedate.Text = ""
             .txtNensan_0.Text = ""
             .txtMemo.Text = ""
