@@ -259,7 +259,10 @@ Partial Public Class frmMainIchiran
                     ' Each non-empty 項目n names a column through colIndex, and 幅n gets that
                     ' column's current width. The item text must match a key added above,
                     ' otherwise the Collection lookup throws.
-                    s2 = s2 & "幅" & i & " = " & .Columns(colIndex(rs.Fields("項目" & i).Value)).Width & "," & vbCrLf
+                    ' An item with no column here (a grading-unit item without the unit) keeps its width.
+                    If colIndex.Contains(rs.Fields("項目" & i).Value) Then
+                        s2 = s2 & "幅" & i & " = " & .Columns(colIndex(rs.Fields("項目" & i).Value)).Width & "," & vbCrLf
+                    End If
                 Next i
                 ' A row whose 項目1 is empty produces no pairs and gets no UPDATE.
                 If s2.Length <> 0 Then

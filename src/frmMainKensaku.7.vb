@@ -273,10 +273,18 @@ Partial Public Class frmMainKensaku
 
 #Region "検索・キャンセル"
     Private Sub SSRibbon1_Click(sender As Object, e As System.EventArgs) Handles SSRibbon1_0.Click, SSRibbon1_1.Click
+        Check_USBKEY()
+        Kensaku(CType(sender, GcShapeButton).Name = "SSRibbon1_0")
+    End Sub
+
+    ''' <summary>
+    ''' Checks the input, then with blnKensaku runs the search of the current kind into the list
+    ''' (nothing found clears the measuring screen's figures instead) and saves the filter; both
+    ''' buttons go on to show the list with the counts.
+    ''' </summary>
+    Public Sub Kensaku(ByVal blnKensaku As Boolean)
         Dim msg As String = ""
-        Dim ss As GcShapeButton = sender
         Try
-            Check_USBKEY()
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
             Select Case chkNyuryoku()
@@ -293,7 +301,26 @@ Partial Public Class frmMainKensaku
                 setMessage(1, msg)
                 Exit Sub
             End If
-            If ss.Name = "SSRibbon1_0" Then Kensaku()
+            If blnKensaku Then
+                Select Case cmdsw1
+                    Case 0
+                        If getData_W() Then frmMainIchiran.clearDrawBarChart2() Else dspMeisai_W() : frmMainIchiran.fnc_SpreadChg()
+                        updSiborikomi_W()
+                        clsRs(mRs6, mRs10, mRs14)
+                    Case 1
+                        If getData_B() Then frmMainIchiran.clearDrawBarChart2() Else dspMeisai_B() : frmMainIchiran.fnc_SpreadChg()
+                        updSiborikomi_B()
+                        clsRs(mRs7, mRs11, mRs15)
+                    Case 2
+                        If getData_J() Then frmMainIchiran.clearDrawBarChart2() Else dspMeisai_J() : frmMainIchiran.fnc_SpreadChg()
+                        updSiborikomi_J()
+                        clsRs(mRsJ21, mRsJ22)
+                    Case 3
+                        If getData_O() Then frmMainIchiran.clearDrawBarChart2() Else dspMeisai_O() : frmMainIchiran.fnc_SpreadChg()
+                        updSiborikomi_O()
+                        clsRs(mRs207, mRs211)
+                End Select
+            End If
             ReDim DataKey(0)
             lngKeycnt = 0
 
@@ -301,7 +328,7 @@ Partial Public Class frmMainKensaku
             frmMainIchiran.Show()
             frmMainIchiran.lblSamplesu_0.Text = Choose(cmdsw1 + 1, lngWcount, lngBcount, lngJcount, lngOcount)
             frmMainIchiran.lblSamplesu_1.Text = lngSamplesu
-            Me.Hide()
+            Me.Close()      'ShowDialog を終える（Hide では Mono が一覧を無効のままにする）
             frmMainIchiran.TopMost = False
 
         Catch ex As Exception
@@ -310,31 +337,6 @@ Partial Public Class frmMainKensaku
         Finally
             Me.Cursor = System.Windows.Forms.Cursors.Default
         End Try
-    End Sub
-
-    ''' <summary>
-    ''' Runs the search of the current kind into the list (nothing found clears the measuring
-    ''' screen's figures instead) and saves the filter.
-    ''' </summary>
-    Public Sub Kensaku()
-        Select Case cmdsw1
-            Case 0
-                If getData_W() Then frmMainIchiran.clearDrawBarChart2() Else dspMeisai_W() : frmMainIchiran.fnc_SpreadChg()
-                updSiborikomi_W()
-                clsRs(mRs6, mRs10, mRs14)
-            Case 1
-                If getData_B() Then frmMainIchiran.clearDrawBarChart2() Else dspMeisai_B() : frmMainIchiran.fnc_SpreadChg()
-                updSiborikomi_B()
-                clsRs(mRs7, mRs11, mRs15)
-            Case 2
-                If getData_J() Then frmMainIchiran.clearDrawBarChart2() Else dspMeisai_J() : frmMainIchiran.fnc_SpreadChg()
-                updSiborikomi_J()
-                clsRs(mRsJ21, mRsJ22)
-            Case 3
-                If getData_O() Then frmMainIchiran.clearDrawBarChart2() Else dspMeisai_O() : frmMainIchiran.fnc_SpreadChg()
-                updSiborikomi_O()
-                clsRs(mRs207, mRs211)
-        End Select
     End Sub
 
     Private Sub clsRs(ByVal ParamArray Rs() As ADODB.Recordset)
@@ -524,7 +526,7 @@ Partial Public Class frmMainKensaku
     Private Sub SSRibbon1_7_Click(sender As Object, e As EventArgs) Handles SSRibbon1_7.Click
         frmMainIchiran.TopMost = True
         frmMainIchiran.Show()
-        Me.Hide()
+        Me.Close()
         frmMainIchiran.TopMost = False
         frmMainIchiran.TimerAutoExit.Enabled = True
     End Sub
