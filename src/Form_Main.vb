@@ -15,9 +15,6 @@ Public Class Form_Main
 
     Public FormOpenFlg As Boolean
 
-    Public Declare Function GetDiskFreeSpaceEx Lib "kernel32" Alias "GetDiskFreeSpaceExA" (ByVal lpRootPathName As String, ByRef _
-        lpFreeBytesAvailableToCaller As Integer, ByRef lpTotalNumberOfBytes As Integer, _
-        ByRef lpTotalNumberOfFreeBytes As ULong) As Integer
 
 #Region "API"
 	'ディスク
@@ -88,7 +85,7 @@ Public Class Form_Main
 			End If
 
 			'ＬＡＮ確立チェック
-			Call CP001.Class_LAN.Communication_CheckExistLAN()
+			Call Class_LAN.Communication_CheckExistLAN()
 
 			'データベース更新処理・・フォーム不可視なのでここに作成
 			Dim blnErr As Boolean = False
