@@ -67,18 +67,18 @@ Namespace FarPoint.Win.Spread
             Sheets.Owner = Me
             Controls.AddRange(New Control() {HS, VS, Editor})
             AddHandler HS.ValueChanged, Sub()
-                                            LeftColumn = HS.Value : Invalidate()
-                                        End Sub
+                LeftColumn = HS.Value : Invalidate()
+            End Sub
             AddHandler VS.ValueChanged, Sub()
-                                            TopRow = VS.Value : Invalidate()
-                                        End Sub
+                TopRow = VS.Value : Invalidate()
+            End Sub
             AddHandler Editor.Leave, Sub() EndEdit(True)
             AddHandler Editor.KeyDown, Sub(o, e)
-                                           If e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Escape Then EndEdit(e.KeyCode = Keys.Enter) : Focus()
-                                       End Sub
+                If e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Escape Then EndEdit(e.KeyCode = Keys.Enter) : Focus()
+            End Sub
             AddHandler Editor.KeyPress, Sub(o, e)
-                                            If TypeOf Editor.Tag Is NumberCellType AndAlso Not (Char.IsDigit(e.KeyChar) OrElse Char.IsControl(e.KeyChar) OrElse ".-".Contains(e.KeyChar)) Then e.Handled = True
-                                        End Sub
+                If TypeOf Editor.Tag Is NumberCellType AndAlso Not (Char.IsDigit(e.KeyChar) OrElse Char.IsControl(e.KeyChar) OrElse ".-".Contains(e.KeyChar)) Then e.Handled = True
+            End Sub
         End Sub
 
         Public ReadOnly Property ActiveSheet As SheetView
@@ -148,8 +148,11 @@ Namespace FarPoint.Win.Spread
             HS.Visible = HorizontalScrollBarPolicy = ScrollBarPolicy.Always OrElse HorizontalScrollBarPolicy = ScrollBarPolicy.AsNeeded AndAlso Total(s.Columns, s.ColumnCount) > Width - HeaderWidth()
             VS.SetBounds(Width - VS.Width, 0, VS.Width, Height - If(HS.Visible, HS.Height, 0))
             HS.SetBounds(0, Height - HS.Height, Width - If(VS.Visible, VS.Width, 0), HS.Height)
+            If Not VS.Visible AndAlso VerticalScrollBarPolicy = ScrollBarPolicy.AsNeeded Then TopRow = 0
+            If Not HS.Visible AndAlso HorizontalScrollBarPolicy = ScrollBarPolicy.AsNeeded Then LeftColumn = 0
             VS.Maximum = Math.Max(0, s.RowCount - 1) : TopRow = Math.Max(0, Math.Min(TopRow, VS.Maximum)) : VS.Value = TopRow
-            HS.Maximum = Math.Max(0, s.ColumnCount - 1) : LeftColumn = Math.Max(0, Math.Min(LeftColumn, HS.Maximum)) : HS.Value = LeftColumn
+            HS.Maximum = Math.Max(0, s.ColumnCount - 1) : HS.Minimum = Math.Min(s.FrozenColumnCount, HS.Maximum)
+            LeftColumn = Math.Max(HS.Minimum, Math.Min(LeftColumn, HS.Maximum)) : HS.Value = LeftColumn
         End Sub
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
@@ -175,6 +178,7 @@ Namespace FarPoint.Win.Spread
             Next
             Using b As New SolidBrush(If(s.SheetCornerStyle.BackColor.IsEmpty, SystemColors.Control, s.SheetCornerStyle.BackColor))
                 If hw > 0 AndAlso hh > 0 Then g.FillRectangle(b, 0, 0, hw, hh)
+                If HS.Visible AndAlso VS.Visible Then g.FillRectangle(SystemBrushes.Control, VS.Left, HS.Top, VS.Width, HS.Height)
             End Using
             Dim active = CellBounds(s.Row, s.Column)
             If s.OperationMode = OperationMode.Normal AndAlso Not active.IsEmpty Then ControlPaint.DrawFocusRectangle(g, active)
@@ -235,19 +239,20 @@ Namespace FarPoint.Win.Spread
             Focus() : EndEdit(True)
             Dim s = ActiveSheet
             If s Is Nothing Then Return
-            Dim k = Edge(e.X, e.Y), r = Hit(ShownRows(), e.Y), c = Hit(ShownColumns(), e.X)
+            Dim k = Edge(e.X, e.Y), r = Hit(ShownRows(), e.Y), c = Hit(ShownColumns(), e.X), rowHeader = e.X < HeaderWidth()
+            If e.X >= Width - If(VS.Visible, VS.Width, 0) OrElse e.Y >= Height - If(HS.Visible, HS.Height, 0) Then Return
             If k IsNot Nothing Then
                 Drag = k(0) : DragWidth = s.Columns(Drag).Width
             ElseIf e.Y < HeaderHeight() Then
                 RaiseEvent CellClick(Me, New CellClickEventArgs(0, c, True, False))
-            ElseIf e.X < HeaderWidth() Then
-                If r >= 0 Then RaiseEvent CellClick(Me, New CellClickEventArgs(r, 0, False, True))
-            ElseIf r >= 0 AndAlso c >= 0 Then
+            ElseIf r >= 0 AndAlso (c >= 0 OrElse rowHeader) Then
+                ' A row header click makes its row the active one.
+                If rowHeader Then c = Math.Max(0, s.Column)
                 Dim moved = r <> s.Row OrElse c <> s.Column, x = s.Cells(r, c), old = x.Value
                 s.SetActiveCell(r, c)
-                RaiseEvent CellClick(Me, New CellClickEventArgs(r, c, False, False))
+                RaiseEvent CellClick(Me, New CellClickEventArgs(r, If(rowHeader, 0, c), False, rowHeader))
                 ' A click ticks or clears a tick box, unless the CellClick handler has already set its value.
-                If TypeOf s.GetCellType(r, c) Is CheckBoxCellType AndAlso s.OperationMode = OperationMode.Normal AndAlso Equals(x.Value, old) Then x.Value = If(CheckBoxCellType.Ticked(old), 0, 1)
+                If Not rowHeader AndAlso TypeOf s.GetCellType(r, c) Is CheckBoxCellType AndAlso s.OperationMode = OperationMode.Normal AndAlso Equals(x.Value, old) Then x.Value = If(CheckBoxCellType.Ticked(old), 0, 1)
                 If moved Then RaiseEvent SelectionChanged(Me, New SelectionChangedEventArgs(New CellRange(r, c)))
             End If
         End Sub
@@ -275,7 +280,7 @@ Namespace FarPoint.Win.Spread
 
         Protected Overrides Sub OnMouseWheel(e As MouseEventArgs)
             MyBase.OnMouseWheel(e)
-            TopRow = Math.Max(0, TopRow - Math.Sign(e.Delta) * 3) : Invalidate()
+            If VS.Visible Then TopRow = Math.Max(0, TopRow - Math.Sign(e.Delta) * 3) : Invalidate()
         End Sub
 
         Protected Overrides Function IsInputKey(keyData As Keys) As Boolean

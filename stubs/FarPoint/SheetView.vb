@@ -239,7 +239,7 @@ Namespace FarPoint.Win.Spread
                 If a.Rows.L.Count > a.RowCount Then a.Rows.L.RemoveRange(a.RowCount, a.Rows.L.Count - a.RowCount)
                 If a.Columns.L.Count > a.ColumnCount Then a.Columns.L.RemoveRange(a.ColumnCount, a.Columns.L.Count - a.ColumnCount)
             Next
-            Row = Math.Min(Row, RowCount - 1)
+            Row = Math.Max(Math.Min(Row, RowCount - 1), If(RowCount > 0, 0, -1))
             Changed()
         End Sub
 
@@ -273,17 +273,7 @@ Namespace FarPoint.Win.Spread
             Columns.Get(Math.Max(fromIndex, toIndex))
             Dim m = Columns(fromIndex)
             Columns.L.RemoveAt(fromIndex) : Columns.L.Insert(toIndex, m)
-            Dim f As Func(Of Point, Point) = Function(p)
-                                                 Dim x = p.X
-                                                 If x = fromIndex Then
-                                                     x = toIndex
-                                                 ElseIf fromIndex < x AndAlso x <= toIndex Then
-                                                     x -= 1
-                                                 ElseIf toIndex <= x AndAlso x < fromIndex Then
-                                                     x += 1
-                                                 End If
-                                                 Return New Point(x, p.Y)
-                                             End Function
+            Dim f As Func(Of Point, Point) = Function(p) New Point(If(p.X = fromIndex, toIndex, p.X + If(fromIndex < p.X AndAlso p.X <= toIndex, -1, If(toIndex <= p.X AndAlso p.X < fromIndex, 1, 0))), p.Y)
             ColumnHeader.Move(f)
             If moveData Then Move(f)
             Changed()

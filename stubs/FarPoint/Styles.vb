@@ -10,28 +10,28 @@ Namespace FarPoint.Win
     Public Enum ButtonTextAlign : TextLeftPictRight : End Enum
     Public Enum ComplexBorderSideStyle : None : ThinLine : End Enum
 
-    Public Class Settings
+    Public Class DesignerSettings
         Public ReadOnly Values As Object()
         Public Sub New(ParamArray values As Object())
             Me.Values = values
         End Sub
     End Class
-    Public Class Picture : Inherits Settings
+    Public Class Picture : Inherits DesignerSettings
         Public Sub New(ParamArray values As Object())
             MyBase.New(values)
         End Sub
     End Class
-    Public Class ComplexBorder : Inherits Settings
+    Public Class ComplexBorder : Inherits DesignerSettings
         Public Sub New(ParamArray sides As Object())
             MyBase.New(sides)
         End Sub
     End Class
-    Public Class ComplexBorderSide : Inherits Settings
+    Public Class ComplexBorderSide : Inherits DesignerSettings
         Public Sub New(ParamArray values As Object())
             MyBase.New(values)
         End Sub
     End Class
-    Public Class BevelBorder : Inherits Settings
+    Public Class BevelBorder : Inherits DesignerSettings
         Public Sub New(ParamArray values As Object())
             MyBase.New(values)
         End Sub
@@ -63,14 +63,14 @@ Namespace FarPoint.Win.Spread
     Public Enum GridLineType : Flat : None : End Enum
     Public Enum GridLines : Both : End Enum
 
-    Public Class GridLine : Inherits Settings
+    Public Class GridLine : Inherits DesignerSettings
         Public ReadOnly Type As GridLineType
         Public Sub New(type As GridLineType, ParamArray colors As Object())
             MyBase.New(colors)
             Me.Type = type
         End Sub
     End Class
-    Public Class SheetSkin : Inherits Settings
+    Public Class SheetSkin : Inherits DesignerSettings
         Public Sub New(name As String, ParamArray values As Object())
             MyBase.New(values)
         End Sub
@@ -95,7 +95,7 @@ Namespace FarPoint.Win.Spread
         Public Property VerticalAlignment As CellVerticalAlignment
         Public Property CellType As CellType.BaseCellType
         Public Property Renderer As Object
-        Public Property Border As Settings
+        Public Property Border As DesignerSettings
         Public Property VisualStyles As VisualStyles
         Public Property NoteIndicatorColor As Color
         Public Property Parent As String
