@@ -11,6 +11,9 @@ Public Module ListData
     ' Sample i: dates 2024/05/i, 受付コード 500+i, 品位 二等 (code 2) for even i, the first 中分類 weight ratio 10*i.
     Public Sub Open(kind As Short)
         MessageBoxes.Watch()
+        ' The screens load their icon from Application.StartupPath, the test host's folder here.
+        Dim ico = IO.Path.Combine(Windows.Forms.Application.StartupPath, "RQCD100.ICO")
+        If Not IO.File.Exists(ico) Then IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RQCD100.ICO"), ico)
         Dim org = AppDomain.CurrentDomain.BaseDirectory
         Do Until IO.Directory.Exists(IO.Path.Combine(org, "src", "bin", "Debug", "net48", "DATA_ORG"))
             org = IO.Path.GetDirectoryName(org)
@@ -90,6 +93,7 @@ Public Module ListData
         CloseList()
         Global.S001.My.MyProject.Forms.frmMainSokutei = Nothing
         closeConect()
+        IO.Directory.Delete(filePath5.TrimEnd("\"c), True)
     End Sub
 
     ' The サンプルNo of the list's rows, e.g. "2,4".
