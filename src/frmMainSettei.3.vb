@@ -140,7 +140,7 @@ L0:
         gcchkCSVAutoSaveSokutei.Checked = CBool(IIf(MeasureDataCSVSaveMode = 0, False, True))
 
         txtQRimageSaveFolder.Text = MeasureDataQRimageFolder
-        gcchkQRimageAutoSaveSokutei.Checked = CBool(IIf(MeasureDataCSVSaveMode = 0, False, True))
+        gcchkQRimageAutoSaveSokutei.Checked = CBool(IIf(MeasureDataQRimageSaveMode = 0, False, True))
 
         gcchkCSVSaveBtnDisplay.Checked = SingleCSVOutputBtn_Visible
 
