@@ -153,6 +153,8 @@ Public Class Form_QRChoose
                                          System.Text.Encoding.GetEncoding("shift_jis"))
         End Select
 
+        ' GDI+ opens the file itself, where MONO_IOMAP does not reach: give it the platform's separators.
+        saveFile = saveFile.Replace("\"c, IO.Path.DirectorySeparatorChar)
         If Me.picQRCode.Image IsNot Nothing Then
             Me.picQRCode.Image.Save(saveFile)
             MessageBox.Show(saveFile & " を保存しました")

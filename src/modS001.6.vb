@@ -57,6 +57,8 @@ Partial Module modS001
         End Select
         ' The same sample, day and index give the same name, so a later save replaces the earlier
         ' file.
+        ' GDI+ opens the file itself, where MONO_IOMAP does not reach: give it the platform's separators.
+        Filepath = Filepath.Replace("\"c, IO.Path.DirectorySeparatorChar)
         OutQRbitmap.Save(Filepath, System.Drawing.Imaging.ImageFormat.Png)
     End Sub
 
