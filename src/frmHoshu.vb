@@ -400,15 +400,18 @@ Public Class frmHoshu
 
                 'フィールド数を比較
                 If rs.Fields.Count <> rsImport.Fields.Count Then
+                    mCn.RollbackTrans()
                     Return -2
                 End If
 
                 'フィールド名・型を比較
                 For intCnt As Integer = 0 To rs.Fields.Count - 1
                     If rs.Fields(intCnt).Name <> rsImport.Fields(intCnt).Name Then
+                        mCn.RollbackTrans()
                         Return -2
                     End If
                     If rs.Fields(intCnt).Type <> rsImport.Fields(intCnt).Type Then
+                        mCn.RollbackTrans()
                         Return -2
                     End If
                 Next

@@ -177,6 +177,23 @@ Public Class SetteiTests
     End Sub
 
     <Fact>
+    Public Sub ImportAfterALayoutMismatchStillWorks()
+        Dim imp = Path.Combine(Root, "IMP")
+        Directory.CreateDirectory(imp)
+        File.Copy(Path.Combine(Org, "WData.mdb"), Path.Combine(imp, "WData.mdb"))
+        Dim cn As New ADODB.Connection
+        cn.Open("data source=" & imp & "\WData.mdb")
+        cn.Execute("ALTER TABLE TDW_Main DROP COLUMN 品種純度")
+        cn.Close()
+        Dim f = Screens.frmHoshu
+        f.Show()
+        DataFolder = imp & "\"
+        Assert.Equal(-2, Run(f, "ImportSokuteiDB", "TDW", 0))
+        File.Copy(Path.Combine(Org, "WData.mdb"), Path.Combine(imp, "WData.mdb"), True)
+        Assert.Equal(0, Run(f, "ImportSokuteiDB", "TDW", 0))
+    End Sub
+
+    <Fact>
     Public Sub MasterIsReplacedFromAnotherFolder()
         Dim imp = Path.Combine(Root, "IMP")
         Directory.CreateDirectory(imp)
