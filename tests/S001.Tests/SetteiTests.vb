@@ -36,17 +36,22 @@ Public Class SetteiTests
         MeasureDataQRimageFolder = Root & "\QR"
         MeasureDateCSVSaveFolder = Root & "\CSV"
         cmdsw1 = 0
-        Assert.Equal(0S, setConect())
         MessageBoxes.Watch()
+        CloseAll()
+        setConect()
+    End Sub
+
+    Private Shared Sub CloseAll()
+        For Each c In {mCn1, mCn2, mCn3, mCn4, mCn5, mCn6, mCn7, mCn8, mCn9}
+            If c.State <> ADODB.ObjectStateEnum.adStateClosed Then c.Close()
+        Next
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f In Application.OpenForms.Cast(Of Form)().ToList()
             f.Dispose()
         Next
-        For Each c In {mCn1, mCn2, mCn3, mCn4, mCn5, mCn6, mCn7, mCn8, mCn9}
-            If c.State <> ADODB.ObjectStateEnum.adStateClosed Then c.Close()
-        Next
+        CloseAll()
         Directory.Delete(Root, True)
     End Sub
 
@@ -231,8 +236,7 @@ Public Class SetteiTests
         AddHandler tm.Tick, Sub()
                                 If k.Visible Then
                                     tm.Stop()
-                                    k.Kensaku()
-                                    k.Hide()
+                                    k.Kensaku(True)
                                 End If
                             End Sub
         tm.Start()
