@@ -90,7 +90,7 @@ Namespace GrapeCity.Win.Editors.Fields
 
     Public Class DateLiteralField
         Inherits DateField
-        Public Property Text As String
+        Public Property Text As String = "/"
         Friend Overrides Function Show(d As Date?) As String
             Return Text
         End Function

@@ -40,17 +40,20 @@ Namespace GrapeCity.Win.Buttons
         End Sub
 
         ' The image of the state (disabled, pressed, hovered, focused, default, normal), the normal one
-        ' where that state has none, and the text over it; with no image, a plain button.
+        ' where that state has none, and the text over it; with no image, a plain button. The images
+        ' that carry a button's label are blank here, so a transparent ForeColor draws the text in the
+        ' control text colour.
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             Dim img As Image = If(Not Enabled, DisableImage, If(down, PressedImage, If(hot, HoverImage, If(Focused, ActiveImage, If(IsDefault, DefaultImage, Nothing)))))
             If img Is Nothing Then img = If(NormalImage, DefaultImage)
             If img Is Nothing Then
                 MyBase.OnPaint(e)
-                Return
+                If ForeColor.A > 0 Then Return
+            Else
+                OnPaintBackground(e)
+                e.Graphics.DrawImage(img, ClientRectangle)
             End If
-            OnPaintBackground(e)
-            e.Graphics.DrawImage(img, ClientRectangle)
-            TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, If(Enabled, ForeColor, SystemColors.GrayText), TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.WordBreak)
+            TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, If(Not Enabled, SystemColors.GrayText, If(ForeColor.A = 0, SystemColors.ControlText, ForeColor)), TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.WordBreak)
         End Sub
     End Class
 
