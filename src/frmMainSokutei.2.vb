@@ -26,7 +26,7 @@ Partial Public Class frmMainSokutei
     Dim blnSyokumiSokutei As Boolean = False
     Dim flgSeimaiWet As Boolean = False
 
-    Dim dic分類 As New Class_Dictionary
+    Public dic分類 As New Class_Dictionary
     ''' <summary>
     ''' All page indexes start at 0, which is also a valid tab index. An unset value cannot be told
     ''' apart from the first page, so assign these before they are used.

@@ -56,9 +56,9 @@ Partial Public Class frmMainSokutei
             ' here, becomes 14 zeros.
             dic.Add("穀粒判別器UUID", _
                     "000000000" & _
-                    Right("000000000" & _
+                    Strings.Right("000000000" & _
                     fncNullString(db1.Fields("機体番号").Value, ""), 9) & _
-                    Right("00000000000000" & _
+                    Strings.Right("00000000000000" & _
                     fncNullDateS(db1.Fields("測定日付").Value, "yyyyMMddhhmmss", ""), 14))
             ' These numeric flags and counts go through CStr without grouping, so a null gives
             ' "0". They stay plain digits, unlike the "#,##0" counts below.
