@@ -21,10 +21,11 @@ Partial Public Class frmMainSokutei
     '   [機能]  単票印刷・一覧・戻る。表示中のレコードを書き戻してから実行する
     '****************************************************************
     Private Sub SSRibbon_Menu_Click(sender As Object, e As EventArgs) Handles SSRibbon1_4.Click, SSRibbon1_6.Click, SSRibbon1_7.Click
-        Dim strName As String = CType(sender, Control).Name
-
         Check_USBKEY()
+        SSRibbon_Menu(CType(sender, Control).Name)
+    End Sub
 
+    Private Sub SSRibbon_Menu(ByVal strName As String)
         If CheckRecordNull() Then
             'レコードが無いときは戻るのみ
             If strName <> "SSRibbon1_7" Then Exit Sub
