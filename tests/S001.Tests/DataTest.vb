@@ -37,6 +37,18 @@ Public MustInherit Class DataTest
         Next
     End Sub
 
+    ' The program's default form instances, as its own code reaches them.
+    Protected Shared ReadOnly Property Screens As Global.S001.My.MyProject.MyForms
+        Get
+            Return Global.S001.My.MyProject.Forms
+        End Get
+    End Property
+
+    ' Calls a form's private handler or method as its event would.
+    Protected Shared Function Run(o As Object, name As String, ParamArray a() As Object) As Object
+        Return o.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(o, a)
+    End Function
+
     ' The rows of a query as "v,v,;v,v,;" for comparing.
     Protected Shared Function Rows(cn As ADODB.Connection, sql As String) As String
         Dim s = "", rs = cn.Execute(sql)

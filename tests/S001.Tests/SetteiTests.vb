@@ -4,78 +4,11 @@ Imports System.Windows.Forms
 Imports S001
 Imports Xunit
 
-' Issue 13: settings, maintenance, exports and the database update screen, each test on a data
-' folder of its own made from the DATA_ORG templates.
+' Issue 13: settings, maintenance, exports and the database update screen.
 Public Class SetteiTests
-    Implements IDisposable
+    Inherits DataTest
 
-    Private ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "settei" & Guid.NewGuid().ToString("N"))
     Private ReadOnly Org As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DATA_ORG")
-
-    Public Sub New()
-        ' Forms load their icon, and the update screen its templates, from the host's startup folder.
-        For Each f In {"RQCD100.ICO", "RQCD100_2.ICO"}
-            If Not File.Exists(Path.Combine(Application.StartupPath, f)) Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, f), Path.Combine(Application.StartupPath, f))
-        Next
-        Directory.CreateDirectory(Path.Combine(Application.StartupPath, "DATA_ORG"))
-        For Each f In Directory.GetFiles(Org)
-            File.Copy(f, Path.Combine(Application.StartupPath, "DATA_ORG", Path.GetFileName(f)), True)
-        Next
-        ' What getInifile sets from the ini, pointed at this test's folder.
-        Directory.CreateDirectory(Path.Combine(Root, "DATA"))
-        For Each f In Directory.GetFiles(Org)
-            File.Copy(f, Path.Combine(Root, "DATA", Path.GetFileName(f)))
-        Next
-        filePath4 = Root & "\DATA"
-        filePath5 = filePath4 & "\"
-        filePathMaster = filePath5 & "Master.mdb"
-        filePathW = filePath5 & "WData.mdb"
-        filePathB = filePath5 & "BData.mdb"
-        filePathJ = filePath5 & "JData.mdb"
-        filePathO = filePath5 & "OData.mdb"
-        MeasureDataQRimageFolder = Root & "\QR"
-        MeasureDateCSVSaveFolder = Root & "\CSV"
-        cmdsw1 = 0
-        MessageBoxes.Watch()
-        CloseAll()
-        setConect()
-    End Sub
-
-    Private Shared Sub CloseAll()
-        For Each c In {mCn1, mCn2, mCn3, mCn4, mCn5, mCn6, mCn7, mCn8, mCn9}
-            If c.State <> ADODB.ObjectStateEnum.adStateClosed Then c.Close()
-        Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f In Application.OpenForms.Cast(Of Form)().ToList()
-            f.Dispose()
-        Next
-        CloseAll()
-        Directory.Delete(Root, True)
-    End Sub
-
-    Private Shared ReadOnly Property Screens As Global.S001.My.MyProject.MyForms
-        Get
-            Return Global.S001.My.MyProject.Forms
-        End Get
-    End Property
-
-    Private Shared Function Run(o As Object, name As String, ParamArray a() As Object) As Object
-        Return o.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(o, a)
-    End Function
-
-    Private Shared Function Rows(cn As ADODB.Connection, sql As String) As String
-        Dim s = "", rs = cn.Execute(sql)
-        Do Until rs.EOF
-            For Each f As ADODB.Field In rs.Fields
-                s &= f.Value.ToString() & ","
-            Next
-            s &= ";"
-            rs.MoveNext()
-        Loop
-        Return s
-    End Function
 
     <Fact>
     Public Sub SettingsAreSavedAndShownAgain()
