@@ -1,6 +1,3 @@
-'テスト（tests/S001.Tests）から画面と共通変数を使う
-<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("S001.Tests")>
-
 Partial Public Class frmMainIchiran
     Inherits System.Windows.Forms.Form
 
