@@ -69,6 +69,7 @@ Public Class IchiranTests
 
     Public Overrides Sub Dispose()
         CloseList()
+        Screens.frmMainSokutei = Nothing
         MyBase.Dispose()
     End Sub
 
