@@ -70,6 +70,7 @@ Public Class IchiranTests
     Public Overrides Sub Dispose()
         CloseList()
         Screens.frmMainSokutei = Nothing
+        spMeisaicnt = 0     ' no list rows left for sentakuData of later screens
         MyBase.Dispose()
     End Sub
 
