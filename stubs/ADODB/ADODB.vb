@@ -90,7 +90,18 @@ Namespace ADODB
             Return c
         End Function
 
+        ' Writes through any connection or recordset count per file, so that keyset and dynamic
+        ' recordsets open on it read their rows again.
+        Friend Shared Changes As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
+
+        Friend Function Stamp() As Integer
+            Dim n = 0
+            Changes.TryGetValue(Path, n)
+            Return n
+        End Function
+
         Friend Function Run(sql As String, ParamArray a() As Object) As Integer
+            Changes(Path) = Stamp() + 1
             Using c = Cmd(sql, a)
                 Return c.ExecuteNonQuery()
             End Using
@@ -137,11 +148,27 @@ Namespace ADODB
         End Sub
     End Class
 
+    ' Runs a statement with its ? markers bound in order to the values of Parameters.
+    Public Class Command
+        Public Property ActiveConnection As Connection
+        Public Property CommandText As String
+
+        Public Sub Execute(Optional ByRef RecordsAffected As Object = Nothing, Optional ByRef Parameters As Object = Nothing, Optional Options As Integer = -1)
+            Dim s = CommandText.Split("?"c), t = s(0)
+            For i = 1 To s.Length - 1
+                t &= "@p" & (i - 1) & s(i)
+            Next
+            RecordsAffected = ActiveConnection.Run(Jet.Sql(t), CType(Parameters, Object()))
+        End Sub
+    End Class
+
     ' All rows are read at Open, so no reader holds the file; a recordset over one table keeps each
-    ' row's rowid and writes AddNew, field assignments and Update back to that table.
+    ' row's rowid and writes AddNew, field assignments and Update back to that table. A keyset or
+    ' dynamic one keeps the rowid of its first table as each row's key (else its index) and, after a
+    ' write to its file, reads its query again when moved or read: the rows it had, current values.
     Public Class Recordset
         Friend Names As New List(Of String), Types As New List(Of DataTypeEnum)
-        Private Data As List(Of Object()), Cn As Connection, Tbl As String
+        Private Data As List(Of Object()), Cn As Connection, Tbl As String, Sql As String, K As Integer, Keyed As Boolean, Seen As Integer
         Private Pos As Integer, Adding As Boolean, Dirty As New List(Of Integer)
 
         Public Sub Open(Source As Object, ActiveConnection As Connection, Optional CursorType As Integer = -1, Optional LockType As Integer = -1, Optional Options As Integer = -1)
@@ -151,12 +178,23 @@ Namespace ADODB
             s = Jet.Sql(s)
             Dim m = Regex.Match(s, "^\s*SELECT\s+(?!DISTINCT\b)(.+?)\s+FROM\s+(\[[^\]]+\]|[^\s,;()\[]+)\s*(;|WHERE\b|ORDER\b|$)", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
             Tbl = If(m.Success, m.Groups(2).Value.Trim("["c, "]"c), Nothing)
-            If Tbl IsNot Nothing Then s = "SELECT rowid," & s.Substring(s.IndexOf("SELECT", StringComparison.OrdinalIgnoreCase) + 6)
-            Dim k = If(Tbl Is Nothing, 0, 1), d As New List(Of Object())
+            Dim f = Regex.Match(s, "\bFROM\s+(\[[^\]]+\]|[^\s,;()\[]+)(?:\s+(?:AS\s+)?(?!(?:WHERE|ORDER|GROUP)\b)([^\s,;()\[]+))?", RegexOptions.IgnoreCase)
+            Keyed = CursorType = CursorTypeEnum.adOpenKeyset OrElse CursorType = CursorTypeEnum.adOpenDynamic
+            K = If(Tbl IsNot Nothing OrElse Keyed AndAlso f.Success, 1, 0)
+            If K = 1 Then s = "SELECT " & If(f.Groups(2).Success, f.Groups(2), f.Groups(1)).Value & ".rowid," & s.Substring(s.IndexOf("SELECT", StringComparison.OrdinalIgnoreCase) + 6)
+            Sql = s
+            Cn = ActiveConnection
+            Data = Read()
+            Pos = 0
+        End Sub
+
+        Private Function Read() As List(Of Object())
+            Dim d As New List(Of Object())
             Names.Clear()
             Types.Clear()
-            Using c = ActiveConnection.Cmd(s), r = c.ExecuteReader()
-                For i = k To r.FieldCount - 1
+            Seen = Cn.Stamp()
+            Using c = Cn.Cmd(Sql), r = c.ExecuteReader()
+                For i = K To r.FieldCount - 1
                     Names.Add(r.GetName(i))
                     Types.Add(Jet.TypeOfDecl(r.GetDataTypeName(i)))
                 Next
@@ -166,21 +204,27 @@ Namespace ADODB
                     Dim ni = n(i)
                     If n.Count(Function(x) String.Equals(x, ni, StringComparison.OrdinalIgnoreCase)) > 1 Then
                         If st Is Nothing Then st = r.GetSchemaTable()
-                        Names(i) = CStr(st.Rows(i + k)("BaseTableName")) & "." & n(i)
+                        Names(i) = CStr(st.Rows(i + K)("BaseTableName")) & "." & n(i)
                     End If
                 Next
                 While r.Read()
                     Dim v(Names.Count) As Object
                     For i = 0 To Names.Count - 1
-                        v(i) = Jet.Coerce(If(Types(i) = DataTypeEnum.adDate AndAlso Not r.IsDBNull(i + k), r.GetString(i + k), r.GetValue(i + k)), Types(i))
+                        v(i) = Jet.Coerce(If(Types(i) = DataTypeEnum.adDate AndAlso Not r.IsDBNull(i + K), r.GetString(i + K), r.GetValue(i + K)), Types(i))
                     Next
-                    If k = 1 Then v(Names.Count) = r.GetValue(0)
+                    v(Names.Count) = If(K = 1, r.GetValue(0), d.Count)
                     d.Add(v)
                 End While
             End Using
-            Data = d
-            Cn = ActiveConnection
-            Pos = 0
+            Return d
+        End Function
+
+        Private Sub Fresh()
+            If Not Keyed OrElse Adding OrElse Dirty.Count > 0 OrElse Cn.Db Is Nothing OrElse Seen = Cn.Stamp() Then Return
+            Dim n = Names.Count, had As New HashSet(Of Object)(Data.Select(Function(v) v(n))), cur = If(Pos >= 0 AndAlso Pos < Data.Count, Data(Pos)(n), Nothing)
+            Data = Read().Where(Function(v) had.Contains(v(n))).ToList()
+            Dim i = Data.FindIndex(Function(v) Equals(v(n), cur))
+            Pos = If(i >= 0, i, Math.Min(Pos, Data.Count))
         End Sub
 
         Public ReadOnly Property State As ObjectStateEnum
@@ -192,6 +236,12 @@ Namespace ADODB
         Public ReadOnly Property EOF As Boolean
             Get
                 Return Pos >= Data.Count
+            End Get
+        End Property
+
+        Public ReadOnly Property BOF As Boolean
+            Get
+                Return Pos < 0 OrElse Data.Count = 0
             End Get
         End Property
 
@@ -216,6 +266,7 @@ Namespace ADODB
 
         Friend Property Value(i As Integer) As Object
             Get
+                Fresh()
                 Return Data(Pos)(i)
             End Get
             Set(v As Object)
@@ -225,11 +276,23 @@ Namespace ADODB
         End Property
 
         Public Sub MoveFirst()
+            Fresh()
             Pos = 0
         End Sub
 
         Public Sub MoveNext()
+            Fresh()
             If Pos < Data.Count Then Pos += 1
+        End Sub
+
+        Public Sub MovePrevious()
+            Fresh()
+            If Pos >= 0 Then Pos -= 1
+        End Sub
+
+        Public Sub MoveLast()
+            Fresh()
+            Pos = Math.Max(Data.Count - 1, 0)
         End Sub
 
         Public Sub AddNew()
