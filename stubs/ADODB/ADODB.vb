@@ -166,9 +166,10 @@ Namespace ADODB
     ' row's rowid and writes AddNew, field assignments and Update back to that table. A keyset or
     ' dynamic one keeps the rowid of its first table as each row's key (else its index) and, after a
     ' write to its file, reads its query again when moved or read: the rows it had, current values.
+    ' Its connection closed or opened on another file, it keeps what it read.
     Public Class Recordset
         Friend Names As New List(Of String), Types As New List(Of DataTypeEnum)
-        Private Data As List(Of Object()), Cn As Connection, Tbl As String, Sql As String, K As Integer, Keyed As Boolean, Seen As Integer
+        Private Data As List(Of Object()), Cn As Connection, Tbl As String, Sql As String, Src As String, K As Integer, Keyed As Boolean, Seen As Integer
         Private Pos As Integer, Adding As Boolean, Dirty As New List(Of Integer)
 
         Public Sub Open(Source As Object, ActiveConnection As Connection, Optional CursorType As Integer = -1, Optional LockType As Integer = -1, Optional Options As Integer = -1)
@@ -184,6 +185,7 @@ Namespace ADODB
             If K = 1 Then s = "SELECT " & If(f.Groups(2).Success, f.Groups(2), f.Groups(1)).Value & ".rowid," & s.Substring(s.IndexOf("SELECT", StringComparison.OrdinalIgnoreCase) + 6)
             Sql = s
             Cn = ActiveConnection
+            Src = Cn.Path
             Data = Read()
             Pos = 0
         End Sub
@@ -198,13 +200,16 @@ Namespace ADODB
                     Names.Add(r.GetName(i))
                     Types.Add(Jet.TypeOfDecl(r.GetDataTypeName(i)))
                 Next
-                ' A name that several tables give is "Table.Column", as Jet names the fields of a join.
+                ' A name that several tables give is "Table.Column", as Jet names the fields of a join;
+                ' a column of one table selected twice keeps its name.
                 Dim n = Names.ToArray(), st As System.Data.DataTable = Nothing
+                Dim tb = Function(j As Integer) CStr(st.Rows(j + K)("BaseTableName"))
                 For i = 0 To n.Length - 1
-                    Dim ni = n(i)
-                    If n.Count(Function(x) String.Equals(x, ni, StringComparison.OrdinalIgnoreCase)) > 1 Then
+                    Dim ni = n(i), q = i
+                    Dim same = Enumerable.Range(0, n.Length).Where(Function(j) String.Equals(n(j), ni, StringComparison.OrdinalIgnoreCase)).ToList()
+                    If same.Count > 1 Then
                         If st Is Nothing Then st = r.GetSchemaTable()
-                        Names(i) = CStr(st.Rows(i + K)("BaseTableName")) & "." & n(i)
+                        If same.Any(Function(j) tb(j) <> tb(q)) Then Names(i) = tb(i) & "." & ni
                     End If
                 Next
                 While r.Read()
@@ -220,7 +225,7 @@ Namespace ADODB
         End Function
 
         Private Sub Fresh()
-            If Not Keyed OrElse Adding OrElse Dirty.Count > 0 OrElse Cn.Db Is Nothing OrElse Seen = Cn.Stamp() Then Return
+            If Not Keyed OrElse Adding OrElse Dirty.Count > 0 OrElse Cn.Db Is Nothing OrElse Cn.Path <> Src OrElse Seen = Cn.Stamp() Then Return
             Dim n = Names.Count, had As New HashSet(Of Object)(Data.Select(Function(v) v(n))), cur = If(Pos >= 0 AndAlso Pos < Data.Count, Data(Pos)(n), Nothing)
             Data = Read().Where(Function(v) had.Contains(v(n))).ToList()
             Dim i = Data.FindIndex(Function(v) Equals(v(n), cur))
