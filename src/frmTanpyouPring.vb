@@ -171,7 +171,7 @@ Partial Public Class frmTanpyouPring
     Dim sM As String
     Dim SJ As System.Text.Encoding
 
-    Private Sub frmS002_Load(sender As Object, e As EventArgs)
+    Private Sub frmS002_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Me.Icon = New Drawing.Icon(GetIcon())
         Me.Text = GetFrmtitle()
@@ -239,7 +239,7 @@ Partial Public Class frmTanpyouPring
 
     End Sub
 
-    Private Sub frmS002_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frmS002_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
 
         ' Close errors are swallowed. getGraphJ fills only RsG1 and RsG2, and mode 3 fills none.
         Try
@@ -267,14 +267,8 @@ Partial Public Class frmTanpyouPring
         Select Case V.Name.ToString
             Case "SSRibbon1_0"
 
-                ' GraphGazo is read again in pdc1_PrintPage: 0 draws the graph page and 1 draws
-                ' the grading page.
+                ' GraphGazo is read again in pdc1_PrintPage: 0 draws the graph page.
                 GraphGazo = 0
-                Me.Cursor = Cursors.WaitCursor
-                Mode1()
-            Case "SSRibbon1_2"
-
-                GraphGazo = 1
                 Me.Cursor = Cursors.WaitCursor
                 Mode1()
             Case "SSRibbon1_1"
@@ -430,12 +424,6 @@ Partial Public Class frmTanpyouPring
                 InsatuGraph(e, RsG1, RsG2, RsG3, True)
 
             End If
-        End If
-
-        If GraphGazo = 1 Then
-
-            InsatuHantei(e)
-
         End If
 
         ' The sample details are copied from the main screen on every page, so the header shows
