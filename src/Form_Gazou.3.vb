@@ -604,7 +604,7 @@ Partial Public Class Form_Gazou
                     ' are 600 \ 72 = 8 columns, and slot 10 goes to grid row 1, column 2, at Left
                     ' 144.
                     .Top = CInt(Int(row / nColumn) * (.Height + Label1.Height + 10))
-                    .Left = CInt(row Mod nColumn * (.Width + 2))
+                    .Left = CInt((row Mod nColumn) * (.Width + 2))
                 End With
 
                 With Label1
