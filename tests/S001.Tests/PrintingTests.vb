@@ -1,0 +1,240 @@
+' Issue 12: printing, images and reports, run behind the licence check on samples made here.
+Imports System.Drawing
+Imports System.Drawing.Printing
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+Imports S001
+Imports S001.modS001
+
+Public Class PrintingTests
+
+    Private Shared Dir As String
+    Private Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+
+    ' Three polished-rice samples (soft 1, samples 1-3); sample 1 has a detail file and 510 grain images.
+    Public Sub New()
+        If Dir Is Nothing Then
+            Dir = Path.Combine(Path.GetTempPath(), "S001printing")
+            If Directory.Exists(Dir) Then Directory.Delete(Dir, True)
+            Directory.CreateDirectory(Dir)
+            Dim org = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../src/bin/Debug/net48/DATA_ORG"))
+            For Each f In Directory.GetFiles(org, "*.mdb")
+                File.Copy(f, Path.Combine(Dir, Path.GetFileName(f)))
+            Next
+        End If
+        filePath5 = Dir & "/"
+        filePathMaster = filePath5 & "Master.mdb" : filePathW = filePath5 & "WData.mdb" : filePathB = filePath5 & "BData.mdb"
+        filePathJ = filePath5 & "JData.mdb" : filePathO = filePath5 & "OData.mdb"
+        If mCn1.State <> 0 Then closeConect()
+        setConect()
+        cmdsw1 = 0
+        ReDim DataKey(3)
+        For i = 1 To 3
+            DataKey(i).SOFTNO = 1 : DataKey(i).SAMPLENO = i
+        Next
+        lngKeycnt = 3
+        svKey1 = 1 : svKey2 = 1
+        If Directory.Exists(Dir & "/00000001_00000001") Then Return
+        mCn1.Execute("UPDATE 初期値 SET 単票ヘッダー='ヘッダー',単票フッター='フッター',帳票ヘッダー='帳票',帳票フッター='帳票F',自由項目名称１='自由1',自由項目名称２='自由2',自由項目名称３='自由3',自由項目名称４='自由4',自由項目日付名称='日付',自由項目小数点名称１='小数1',自由項目小数点名称２='小数2'")
+        For s = 1 To 3
+            For Each t In "Main 重比測定値 粒比測定値 粒測定値 長さ分布 幅分布 厚み分布 白度分布 整粒長さ分布 整粒幅分布 整粒厚み分布 整粒白度分布 食味判定 米鑑定 水分分布".Split(" "c)
+                mCn2.Execute("INSERT INTO TDW_" & t & " (ソフトNo, サンプルNo) VALUES (1, " & s & ")")
+            Next
+        Next
+        mCn2.Execute("UPDATE TDW_Main SET 測定粒数 = 510, 個別1_測定粒数 = 510")
+        mCn2.Execute("UPDATE TDW_重比測定値 SET 中完全粒重比 = 80 + サンプルNo * 3")
+        mCn2.Execute("UPDATE TDW_絞り込み SET サンプルNo = -1, 前サンプルNo = 1, 後サンプルNo = 3")
+        Directory.CreateDirectory(Dir & "/00000001_00000001")
+        Dim cn As New ADODB.Connection
+        cn.ConnectionString = "Data Source=" & Dir & "/00000001_00000001/WDetail.mdb"
+        Call New ADOX.Catalog().Create(cn.ConnectionString)
+        cn.Open()
+        cn.Execute("CREATE TABLE WDetail (Thick DOUBLE, Hanbetsu LONG)")
+        cn.Execute("CREATE TABLE WGazou (GazouNo LONG, Syubetu LONG)")
+        ' Thickness 1.80 and 2.00: 8 whole grains (class 0), 2 broken (class 11).
+        For i = 1 To 10
+            cn.Execute("INSERT INTO WDetail VALUES (" & If(i <= 4, "1.8", "2.0") & ", " & If(i > 8, 11, 0) & ")")
+        Next
+        cn.BeginTrans()
+        For i = 1 To 510
+            cn.Execute("INSERT INTO WGazou VALUES (" & i & ", " & If(i Mod 10 = 0, 11, 0) & ")")
+        Next
+        cn.CommitTrans()
+        cn.Close()
+        Using bmp As New Bitmap(2500, 2100)
+            Using g = Graphics.FromImage(bmp)
+                g.Clear(Color.Black)
+                For i = 0 To 509
+                    g.FillEllipse(Brushes.Khaki, (i Mod 25) * 100 + 30, ((i Mod 500) \ 25) * 100 + 10 + (i \ 500) * 2000, 40, 80)
+                Next
+            End Using
+            bmp.Save(Dir & "/00000001_00000001/W_1_1.jpg", Imaging.ImageFormat.Jpeg)
+        End Using
+    End Sub
+
+    Private Shared Function Run(o As Object, name As String, ParamArray a() As Object) As Object
+        Return o.GetType().GetMethod(name, Flags).Invoke(o, a)
+    End Function
+
+    Private Shared Function Member(o As Object, name As String) As Object
+        Dim f = o.GetType().GetField(name, Flags)
+        Return If(f IsNot Nothing, f.GetValue(o), o.GetType().GetProperty(name, Flags).GetValue(o))
+    End Function
+
+    ' Calls the form's PrintPage handler over an A4 landscape bitmap; returns whether more pages follow.
+    Private Shared Function Page(o As Object, Optional ByRef dark As Integer = 0) As Boolean
+        Using bmp As New Bitmap(1169, 827)
+            Dim e As PrintPageEventArgs
+            Using g = Graphics.FromImage(bmp)
+                g.Clear(Color.White)
+                e = New PrintPageEventArgs(g, New Rectangle(40, 40, 1089, 747), New Rectangle(0, 0, 1169, 827), New PageSettings())
+                Run(o, "pdc1_PrintPage", Nothing, e)
+            End Using
+            dark = 0
+            For x = 0 To bmp.Width - 1 Step 2
+                For y = 0 To bmp.Height - 1 Step 2
+                    If bmp.GetPixel(x, y).GetBrightness() < 0.9 Then dark += 1
+                Next
+            Next
+            Return e.HasMorePages
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub GazouShowsTilesFiltersZoomsSavesAndPrints()
+        Dim f = S001.My.MyProject.Forms.Form_Gazou
+        f.nSoftNo = 1 : f.nSampleNo = 1 : f.nTubu1 = 510 : f.nRiceMode = 1
+        Assert.True(f.fnc_GazouChk())
+        f.Show()
+        Application.DoEvents()
+        Dim pn As Panel = Member(f, "panel通常画像")
+        Assert.Equal(pn.Controls("PictureA_0").Top, pn.Controls("PictureA_1").Top)
+        Assert.Equal(72, pn.Controls("PictureA_1").Left)
+        Assert.Equal("1" & vbCrLf & "完全粒", pn.Controls("Label1_0").Text)
+        Dim zoom As RadioButton = Member(f, "Option_Zoom_2")
+        Run(f, "Option_Zoom_0_Click", zoom, EventArgs.Empty)
+        Assert.Equal(105, pn.Controls("PictureA_0").Width)
+        Dim list As ListBox = Member(f, "ListHanbetu")
+        Assert.Equal(2, list.Items.Count)
+        list.SelectedIndex = 1
+        Run(f, "ListHanbetu_Click1", list, EventArgs.Empty)
+        Assert.Equal(51, CType(Member(f, "htSelectGazou"), Hashtable).Count)
+        Assert.Equal("10" & vbCrLf & GetDatailName(1, 11), pn.Controls("Label1_0").Text)
+        Dim dark As Integer
+        Assert.False(Page(f, dark))
+        Assert.InRange(dark, 500, Integer.MaxValue)
+        ' Save JPEG: the file dialog is answered with a path, as a user would type it.
+        Dim dlg As SaveFileDialog = f.SaveFileDialog1, jpg = Dir & "/sheet.jpg"
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim box As Control = GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(dlg)
+                               If box Is Nothing OrElse Not box.Visible Then Return
+                               t.Stop()
+                               box.Text = jpg
+                               CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(dlg), Button).PerformClick()
+                           End Sub
+        t.Start()
+        Run(f, "Proc_Save_Jpeg")
+        Using sheet = Image.FromFile(jpg)
+            Assert.Equal(New Size(2500, 450), sheet.Size)
+        End Using
+        f.Close()
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub RyusenComputesYieldAndRecomputesWhenTheScreenChanges()
+        lngKeycnt = 2
+        ReDim Preserve DataKey(2)
+        MessageBoxes.Watch()
+        Dim f = S001.My.MyProject.Forms.Form_Ryusen
+        f.Show()
+        Application.DoEvents()
+        Dim c = f.vaSpread1_Sheet1.Cells
+        Assert.Equal("1", f.Text_Sample.Text)
+        Assert.Equal({"100", "40.0", "0.0", "60.0"}, {c(1, 1).Text, c(1, 2).Text, c(1, 3).Text, c(1, 4).Text})
+        Assert.Equal({"80.0", "100.0", "66.7"}, {c(2, 1).Text, c(2, 2).Text, c(2, 4).Text})
+        Assert.Equal({"20.0", "33.3"}, {c(3, 1).Text, c(3, 4).Text})
+        Assert.Contains(MessageBoxes.Shown, Function(m) m.StartsWith("特徴量が含まれていないデータが存在します。"))
+        f.Combo_AmiUe.SelectedIndex = 8
+        Assert.Equal("2.10", f.Combo_AmiUe.Text)
+        Assert.Equal({"100.0", "0.0"}, {c(1, 2).Text, c(1, 4).Text})
+        Dim dark As Integer
+        Assert.False(Page(f, dark))
+        Assert.InRange(dark, 500, Integer.MaxValue)
+        f.Close()
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub HistogramOfTheSelectionAndItsRange()
+        Dim f = S001.My.MyProject.Forms.frmS003
+        f.Text1_2.Text = "1" : f.Text1_3.Text = "0" : f.Text1_4.Text = "100"
+        f.Show()
+        Application.DoEvents()
+        Assert.Equal({"3", "86.00"}, {f.Text1_0.Text, f.Text1_1.Text})
+        Assert.Equal({"サンプル数", "完全粒重量比（％）", "精米　中分類　完全粒"}, {f.Label3_0.Text, f.Label3_1.Text, f.Label3_2.Text})
+        Assert.NotNull(f.VSDraw1.Image)
+        Dim d = S001.My.MyProject.Forms.frmS0035
+        d.Show()
+        Assert.Equal({"1", "0", "100"}, {d.Combo1.Text, d.Text1_3.Text, d.Text1_4.Text})
+        d.Close()
+        d.Dispose()
+        ' What the range dialog writes back on OK, then the redraw that follows it.
+        f.Text1_2.Text = "0.5" : f.Text1_3.Text = "85" : f.Text1_4.Text = "95"
+        Run(f, "GraphSakusei")
+        Assert.Equal({"2", "87.50"}, {f.Text1_0.Text, f.Text1_1.Text})
+        Dim dark As Integer
+        Assert.False(Page(f, dark))
+        Assert.InRange(dark, 500, Integer.MaxValue)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub SingleSheetLoadsGraphDataPrintsAndClosesIt()
+        Dim f = S001.My.MyProject.Forms.frmTanpyouPring
+        f.Show()
+        Assert.Equal("うるち精米の", f.Label2_0.Text)
+        Assert.Equal(1, RsG1.State)
+        Dim dark As Integer
+        Assert.False(Page(f, dark))
+        Assert.InRange(dark, 500, Integer.MaxValue)
+        f.Close()
+        Assert.Equal(0, RsG1.State)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ResultsPrintSheetPerSampleListAndFilter()
+        Dim f = S001.My.MyProject.Forms.frmS0034
+        f.Show()
+        For Each mode In {1, 2, 3}
+            f.Option1_0.Checked = (mode = 1)
+            f.Option1_1.Checked = (mode = 2)
+            f.GetType().GetField("intInsatuSyori", Flags).SetValue(f, mode)
+            f.GetType().GetField("blnBtnInsatu", Flags).SetValue(f, mode <> 3)
+            f.GetType().GetField("flgGraph", Flags).SetValue(f, mode = 1)
+            Run(f, "pdc1_BeginPrint", Nothing, New PrintEventArgs())
+            Dim pages = 1, dark As Integer
+            While Page(f, dark)
+                pages += 1
+            End While
+            Assert.Equal(If(mode = 1, 3, 1), pages)
+            Assert.InRange(dark, 500, Integer.MaxValue)
+            Run(f, "pdc1_EndPrint", Nothing, New PrintEventArgs())
+        Next
+        f.Close()
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub PrintWithoutPrinterShowsTheProgramsMessage()
+        MessageBoxes.Watch()
+        S001.My.MyProject.Forms.Form_Ryusen.Print_Proc()
+        Assert.Contains("通常使うプリンタが選択されていません。", MessageBoxes.Shown)
+        S001.My.MyProject.Forms.Form_Ryusen.Dispose()
+    End Sub
+
+End Class
