@@ -6,43 +6,26 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports Xunit
 Imports S001
-Imports S001.modS001
 
 Public Class PrintingTests
+    Inherits DataTest
 
-    Private Shared Dir As String
     Private Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+    Private ReadOnly Dir As String = filePath4
 
-    ' Three polished-rice samples (soft 1, samples 1-3); sample 1 has a detail file and 510 grain images.
+    ' Three polished-rice samples (soft 1, samples 1-3) ticked in the list; sample 1 has a detail
+    ' file and 510 grain images.
     Public Sub New()
-        If Dir Is Nothing Then
-            Dir = Path.Combine(Path.GetTempPath(), "S001printing")
-            If Directory.Exists(Dir) Then Directory.Delete(Dir, True)
-            Directory.CreateDirectory(Dir)
-            Dim org = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../src/bin/Debug/net48/DATA_ORG"))
-            For Each f In Directory.GetFiles(org, "*.mdb")
-                File.Copy(f, Path.Combine(Dir, Path.GetFileName(f)))
-            Next
-        End If
-        filePath5 = Dir & "/"
-        filePathMaster = filePath5 & "Master.mdb" : filePathW = filePath5 & "WData.mdb" : filePathB = filePath5 & "BData.mdb"
-        filePathJ = filePath5 & "JData.mdb" : filePathO = filePath5 & "OData.mdb"
-        If mCn1.State <> 0 Then closeConect()
-        setConect()
-        cmdsw1 = 0
         ReDim DataKey(3)
         For i = 1 To 3
             DataKey(i).SOFTNO = 1 : DataKey(i).SAMPLENO = i
+            For Each t In "Main 重比測定値 粒比測定値 粒測定値 長さ分布 幅分布 厚み分布 白度分布 整粒長さ分布 整粒幅分布 整粒厚み分布 整粒白度分布 食味判定 米鑑定 水分分布".Split(" "c)
+                mCn2.Execute("INSERT INTO TDW_" & t & " (ソフトNo, サンプルNo) VALUES (1, " & i & ")")
+            Next
         Next
         lngKeycnt = 3
         svKey1 = 1 : svKey2 = 1
-        If Directory.Exists(Dir & "/00000001_00000001") Then Return
-        mCn1.Execute("UPDATE 初期値 SET 単票ヘッダー='ヘッダー',単票フッター='フッター',帳票ヘッダー='帳票',帳票フッター='帳票F',自由項目名称１='自由1',自由項目名称２='自由2',自由項目名称３='自由3',自由項目名称４='自由4',自由項目日付名称='日付',自由項目小数点名称１='小数1',自由項目小数点名称２='小数2'")
-        For s = 1 To 3
-            For Each t In "Main 重比測定値 粒比測定値 粒測定値 長さ分布 幅分布 厚み分布 白度分布 整粒長さ分布 整粒幅分布 整粒厚み分布 整粒白度分布 食味判定 米鑑定 水分分布".Split(" "c)
-                mCn2.Execute("INSERT INTO TDW_" & t & " (ソフトNo, サンプルNo) VALUES (1, " & s & ")")
-            Next
-        Next
+        spMeisaicnt = 0
         mCn2.Execute("UPDATE TDW_Main SET 測定粒数 = 510, 個別1_測定粒数 = 510")
         mCn2.Execute("UPDATE TDW_重比測定値 SET 中完全粒重比 = 80 + サンプルNo * 3")
         mCn2.Execute("UPDATE TDW_絞り込み SET サンプルNo = -1, 前サンプルNo = 1, 後サンプルNo = 3")
@@ -72,11 +55,11 @@ Public Class PrintingTests
             End Using
             bmp.Save(Dir & "/00000001_00000001/W_1_1.jpg", Imaging.ImageFormat.Jpeg)
         End Using
+        ' The settings, masters and QR items as the measuring screen loads them.
+        getSyokiti()
+        getMaster()
+        getQR項目()
     End Sub
-
-    Private Shared Function Run(o As Object, name As String, ParamArray a() As Object) As Object
-        Return o.GetType().GetMethod(name, Flags).Invoke(o, a)
-    End Function
 
     Private Shared Function Member(o As Object, name As String) As Object
         Dim f = o.GetType().GetField(name, Flags)
@@ -104,7 +87,7 @@ Public Class PrintingTests
 
     <Fact>
     Public Sub GazouShowsTilesFiltersZoomsSavesAndPrints()
-        Dim f = S001.My.MyProject.Forms.Form_Gazou
+        Dim f = Screens.Form_Gazou
         f.nSoftNo = 1 : f.nSampleNo = 1 : f.nTubu1 = 510 : f.nRiceMode = 1
         Assert.True(f.fnc_GazouChk())
         f.Show()
@@ -141,15 +124,13 @@ Public Class PrintingTests
             Assert.Equal(New Size(2500, 450), sheet.Size)
         End Using
         f.Close()
-        f.Dispose()
     End Sub
 
     <Fact>
     Public Sub RyusenComputesYieldAndRecomputesWhenTheScreenChanges()
         lngKeycnt = 2
         ReDim Preserve DataKey(2)
-        MessageBoxes.Watch()
-        Dim f = S001.My.MyProject.Forms.Form_Ryusen
+        Dim f = Screens.Form_Ryusen
         f.Show()
         Application.DoEvents()
         Dim c = f.vaSpread1_Sheet1.Cells
@@ -165,23 +146,21 @@ Public Class PrintingTests
         Assert.False(Page(f, dark))
         Assert.InRange(dark, 500, Integer.MaxValue)
         f.Close()
-        f.Dispose()
     End Sub
 
     <Fact>
     Public Sub HistogramOfTheSelectionAndItsRange()
-        Dim f = S001.My.MyProject.Forms.frmS003
+        Dim f = Screens.frmS003
         f.Text1_2.Text = "1" : f.Text1_3.Text = "0" : f.Text1_4.Text = "100"
         f.Show()
         Application.DoEvents()
         Assert.Equal({"3", "86.00"}, {f.Text1_0.Text, f.Text1_1.Text})
         Assert.Equal({"サンプル数", "完全粒重量比（％）", "精米　中分類　完全粒"}, {f.Label3_0.Text, f.Label3_1.Text, f.Label3_2.Text})
         Assert.NotNull(f.VSDraw1.Image)
-        Dim d = S001.My.MyProject.Forms.frmS0035
+        Dim d = Screens.frmS0035
         d.Show()
         Assert.Equal({"1", "0", "100"}, {d.Combo1.Text, d.Text1_3.Text, d.Text1_4.Text})
         d.Close()
-        d.Dispose()
         ' What the range dialog writes back on OK, then the redraw that follows it.
         f.Text1_2.Text = "0.5" : f.Text1_3.Text = "85" : f.Text1_4.Text = "95"
         Run(f, "GraphSakusei")
@@ -194,7 +173,7 @@ Public Class PrintingTests
 
     <Fact>
     Public Sub SingleSheetLoadsGraphDataPrintsAndClosesIt()
-        Dim f = S001.My.MyProject.Forms.frmTanpyouPring
+        Dim f = Screens.frmTanpyouPring
         f.Show()
         Assert.Equal("うるち精米の", f.Label2_0.Text)
         Assert.Equal(1, RsG1.State)
@@ -208,7 +187,7 @@ Public Class PrintingTests
 
     <Fact>
     Public Sub ResultsPrintSheetPerSampleListAndFilter()
-        Dim f = S001.My.MyProject.Forms.frmS0034
+        Dim f = Screens.frmS0034
         f.Show()
         For Each mode In {1, 2, 3}
             f.Option1_0.Checked = (mode = 1)
@@ -226,15 +205,13 @@ Public Class PrintingTests
             Run(f, "pdc1_EndPrint", Nothing, New PrintEventArgs())
         Next
         f.Close()
-        f.Dispose()
     End Sub
 
     <Fact>
     Public Sub PrintWithoutPrinterShowsTheProgramsMessage()
-        MessageBoxes.Watch()
-        S001.My.MyProject.Forms.Form_Ryusen.Print_Proc()
+        Screens.Form_Ryusen.Print_Proc()
         Assert.Contains("通常使うプリンタが選択されていません。", MessageBoxes.Shown)
-        S001.My.MyProject.Forms.Form_Ryusen.Dispose()
+        Screens.Form_Ryusen.Dispose()
     End Sub
 
 End Class
