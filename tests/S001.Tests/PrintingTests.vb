@@ -151,7 +151,6 @@ Public Class PrintingTests
     <Fact>
     Public Sub HistogramOfTheSelectionAndItsRange()
         Dim f = Screens.frmS003
-        f.Text1_2.Text = "1" : f.Text1_3.Text = "0" : f.Text1_4.Text = "100"
         f.Show()
         Application.DoEvents()
         Assert.Equal({"3", "86.00"}, {f.Text1_0.Text, f.Text1_1.Text})
