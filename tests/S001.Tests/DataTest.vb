@@ -38,7 +38,7 @@ Public MustInherit Class DataTest
     End Sub
 
     ' The program's default form instances, as its own code reaches them.
-    Protected Shared ReadOnly Property Screens As Global.S001.My.MyProject.MyForms
+    Friend Shared ReadOnly Property Screens As Global.S001.My.MyProject.MyForms
         Get
             Return Global.S001.My.MyProject.Forms
         End Get
