@@ -32,7 +32,7 @@ Partial Public Class Form_Gazou
     ''' An ADODB Connection is a COM object; its database connection stays open until Close is
     ''' called, because dropping the reference does not close it promptly.
     ''' </summary>
-    Private CN As Connection      ' データベース接続用
+    Private CN As New Connection      ' データベース接続用
     Private nStartNo As Integer        '開始No
     Private nZoom As Long           '表示画像
     ''' <summary>
