@@ -1,0 +1,63 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Form_Sokutei
+    Inherits System.Windows.Forms.Form
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.SSRibbon_Cancel = New GrapeCity.Win.Buttons.GcShapeButton()
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.SuspendLayout()
+        '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(12, 12)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(336, 60)
+        Me.Label1.Text = "測定中です。"
+        '
+        'SSRibbon_Cancel
+        '
+        Me.SSRibbon_Cancel.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.SSRibbon_Cancel.Location = New System.Drawing.Point(132, 84)
+        Me.SSRibbon_Cancel.Name = "SSRibbon_Cancel"
+        Me.SSRibbon_Cancel.Size = New System.Drawing.Size(96, 36)
+        Me.SSRibbon_Cancel.TabStop = False
+        Me.SSRibbon_Cancel.Text = "中止"
+        '
+        'Timer1
+        '
+        Me.Timer1.Interval = 100
+        '
+        'Form_Sokutei
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.BackColor = System.Drawing.Color.White
+        Me.ClientSize = New System.Drawing.Size(360, 132)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.SSRibbon_Cancel)
+        Me.Controls.Add(Me.Label1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.KeyPreview = True
+        Me.Name = "Form_Sokutei"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents SSRibbon_Cancel As GrapeCity.Win.Buttons.GcShapeButton
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+End Class
