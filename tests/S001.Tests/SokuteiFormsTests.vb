@@ -8,7 +8,8 @@ Imports Xunit
 ' Issue 10: the measurement forms against the device stand-ins (stubs/Devices), opened as the
 ' measuring screen opens them once the licence check has passed, on a sample made here.
 Public Class SokuteiFormsTests
-    Implements IDisposable, IClassFixture(Of SokuteiFormsTests.DevicesStandIn)
+    Inherits DataTest
+    Implements IClassFixture(Of SokuteiFormsTests.DevicesStandIn)
 
     ' Starts stubs/Devices for the class unless one already listens.
     Public Class DevicesStandIn
@@ -30,45 +31,18 @@ Public Class SokuteiFormsTests
         End Sub
     End Class
 
-    Private ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "sokutei" & Guid.NewGuid().ToString("N"))
     Private ReadOnly Ini As String = Path.Combine(Application.StartupPath, "alvotec.ini")
-    Private ReadOnly Exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../src/bin/Debug/net48/")
     Private SampleNo As Long
 
     Public Sub New(d As DevicesStandIn)
-        ' The device addresses come from the ini in the host's startup folder.
-        For Each k In {"Kokuryu", "KomeKantei"}
-            modS0012.WritePrivateProfileString("LAN", k, "127.0.0.1", Ini)
-        Next
-        For Each f In {"RQCD100.ICO", "RQCD100_2.ICO"}
-            If Not File.Exists(Path.Combine(Application.StartupPath, f)) Then File.Copy(Exe & f, Path.Combine(Application.StartupPath, f))
-        Next
-        Directory.CreateDirectory(Path.Combine(Root, "DATA"))
-        For Each f In Directory.GetFiles(Exe & "DATA_ORG")
-            File.Copy(f, Path.Combine(Root, "DATA", Path.GetFileName(f)))
-        Next
-        filePath4 = Root & "\DATA"
-        filePath5 = filePath4 & "\"
-        filePathMaster = filePath5 & "Master.mdb"
-        filePathW = filePath5 & "WData.mdb"
-        filePathB = filePath5 & "BData.mdb"
-        filePathJ = filePath5 & "JData.mdb"
-        filePathO = filePath5 & "OData.mdb"
         MeasureDataCSVSaveMode = False
         MeasureDataQRimageSaveMode = False
         SOFTNO = 1
-        Assert.Equal(0S, setConect())
-        MessageBoxes.Watch()
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f In Application.OpenForms.Cast(Of Form)().ToList()
-            f.Dispose()
-        Next
-        For Each c In {mCn1, mCn2, mCn3, mCn4, mCn5, mCn6, mCn7, mCn8, mCn9}
-            If c.State <> ADODB.ObjectStateEnum.adStateClosed Then c.Close()
-        Next
-        Directory.Delete(Root, True)
+    Public Overrides Sub Dispose()
+        modS0012.WritePrivateProfileString("LAN", "KomeKantei", "127.0.0.1", Ini)
+        MyBase.Dispose()
     End Sub
 
     Private Shared Function Listening(port As Integer) As Boolean
@@ -80,12 +54,6 @@ Public Class SokuteiFormsTests
             Return False
         End Try
     End Function
-
-    Private Shared ReadOnly Property Screens As Global.S001.My.MyProject.MyForms
-        Get
-            Return Global.S001.My.MyProject.Forms
-        End Get
-    End Property
 
     ''' <summary>A new brown (1) or polished (0) sample shown on the measuring screen.</summary>
     Private Sub NewSample(kind As Integer)
