@@ -180,6 +180,8 @@ Public Class Class_LAN
                 Dim w As Integer
                 Dim h As Integer
 
+                ' GDI+ opens the file itself, where MONO_IOMAP does not reach: give it the platform's separators.
+                sPath = sPath.Replace("\"c, IO.Path.DirectorySeparatorChar)
                 Using BitmapImage As New Bitmap(sPath)
 
                     w = BitmapImage.Width

@@ -100,6 +100,7 @@ Partial Public Class frmMainSokutei
             Form_SokuteiS.m_objSyokumi = objSyokumi
             ' m_objSyokumi is assigned just before Show so the form has the sample and soft
             ' numbers when it opens.
+            mFormSyokumi = Form_SokuteiS
             Form_SokuteiS.Show(Me) 'コマンドスイッチをパラメータで渡すためModellessに。
         Catch ex As Exception
             ' Any failure here is swallowed without a message. Only the cursor, the flag and the
