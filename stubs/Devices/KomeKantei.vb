@@ -37,7 +37,8 @@ Module KomeKantei
     Function Record(s As Sample) As Byte()
         Dim w As New Rec(&H1248, False)
         Dim r As New Random(s.No)
-        w.Put(0, 8, New DateTimeOffset(s.Time).ToUnixTimeMilliseconds() Or 1)
+        ' Milliseconds since 1970 that the program reads as Japan time: the same clock time as below.
+        w.Put(0, 8, CLng(Math.Floor((s.Time - New Date(1970, 1, 1, 9, 0, 0)).TotalSeconds)) * 1000 + 1)
         w.Put(8, 2, s.No)
         w.B(&HD) = CByte(s.Runs)
         w.Put(&H10, 4, (30001 << 2) Or s.Kind)

@@ -82,20 +82,19 @@ Module Program
             Call New Thread(Sub()
                                 Do
                                     Dim x As HttpListenerContext = h.GetContext()
-                                    Dim b() As Byte = Nothing
                                     Try
-                                        b = Sample.File(Uri.UnescapeDataString(x.Request.Url.AbsolutePath))
+                                        Dim b() As Byte = Sample.File(Uri.UnescapeDataString(x.Request.Url.AbsolutePath))
+                                        Console.WriteLine("{0} GET {1} {2}", port, x.Request.Url.AbsolutePath, If(b Is Nothing, 404, b.Length))
+                                        If b Is Nothing Then
+                                            x.Response.StatusCode = 404
+                                        Else
+                                            x.Response.ContentLength64 = b.Length
+                                            x.Response.OutputStream.Write(b, 0, b.Length)
+                                        End If
+                                        x.Response.Close()
                                     Catch ex As Exception
-                                        Console.WriteLine(ex.Message)
+                                        Console.WriteLine("{0}: {1}", port, ex.Message)
                                     End Try
-                                    Console.WriteLine("{0} GET {1} {2}", port, x.Request.Url.AbsolutePath, If(b Is Nothing, 404, b.Length))
-                                    If b Is Nothing Then
-                                        x.Response.StatusCode = 404
-                                    Else
-                                        x.Response.ContentLength64 = b.Length
-                                        x.Response.OutputStream.Write(b, 0, b.Length)
-                                    End If
-                                    x.Response.Close()
                                 Loop
                             End Sub).Start()
         Catch ex As Exception
