@@ -21,7 +21,7 @@ Public Class Sample
     Public Gazou As Integer
     Public Comp As Integer
     Public Time As Date = Now
-    Public R As Random
+    Private R As Random
     ''' <summary>Ratio sets (see MakeSet) of the whole sample and of each run.</summary>
     Public Total As Integer()()
     Public RunSet(3)()() As Integer
@@ -40,25 +40,25 @@ Public Class Sample
         Grains = Math.Max(1, Math.Min(5999, nGrains))
         Runs = Math.Max(1, Math.Min(3, nRuns))
         SyncLock All
-            All.Add(Me)
-            No = All.Count
-        End SyncLock
-        R = New Random(No * 7919 + Kind * 101 + Grains)
-        Total = MakeSet(Grains)
-        For k As Integer = 1 To Runs
-            RunSet(k) = MakeSet(RunGrains(k))
-        Next
-        Dim m As Integer = If(Kind = 2, 1, 0)
-        For f As Integer = 0 To 8
-            Feat(f) = New Double(Grains - 1) {}
-            For i As Integer = 0 To Grains - 1
-                If f = 8 Then
-                    Feat(f)(i) = If(R.Next(100) < 78, 0, R.Next(1, 6))
-                Else
-                    Feat(f)(i) = Math.Round(Mean(f, m) * (1 + (R.NextDouble + R.NextDouble - 1) * 0.08), 2)
-                End If
+            No = All.Count + 1
+            R = New Random(No * 7919 + Kind * 101 + Grains)
+            Total = MakeSet(Grains)
+            For k As Integer = 1 To Runs
+                RunSet(k) = MakeSet(RunGrains(k))
             Next
-        Next
+            Dim m As Integer = If(Kind = 2, 1, 0)
+            For f As Integer = 0 To 8
+                Feat(f) = New Double(Grains - 1) {}
+                For i As Integer = 0 To Grains - 1
+                    If f = 8 Then
+                        Feat(f)(i) = If(R.Next(100) < 78, 0, R.Next(1, 6))
+                    Else
+                        Feat(f)(i) = Math.Round(Mean(f, m) * (1 + (R.NextDouble + R.NextDouble - 1) * 0.08), 2)
+                    End If
+                Next
+            Next
+            All.Add(Me)
+        End SyncLock
     End Sub
 
     Function RunGrains(k As Integer) As Integer
