@@ -1,2 +1,0 @@
-' Temporary declaration skeleton: each class here is replaced by its real file.
-
