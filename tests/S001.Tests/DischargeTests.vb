@@ -10,28 +10,9 @@ Imports Xunit
 ' appraisal unit against the device stand-in.
 Public Class DischargeTests
     Inherits DataTest
-    Implements IClassFixture(Of DischargeTests.Devices)
+    Implements IClassFixture(Of SokuteiFormsTests.DevicesStandIn)
 
-    ''' <summary>SokuteiFormsTests' device stand-in, gone with its ports before the next class starts.</summary>
-    Public Class Devices
-        Inherits SokuteiFormsTests.DevicesStandIn
-        Implements IDisposable
-
-        Private Sub DisposeAndWait() Implements IDisposable.Dispose
-            Dispose()
-            For i = 1 To 50
-                Try
-                    Using c As New TcpClient("127.0.0.1", 20001)
-                    End Using
-                Catch ex As SocketException
-                    Exit For
-                End Try
-                Threading.Thread.Sleep(100)
-            Next
-        End Sub
-    End Class
-
-    Public Sub New(d As Devices)
+    Public Sub New(d As SokuteiFormsTests.DevicesStandIn)
     End Sub
 
     ''' <summary>Shows f as the measuring screen does and runs eachTurn until f closes.</summary>

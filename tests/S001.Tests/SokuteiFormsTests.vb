@@ -27,7 +27,7 @@ Public Class SokuteiFormsTests
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
-            If Started IsNot Nothing Then Started.Kill()
+            If Started IsNot Nothing Then Started.Kill() : Started.WaitForExit()
         End Sub
     End Class
 
