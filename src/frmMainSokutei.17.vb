@@ -474,17 +474,17 @@ Partial Public Class frmMainSokutei
 
         '//Ver1.5.0.0　品位表示に対応
         'Ver1.4.0.0 対応 2012/11/22 add -----------------------------------------------
-        dic分類("品位コード") = cmbHini.SelectedIndex.ToString()
+        dic分類("品位コード") = fncMenuCode(MenuData1, cmbHini.SelectedIndex)
         '-----------------------------------------------------------------------------------------------
 
-        dic分類("品種コード") = cmbHinsyu_0.SelectedIndex.ToString()     '//品種コードを保存
+        dic分類("品種コード") = fncMenuCode(MenuData2, cmbHinsyu_0.SelectedIndex)     '//品種コードを保存
         dic分類("自由日付") = txtFreeDate_0.Text                         '//自由日付を保存
         dic分類("自由項目小数点１") = txtFSyousuu1_0.Text                       '//自由項目小数点１ を保存
         dic分類("自由項目小数点２") = txtFSyousuu2_0.Text                       '//自由項目小数点２ を保存
-        dic分類("自由項目１コード") = cmbKoumoku1_0.SelectedIndex.ToString()
-        dic分類("自由項目２コード") = cmbKoumoku2_0.SelectedIndex.ToString()
-        dic分類("自由項目３コード") = cmbKoumoku3_0.SelectedIndex.ToString()
-        dic分類("自由項目４コード") = cmbKoumoku4_0.SelectedIndex.ToString()
+        dic分類("自由項目１コード") = fncMenuCode(MenuData3, cmbKoumoku1_0.SelectedIndex)
+        dic分類("自由項目２コード") = fncMenuCode(MenuData4, cmbKoumoku2_0.SelectedIndex)
+        dic分類("自由項目３コード") = fncMenuCode(MenuData5, cmbKoumoku3_0.SelectedIndex)
+        dic分類("自由項目４コード") = fncMenuCode(MenuData6, cmbKoumoku4_0.SelectedIndex)
         dic分類("メモ") = txtMemo.Text                                   '//メモを保存
 
         ' The form is shown modally. A form shown with ShowDialog is not disposed when it closes,

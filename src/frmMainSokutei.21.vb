@@ -231,6 +231,14 @@ Partial Public Class frmMainSokutei
     End Function
 
     '****************************************************************
+    '   [機能]  コンボで選択中の項目のマスタコード（未選択は -1）
+    '****************************************************************
+    Friend Function fncMenuCode(ByVal menu As Array, ByVal nSelect As Integer) As String
+        Dim i As Integer = fncMenuIndex(menu, nSelect)
+        Return If(i < 0, "-1", CStr(menu(i).lngCode))
+    End Function
+
+    '****************************************************************
     '   [機能]  コードが一致する使用中の項目をコンボで選択する
     '****************************************************************
     Private Sub fncMenuSelect(ByVal cmb As GrapeCity.Win.Editors.GcComboBox, ByVal menu As Array, ByVal strCode As String)

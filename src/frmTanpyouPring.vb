@@ -427,22 +427,22 @@ Partial Public Class frmTanpyouPring
         End If
 
         ' The sample details are copied from the main screen on every page, so the header shows
-        ' what is on screen at print time. Combo items are stored as SelectedIndex text, which is
-        ' "-1" when nothing is selected.
+        ' what is on screen at print time. Combo items are stored as the selected master's code,
+        ' which is "-1" when nothing is selected.
         frmMainSokutei.dic分類("サンプルNo") = frmMainSokutei.txtSampleno.Text()
         frmMainSokutei.dic分類("受付コード") = frmMainSokutei.txtUketukecd.Text()
         frmMainSokutei.dic分類("受付日付") = frmMainSokutei.txtUketukedate.Text()
         frmMainSokutei.dic分類("年産") = frmMainSokutei.txtNensan_0.Text()
         frmMainSokutei.dic分類("ロットNo") = frmMainSokutei.txtLotNo_0.Text()
-        frmMainSokutei.dic分類("品位コード") = frmMainSokutei.cmbHini.SelectedIndex.ToString()
-        frmMainSokutei.dic分類("品種コード") = frmMainSokutei.cmbHinsyu_0.SelectedIndex.ToString()
+        frmMainSokutei.dic分類("品位コード") = frmMainSokutei.fncMenuCode(MenuData1, frmMainSokutei.cmbHini.SelectedIndex)
+        frmMainSokutei.dic分類("品種コード") = frmMainSokutei.fncMenuCode(MenuData2, frmMainSokutei.cmbHinsyu_0.SelectedIndex)
         frmMainSokutei.dic分類("自由日付") = frmMainSokutei.txtFreeDate_0.Text()
         frmMainSokutei.dic分類("自由項目小数点１") = frmMainSokutei.txtFSyousuu1_0.Text()
         frmMainSokutei.dic分類("自由項目小数点２") = frmMainSokutei.txtFSyousuu2_0.Text()
-        frmMainSokutei.dic分類("自由項目１コード") = frmMainSokutei.cmbKoumoku1_0.SelectedIndex.ToString()
-        frmMainSokutei.dic分類("自由項目２コード") = frmMainSokutei.cmbKoumoku2_0.SelectedIndex.ToString()
-        frmMainSokutei.dic分類("自由項目３コード") = frmMainSokutei.cmbKoumoku3_0.SelectedIndex.ToString()
-        frmMainSokutei.dic分類("自由項目４コード") = frmMainSokutei.cmbKoumoku4_0.SelectedIndex.ToString()
+        frmMainSokutei.dic分類("自由項目１コード") = frmMainSokutei.fncMenuCode(MenuData3, frmMainSokutei.cmbKoumoku1_0.SelectedIndex)
+        frmMainSokutei.dic分類("自由項目２コード") = frmMainSokutei.fncMenuCode(MenuData4, frmMainSokutei.cmbKoumoku2_0.SelectedIndex)
+        frmMainSokutei.dic分類("自由項目３コード") = frmMainSokutei.fncMenuCode(MenuData5, frmMainSokutei.cmbKoumoku3_0.SelectedIndex)
+        frmMainSokutei.dic分類("自由項目４コード") = frmMainSokutei.fncMenuCode(MenuData6, frmMainSokutei.cmbKoumoku4_0.SelectedIndex)
         frmMainSokutei.dic分類("メモ") = frmMainSokutei.txtMemo.Text()
 
 

@@ -188,4 +188,26 @@ Public Class SokuteiTests
         Assert.Equal({"年産の入力値が誤っています。", "年産の入力値が誤っています。"}, MessageBoxes.Shown)
     End Sub
 
+    ' Issue 16: the QR names the masters the screen shows; the template's codes 3 and 2 stand at
+    ' list places 2 and 1.
+    <Fact>
+    Public Sub QrCodeNamesTheMastersOnScreen()
+        mCn2.Execute("UPDATE TDW_QRコード SET 項目6 = '3', 項目7 = '4', 項目11 = '5', 項目12 = '6', 項目13 = '7', 項目14 = '8' WHERE ID = 3")
+        Dim f = Open(0, 1), qr = ""
+        f.cmbHini.SelectedIndex = 2
+        f.cmbHinsyu_0.SelectedIndex = 1
+        f.cmbKoumoku1_0.SelectedIndex = 1
+        f.cmbKoumoku4_0.SelectedIndex = 1
+        Dim t As New Timer With {.Interval = 200, .Enabled = True}
+        AddHandler t.Tick, Sub()
+                               Dim q = Application.OpenForms.OfType(Of Form_QRChoose)().FirstOrDefault()
+                               If q Is Nothing Then Return
+                               t.Stop()
+                               qr = New ZXing.BarcodeReader().Decode(CType(q.picQRCode.Image, Drawing.Bitmap)).Text
+                               q.Close()
+                           End Sub
+        Run(f, "btnQRCode_Click", f.btnQRCode, EventArgs.Empty)
+        Assert.EndsWith(",品位:三等,品種:ひとめぼれ,自由項目１:区分２,自由項目２:,自由項目３:,自由項目４:区分Ｂ", qr)
+    End Sub
+
 End Class
