@@ -173,22 +173,24 @@ Partial Module modS001
                 Dim objType1 As typMenuData
 
                 ' The first menu entry with a matching code wins. If no entry matches, slot 5
-                ' stays Nothing; the same holds for the other menu lookups below.
+                ' holds only its comma; the same holds for the other menu lookups below.
                 For Each objType1 In MenuData1
                     If objType1.lngCode = fncNullDataL(cr1.Fields("品位コード").Value, "0") Then
-                        strFNBuf(5) = objType1.strMeisyou & ","
+                        strFNBuf(5) = objType1.strMeisyou
                         Exit For
                     End If
                 Next
+                strFNBuf(5) += ","
 
                 Dim objType2 As typMenuData2
 
                 For Each objType2 In MenuData2
                     If objType2.lngCode = fncNullDataL(cr1.Fields("品種コード").Value, "0") Then
-                        strFNBuf(6) = objType2.strMeisyou & ","
+                        strFNBuf(6) = objType2.strMeisyou
                         Exit For
                     End If
                 Next
+                strFNBuf(6) += ","
 
                 strFNBuf(7) += String.Format("{0},", fncNullDateS(cr1.Fields("自由日付").Value, "yyyy/MM/dd", ""))
                 strFNBuf(8) += String.Format("{0},", fncNullDataD(cr1.Fields("自由項目小数点１").Value, "0.0"))
@@ -198,37 +200,41 @@ Partial Module modS001
 
                 For Each objType3 In MenuData3
                     If objType3.lngCode = fncNullDataL(cr1.Fields("自由項目１コード").Value, "0") Then
-                        strFNBuf(10) = objType3.strMeisyou & ","
+                        strFNBuf(10) = objType3.strMeisyou
                         Exit For
                     End If
                 Next
+                strFNBuf(10) += ","
 
                 Dim objType4 As typMenuData4
 
                 For Each objType4 In MenuData4
                     If objType4.lngCode = fncNullDataL(cr1.Fields("自由項目２コード").Value, "0") Then
-                        strFNBuf(11) = objType4.strMeisyou & ","
+                        strFNBuf(11) = objType4.strMeisyou
                         Exit For
                     End If
                 Next
+                strFNBuf(11) += ","
 
                 Dim objType5 As typMenuData5
 
                 For Each objType5 In MenuData5
                     If objType5.lngCode = fncNullDataL(cr1.Fields("自由項目３コード").Value, "0") Then
-                        strFNBuf(12) = objType5.strMeisyou & ","
+                        strFNBuf(12) = objType5.strMeisyou
                         Exit For
                     End If
                 Next
+                strFNBuf(12) += ","
 
                 Dim objType6 As typMenuData6
 
                 For Each objType6 In MenuData6
                     If objType6.lngCode = fncNullDataL(cr1.Fields("自由項目４コード").Value, "0") Then
-                        strFNBuf(13) = objType6.strMeisyou & ","
+                        strFNBuf(13) = objType6.strMeisyou
                         Exit For
                     End If
                 Next
+                strFNBuf(13) += ","
 
                 ' Slots 14 to 22 come from 米鑑定 (cr4) and moisture (cr7); slots 23 and 24 take the
                 ' reception number and measurement date from Main instead.
@@ -508,19 +514,21 @@ Partial Module modS001
 
                 For Each objType1 In MenuData1
                     If objType1.lngCode = fncNullDataL(cr1.Fields("品位コード").Value, "0") Then
-                        strFNBuf(5) = objType1.strMeisyou & ","
+                        strFNBuf(5) = objType1.strMeisyou
                         Exit For
                     End If
                 Next
+                strFNBuf(5) += ","
 
                 Dim objType2 As typMenuData2
 
                 For Each objType2 In MenuData2
                     If objType2.lngCode = fncNullDataL(cr1.Fields("品種コード").Value, "0") Then
-                        strFNBuf(6) = objType2.strMeisyou & ","
+                        strFNBuf(6) = objType2.strMeisyou
                         Exit For
                     End If
                 Next
+                strFNBuf(6) += ","
 
                 strFNBuf(7) = String.Format("{0},", fncNullDateS(cr1.Fields("自由日付").Value, "yyyy/MM/dd", ""))
                 strFNBuf(8) = String.Format("{0},", fncNullDataD(cr1.Fields("自由項目小数点１").Value, "0.0"))
@@ -530,37 +538,41 @@ Partial Module modS001
 
                 For Each objType3 In MenuData3
                     If objType3.lngCode = fncNullDataL(cr1.Fields("自由項目１コード").Value, "0") Then
-                        strFNBuf(10) = objType3.strMeisyou & ","
+                        strFNBuf(10) = objType3.strMeisyou
                         Exit For
                     End If
                 Next
+                strFNBuf(10) += ","
 
                 Dim objType4 As typMenuData4
 
                 For Each objType4 In MenuData4
                     If objType4.lngCode = fncNullDataL(cr1.Fields("自由項目２コード").Value, "0") Then
-                        strFNBuf(11) = objType4.strMeisyou & ","
+                        strFNBuf(11) = objType4.strMeisyou
                         Exit For
                     End If
                 Next
+                strFNBuf(11) += ","
 
                 Dim objType5 As typMenuData5
 
                 For Each objType5 In MenuData5
                     If objType5.lngCode = fncNullDataL(cr1.Fields("自由項目３コード").Value, "0") Then
-                        strFNBuf(12) = objType5.strMeisyou & ","
+                        strFNBuf(12) = objType5.strMeisyou
                         Exit For
                     End If
                 Next
+                strFNBuf(12) += ","
 
                 Dim objType6 As typMenuData6
 
                 For Each objType6 In MenuData6
                     If objType6.lngCode = fncNullDataL(cr1.Fields("自由項目４コード").Value, "0") Then
-                        strFNBuf(13) = objType6.strMeisyou & ","
+                        strFNBuf(13) = objType6.strMeisyou
                         Exit For
                     End If
                 Next
+                strFNBuf(13) += ","
 
                 strFNBuf(14) = String.Format("{0},", fncNullDataL(cr4.Fields("受付番号").Value, "0"))
                 strFNBuf(15) = String.Format("{0},", fncNullDateS(cr4.Fields("測定日付").Value, "yyyy/MM/dd", ""))
@@ -617,8 +629,7 @@ Partial Module modS001
                 strFNBuf(50) = String.Format("{0},", fncNullString(cr3.Fields("DWA区分").Value, ""))
                 strFNBuf(51) = String.Format("{0},", fncNullString(cr1.Fields("メモ").Value, ""))
                 strFNBuf(52) = String.Format("{0},", fncNullString(cr1.Fields("ソフトNo").Value, ""))
-                ' The last milled rice slot carries no trailing comma.
-                strFNBuf(53) = String.Format("{0}", fncNullString(cr1.Fields("メーカー").Value, ""))
+                strFNBuf(53) = String.Format("{0},", fncNullString(cr1.Fields("メーカー").Value, ""))
 
                 '----------------------------------------------
                 'タイトル行
@@ -640,6 +651,9 @@ Partial Module modS001
                 cr7.Close()
 
                 Dim objWriter As StreamWriter
+                If System.IO.Directory.Exists(MeasureDateCSVSaveFolder) = False Then
+                    System.IO.Directory.CreateDirectory(MeasureDateCSVSaveFolder)
+                End If
 
                 '----------------------------------------------
                 'fileオープン（Write専用)
@@ -854,6 +868,7 @@ Partial Module modS001
                 strData += String.Format("{0},", fncNullString(cr1.Fields("型式").Value, ""))
                 strData += String.Format("{0},", fncNullDataL(cr1.Fields("機体番号").Value, "0"))
                 strData += String.Format("{0},", fncNullDateS(cr1.Fields("精度確認日").Value, "yyyy/MM/dd", ""))
+                strData += "000000000" & Microsoft.VisualBasic.Right("000000000" & fncNullDataL(cr1.Fields("機体番号").Value, "0").ToString, 9) & Microsoft.VisualBasic.Right("00000000000000" & fncNullDateS(cr1.Fields("測定日付").Value, "yyMMddhhmmss", ""), 14) & ","
                 strData += String.Format("{0},", fncNullDataL(cr1.Fields("総平均回数").Value, "0"))
                 strData += String.Format("{0},", fncNullDataL(cr1.Fields("現平均回数").Value, "0"))
                 strData += String.Format("{0},", fncNullDataL(cr3.Fields("食味測定受付番号").Value, "0"))
@@ -875,6 +890,9 @@ Partial Module modS001
                 cr6.Close()
 
                 Dim objWriter As StreamWriter
+                If System.IO.Directory.Exists(MeasureDateCSVSaveFolder) = False Then
+                    System.IO.Directory.CreateDirectory(MeasureDateCSVSaveFolder)
+                End If
 
                 '----------------------------------------------
                 'fileオープン（Write専用)
@@ -888,10 +906,9 @@ Partial Module modS001
 
             End If
 
-            ' The taste-only type uses the TDB_ table names but the mCn8 connection, and reads
-            ' only Main and 食味判定.
+            ' The taste-only type reads only TDO_Main and TDO_食味判定, through the mCn8 connection.
             If nKomeType = 4 Then
-                strDB = "TDB_"
+                strDB = "TDO_"
 
                 sql = String.Format("SELECT * FROM {0}Main WHERE ソフトNo={1} AND サンプルNo={2};", strDB, nSoftNo, nSampleNo)
                 cr1.Open(sql, mCn8, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic, CommandTypeEnum.adCmdText)
@@ -1013,6 +1030,9 @@ Partial Module modS001
                 cr3.Close()
 
                 Dim objWriter As StreamWriter
+                If System.IO.Directory.Exists(MeasureDateCSVSaveFolder) = False Then
+                    System.IO.Directory.CreateDirectory(MeasureDateCSVSaveFolder)
+                End If
 
                 '----------------------------------------------
                 'fileオープン（Write専用)

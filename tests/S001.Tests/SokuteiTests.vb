@@ -177,6 +177,19 @@ Public Class SokuteiTests
         Assert.Equal(2, Screens.frmMainIchiran.vaSpread1_Sheet1.RowCount)
     End Sub
 
+    ' Issue 16: 個別データ保存 on a fresh install makes the CSV folder, and a new sample's unset 品位,
+    ' 品種 and free items keep their columns.
+    <Fact>
+    Public Sub SingleRecordCsvKeepsEveryColumn()
+        Dim f = Open(0, 1)
+        Run(f, "btnKobetsuDataSave_Click", f.btnKobetsuDataSave, EventArgs.Empty)
+        Assert.Equal({"保存しました"}, MessageBoxes.Shown)
+        Dim csv = IO.File.ReadAllLines(IO.Directory.GetFiles(IO.Path.Combine(Root, "CSV")).Single(), Text.Encoding.GetEncoding("shift_jis"))
+        Dim h = csv(0).Split(","c), d = csv(1).Split(","c)
+        Assert.Equal(h.Length, d.Length)
+        Assert.Equal("1", d(Array.IndexOf(h, "ソフトNo")))
+    End Sub
+
     <Fact>
     Public Sub BadYearKeepsTheSampleWithTheProgramsMessage()
         Dim f = Open(0, 2)
