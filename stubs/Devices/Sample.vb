@@ -78,7 +78,7 @@ Public Class Sample
             s(g)(0) = 7000 + R.Next(2000)
             rest -= s(g)(0)
             For i As Integer = 1 To c - 1
-                s(g)(i) = If(i = c - 1, rest, Math.Min(rest, rest \ (c - i) * R.Next(50, 150) \ 100))
+                s(g)(i) = If(i = c - 1, rest, Math.Min(rest, (rest \ (c - i)) * R.Next(50, 150) \ 100))
                 rest -= s(g)(i)
             Next
         Next
