@@ -46,13 +46,14 @@ Partial Module modS0012
     End Function
 
     ''' <summary>
-    ''' Reads the ini file (Shift_JIS unless it starts with a byte order mark) into lines, the last
-    ''' one being what follows the final line break. Returns the index of the key's line in the
-    ''' section, or -1; nSectionEnd is the section's last non-blank line, or -1 when it is missing.
-    ''' Section and key names match without regard to case, as in the API.
+    ''' Reads the ini file (in the running culture's ANSI code page, as the API does, unless it
+    ''' starts with a byte order mark) into lines, the last one being what follows the final line
+    ''' break. Returns the index of the key's line in the section, or -1; nSectionEnd is the
+    ''' section's last non-blank line, or -1 when it is missing. Section and key names match
+    ''' without regard to case, as in the API.
     ''' </summary>
     Private Function FindProfileKey(ByVal sFile As String, ByVal sSection As String, ByVal sKey As String, ByRef lines As List(Of String), ByRef enc As Encoding, ByRef nSectionEnd As Integer) As Integer
-        enc = Encoding.GetEncoding(932)
+        enc = Encoding.GetEncoding(Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage)
         lines = New List(Of String) From {""}
         nSectionEnd = -1
         If File.Exists(sFile) Then
@@ -103,10 +104,10 @@ Module Kernel32
     End Function
 
     ''' <summary>
-    ''' The OEM code page of the Japanese Windows the program is made for.
+    ''' The running culture's OEM code page, as the system call answers on Windows.
     ''' </summary>
     Public Function GetOEMCP() As Long
-        Return Globalization.CultureInfo.GetCultureInfo("ja-JP").TextInfo.OEMCodePage
+        Return Globalization.CultureInfo.CurrentCulture.TextInfo.OEMCodePage
     End Function
 
 End Module

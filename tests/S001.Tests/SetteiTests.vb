@@ -82,6 +82,7 @@ Public Class SetteiTests
         blnGetCSV = False
         Assert.Contains("2行目のコードデータが、9桁以内の整数ではありません。", MessageBoxes.Shown)
         Assert.Equal("1,2,3,4,6,7,", Rows(mCn1, "SELECT コード FROM TM_品位 ORDER BY コード").Replace(";", ""))
+        Assert.Equal("特Ａ,;", Rows(mCn1, "SELECT 名称 FROM TM_品位 WHERE コード = 6"))
     End Sub
 
     <Fact>
