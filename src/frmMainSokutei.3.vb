@@ -129,7 +129,7 @@ Partial Public Class frmMainSokutei
             Exit Sub
         End If
 
-        If btn.Name <> "SSRibbon1_0" Then
+        If btn.Name <> "" Then
             If chkNyuryoku2() <> 0 Then
                 Me.Cursor = Cursors.Default
                 Exit Sub

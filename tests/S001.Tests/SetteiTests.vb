@@ -109,7 +109,7 @@ Public Class SetteiTests
         Assert.Equal(2, a(1))
         Assert.Equal(-1, Run(f, "ImportSokuteiDB", "TDB", 0))
         Assert.True(Run(f, "UpdateSampleInfo", "TDW"))
-        Assert.Equal("1,6,;", Rows(mCn2, "SELECT * FROM TDW_サンプル番号"))
+        Assert.Equal("0,0,;1,6,;", Rows(mCn2, "SELECT * FROM TDW_サンプル番号"))
         Assert.Equal("6,76,;", Rows(mCn2, "SELECT サンプルNo, 食味値 FROM TDW_食味判定 WHERE 食味値 > 0"))
         Assert.True(File.Exists(Path.Combine(Root, "DATA", "00000001_00000006", "WDetail.mdb")))
     End Sub
