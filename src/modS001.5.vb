@@ -65,6 +65,12 @@ Partial Module modS001
             ' bResult starts True and only turns False when the ID=3 title row cannot be used.
             bResult = True
 
+            ' ディレクトリーがあるか確認
+            If System.IO.Directory.Exists(MeasureDateCSVSaveFolder) = False Then
+                ' 存在しないフォルダーを作成する
+                System.IO.Directory.CreateDirectory(MeasureDateCSVSaveFolder)
+            End If
+
             ' Each rice type has its own If block, and at most one runs per call: 1 is brown rice,
             ' 2 milled rice, 3 brewing rice and 4 taste-only.
             If nKomeType = 1 Then
@@ -406,12 +412,6 @@ Partial Module modS001
 
                 Dim objWriter As StreamWriter
 
-                ' ディレクトリーがあるか確認
-                If System.IO.Directory.Exists(MeasureDateCSVSaveFolder) = False Then
-                    ' 存在しないフォルダーを作成する
-                    System.IO.Directory.CreateDirectory(MeasureDateCSVSaveFolder)
-                End If
-
                 '----------------------------------------------
                 'fileオープン（Write専用)
                 '----------------------------------------------
@@ -651,9 +651,6 @@ Partial Module modS001
                 cr7.Close()
 
                 Dim objWriter As StreamWriter
-                If System.IO.Directory.Exists(MeasureDateCSVSaveFolder) = False Then
-                    System.IO.Directory.CreateDirectory(MeasureDateCSVSaveFolder)
-                End If
 
                 '----------------------------------------------
                 'fileオープン（Write専用)
@@ -890,9 +887,6 @@ Partial Module modS001
                 cr6.Close()
 
                 Dim objWriter As StreamWriter
-                If System.IO.Directory.Exists(MeasureDateCSVSaveFolder) = False Then
-                    System.IO.Directory.CreateDirectory(MeasureDateCSVSaveFolder)
-                End If
 
                 '----------------------------------------------
                 'fileオープン（Write専用)
@@ -1030,9 +1024,6 @@ Partial Module modS001
                 cr3.Close()
 
                 Dim objWriter As StreamWriter
-                If System.IO.Directory.Exists(MeasureDateCSVSaveFolder) = False Then
-                    System.IO.Directory.CreateDirectory(MeasureDateCSVSaveFolder)
-                End If
 
                 '----------------------------------------------
                 'fileオープン（Write専用)
