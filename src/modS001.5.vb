@@ -65,6 +65,8 @@ Partial Module modS001
             ' bResult starts True and only turns False when the ID=3 title row cannot be used.
             bResult = True
 
+            '---- 2007.06.20追加
+            'フォルダ確認作成
             ' ディレクトリーがあるか確認
             If System.IO.Directory.Exists(MeasureDateCSVSaveFolder) = False Then
                 ' 存在しないフォルダーを作成する
@@ -406,9 +408,6 @@ Partial Module modS001
                 cr5.Close()
                 cr6.Close()
                 cr7.Close()
-
-                '---- 2007.06.20追加
-                'フォルダ確認作成
 
                 Dim objWriter As StreamWriter
 
