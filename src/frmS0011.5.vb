@@ -300,13 +300,13 @@ ChkErr:
 
         ' A trailing backslash is added to both paths, so "C:\data" and "C:\data\" count as the
         ' same folder.
-        If Right(filePath4, 1) <> "\" Then
+        If Strings.Right(filePath4, 1) <> "\" Then
             W_Path = filePath4 & "\"
         Else
             W_Path = filePath4
         End If
 
-        If Right(txtDirname.Text, 1) <> "\" Then
+        If Strings.Right(txtDirname.Text, 1) <> "\" Then
             W_Path1 = txtDirname.Text & "\"
         Else
             W_Path1 = txtDirname.Text

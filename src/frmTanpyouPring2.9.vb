@@ -476,7 +476,7 @@ Partial Public Class frmTanpyouPring2
 
         ' The outer frame uses PenStyle at the 0.1 width set above, and it is drawn even when the
         ' charts are skipped.
-        g.DrawRectangle(PenStyle, 82, 114, 194.5, 82)
+        g.DrawRectangle(PenStyle, 82, 114, 194.5F, 82)
 
         g = Nothing
     End Sub

@@ -431,7 +431,7 @@ Partial Public Class frmTanpyouPring2
         ' Shifts every drawn item up by 5 page units, which are millimetres once the next line
         ' runs.
         e.Graphics.TranslateTransform(0, -5)
-        ' All coordinates used by InsatuGraph2, InsatuHantei2, Hidari2 and Migiue2 are in
+        ' All coordinates used by InsatuGraph2, Hidari2 and Migiue2 are in
         ' millimetres.
         e.Graphics.PageUnit = GraphicsUnit.Millimeter
 
@@ -444,11 +444,6 @@ Partial Public Class frmTanpyouPring2
                 InsatuGraph2(e, RsG1, RsG2, RsG3, True)
             End If
 
-        End If
-
-        ' GraphGazo 1 draws grading results instead of graphs.
-        If GraphGazo = 1 Then
-            Call InsatuHantei2(e)
         End If
 
 
