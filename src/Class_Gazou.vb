@@ -170,7 +170,7 @@ Public Class Class_Gazou
 			m_nGazou_Dummy_Line = get_Int(MidB(strBuffer, nCharCode + 1, 2))
 			m_nGazou_Dummy_Dot = AscW(MidB(strBuffer, nCharCode + 3, 1))
 			
-			nLen = nLen + 4
+			nLen = 4
 		Else
 			m_nGazou_Dummy_Line = 0
 			m_nGazou_Dummy_Dot = 0
