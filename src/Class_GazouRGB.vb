@@ -39,6 +39,7 @@ Public Class Class_GazouRGB
 		
 		'‰æ‘œPÌ¯Ìß¸×¸Ž擾
 		Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, nCharCode - 1 + 1)
+		If Len(strBuffer) < nCharCode - 1 + 1 Then Exit Function
 		m_nGazou1_Flag = AscW(Mid(strBuffer, nCharCode, 1))
 		
 		nCharCode = nCharCode + 1
@@ -48,6 +49,7 @@ Public Class Class_GazouRGB
 			' The header is five bytes: a 2-byte line count, a 1-byte dot count and a 2-byte
 			' segment length.
 			Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, nCharCode - 1 + 5)
+			If Len(strBuffer) < nCharCode - 1 + 5 Then Exit Function
 			m_nGazou1_Line = get_Int(Mid(strBuffer, nCharCode, 2))
 			nCharCode = nCharCode + 2
 			
@@ -57,32 +59,39 @@ Public Class Class_GazouRGB
 			nCharCode = nCharCode + 2
 			
             Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, nCharCode - 1 + nLen)
+            If Len(strBuffer) < nCharCode - 1 + nLen Then Exit Function
             m_bufGazou1_Data = Mid(strBuffer, nCharCode, nLen)
             nCharCode = nCharCode + nLen
 			
 			' Two more length-prefixed segments follow for plane 1 and are appended, so its data
 			' is three segments joined.
 			Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, nCharCode - 1 + 2)
+			If Len(strBuffer) < nCharCode - 1 + 2 Then Exit Function
 			nLen = get_Int(Mid(strBuffer, nCharCode, 2))
 			nCharCode = nCharCode + 2
 			Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, nCharCode - 1 + nLen)
+			If Len(strBuffer) < nCharCode - 1 + nLen Then Exit Function
 			m_bufGazou1_Data = m_bufGazou1_Data & Mid(strBuffer, nCharCode, nLen)
 			nCharCode = nCharCode + nLen
 			
 			Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, nCharCode - 1 + 2)
+			If Len(strBuffer) < nCharCode - 1 + 2 Then Exit Function
 			nLen = get_Int(Mid(strBuffer, nCharCode, 2))
 			nCharCode = nCharCode + 2
 			Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, nCharCode - 1 + nLen)
+			If Len(strBuffer) < nCharCode - 1 + nLen Then Exit Function
 			m_bufGazou1_Data = m_bufGazou1_Data & Mid(strBuffer, nCharCode, nLen)
 			nCharCode = nCharCode + nLen
 		End If
 		
 		'‰æ‘œQÌ¯Ìß¸×¸Ž擾
 		Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, nCharCode - 1 + 1)
+		If Len(strBuffer) < nCharCode - 1 + 1 Then Exit Function
 		m_nGazou2_Flag = AscW(Mid(strBuffer, nCharCode, 1))
 		nCharCode = nCharCode + 1
 		If m_nGazou2_Flag = 1 Or m_nGazou2_Flag = 128 Then
 			Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, nCharCode - 1 + 5)
+			If Len(strBuffer) < nCharCode - 1 + 5 Then Exit Function
 			m_nGazou2_Line = get_Int(Mid(strBuffer, nCharCode, 2))
 			nCharCode = nCharCode + 2
 			
@@ -92,16 +101,19 @@ Public Class Class_GazouRGB
             nCharCode = nCharCode + 2
 			
 			Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, nCharCode - 1 + nLen)
+			If Len(strBuffer) < nCharCode - 1 + nLen Then Exit Function
 			m_bufGazou2_Data = Mid(strBuffer, nCharCode, nLen)
 			nCharCode = nCharCode + nLen
 		End If
 		
 		'‰æ‘œRÌ¯Ìß¸×¸Ž擾
 		Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, nCharCode - 1 + 1)
+		If Len(strBuffer) < nCharCode - 1 + 1 Then Exit Function
 		m_nGazou3_Flag = AscW(Mid(strBuffer, nCharCode, 1))
 		nCharCode = nCharCode + 1
 		If m_nGazou3_Flag = 1 Or m_nGazou3_Flag = 128 Then
 			Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, nCharCode - 1 + 5)
+			If Len(strBuffer) < nCharCode - 1 + 5 Then Exit Function
 			m_nGazou3_Line = get_Int(Mid(strBuffer, nCharCode, 2))
 			nCharCode = nCharCode + 2
 			
@@ -111,16 +123,19 @@ Public Class Class_GazouRGB
             nCharCode = nCharCode + 2
 			
 			Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, nCharCode - 1 + nLen)
+			If Len(strBuffer) < nCharCode - 1 + nLen Then Exit Function
 			m_bufGazou3_Data = Mid(strBuffer, nCharCode, nLen)
 			nCharCode = nCharCode + nLen
 		End If
 		
 		'‰æ‘œSÌ¯Ìß¸×¸Ž擾
 		Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, nCharCode - 1 + 1)
+		If Len(strBuffer) < nCharCode - 1 + 1 Then Exit Function
 		m_nGazou4_Flag = AscW(Mid(strBuffer, nCharCode, 1))
 		nCharCode = nCharCode + 1
 		If m_nGazou4_Flag = 1 Or m_nGazou4_Flag = 128 Then
 			Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, nCharCode - 1 + 5)
+			If Len(strBuffer) < nCharCode - 1 + 5 Then Exit Function
 			m_nGazou4_Line = get_Int(Mid(strBuffer, nCharCode, 2))
 			nCharCode = nCharCode + 2
 			
@@ -130,6 +145,7 @@ Public Class Class_GazouRGB
 			nCharCode = nCharCode + 2
 			
 			Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, nCharCode - 1 + nLen)
+			If Len(strBuffer) < nCharCode - 1 + nLen Then Exit Function
 			m_bufGazou4_Data = Mid(strBuffer, nCharCode, nLen)
 			nCharCode = nCharCode + nLen
 		End If
