@@ -35,6 +35,8 @@ Public Class Class_GazouYUV
 		Dim nLen As Long
 		
 		Get_Gazou = True
+		bSyoriFlag = True
+		Try
 		
 		nCharCode = 1
 		
@@ -140,6 +142,9 @@ Public Class Class_GazouYUV
 		' Drops everything parsed so far. With nCharCode at 801 and 1000 bytes buffered, 200
 		' remain.
 		strBuffer = MidB(strBuffer, nCharCode, Len(strBuffer) - (nCharCode - 1))
+		Catch ex As System.OperationCanceledException
+		' A cleared bSyoriFlag stops parsing and leaves strBuffer as it was.
+		End Try
 	End Function
 	
 	''' <summary>
@@ -150,7 +155,6 @@ Public Class Class_GazouYUV
 		Dim strTmp As String
 		
 		If Len(strBuffer) >= nLength Then Exit Sub
-		bSyoriFlag = True
 		
 		Do While bSyoriFlag = True
 			strTmp = objCommunication.Communication_ReadB ' “Ç‚İž‚Ý
@@ -159,5 +163,6 @@ Public Class Class_GazouYUV
 			
 			DoEvents()
 		Loop 
+		Throw New System.OperationCanceledException()
 	End Sub
 End Class
