@@ -131,6 +131,7 @@ Public Class Class_KomeKantei
                 mStream.ReadTimeout = 500
                 mStream.WriteTimeout = 500
             Else
+                mClient.Close()
                 mClient = Nothing
             End If
 
@@ -1693,7 +1694,7 @@ Public Class Class_KomeKantei
         '測定データを保存するSQL文を発行する。
         ' *** 規程のデータを検体ごとのaccessファイルに保存するSQL文の発行
         Dim sSQL As String
-        Dim rs As ADODB.Recordset
+        Dim rs As ADODB.Recordset = Nothing
 
 
         Try
@@ -1945,6 +1946,10 @@ Public Class Class_KomeKantei
         Catch ex As Exception
             Console.WriteLine(ex.Message)
             Console.WriteLine(ex.StackTrace)
+            If rs IsNot Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
+                If rs.EditMode <> ADODB.EditModeEnum.adEditNone Then rs.CancelUpdate()
+                rs.Close()
+            End If
             Return False
         End Try
 
