@@ -18,6 +18,8 @@ Public Class Class_LAN
         End Get
         Set(ByVal value As String)
             sURI_Database = value
+            sURI_LanExist = sURI_Database & "/logindex.idx"
+            sURI_AscEnding = sURI_Database & "/ascending.bin"
         End Set
     End Property
 
@@ -205,6 +207,7 @@ Public Class Class_LAN
                             SetOmoteGazouLut()
 
                             For i As Integer = 0 To (BitmapImage.Width * BitmapImage.Height) - 1
+                                nCount += 1
                                 Dim iCode As Integer = (i * 4)
                                 Dim lB, lG, lR As Byte
 
@@ -233,6 +236,7 @@ Public Class Class_LAN
                             SetGammaLut(V200_Gamma(2), V200_GammaOffset(2))
 
                             For i As Integer = 0 To (BitmapImage.Width * BitmapImage.Height) - 1
+                                nCount += 1
                                 Dim iCode As Integer = (i * 4)
                                 Dim lB, lG, lR As Byte
 
@@ -261,6 +265,7 @@ Public Class Class_LAN
                             SetGammaLut(V200_Gamma(1), V200_GammaOffset(1))
 
                             For i As Integer = 0 To (BitmapImage.Width * BitmapImage.Height) - 1
+                                nCount += 1
                                 Dim iCode As Integer = (i * 4)
                                 Dim lB, lG, lR As Byte
 
@@ -289,6 +294,7 @@ Public Class Class_LAN
                             SetGammaLut(V200_Gamma(3), V200_GammaOffset(3))
 
                             For i As Integer = 0 To (BitmapImage.Width * BitmapImage.Height) - 1
+                                nCount += 1
                                 Dim iCode As Integer = (i * 4)
                                 Dim l As Byte
 
@@ -313,6 +319,7 @@ Public Class Class_LAN
                             SetGammaLut(V200_Gamma(4), V200_GammaOffset(4))
 
                             For i As Integer = 0 To (BitmapImage.Width * BitmapImage.Height) - 1
+                                nCount += 1
                                 Dim iCode As Integer = (i * 4)
                                 Dim l As Byte
 
@@ -345,9 +352,10 @@ Public Class Class_LAN
                 '画像連結取得
                 If w < 2500 Then
 
-                    Dim bm As New Bitmap(2500, CInt(((nHeight + 24) / 25) * 100), Imaging.PixelFormat.Format32bppRgb)
+                    Using CombinedImage
+                    Using bm As New Bitmap(2500, CInt(((nHeight + 24) / 25) * 100), Imaging.PixelFormat.Format32bppRgb)
 
-                    Dim g As Graphics = Graphics.FromImage(bm)
+                    Using g As Graphics = Graphics.FromImage(bm)
                     g.PixelOffsetMode = Drawing2D.PixelOffsetMode.Half
                     g.FillRectangle(System.Drawing.Brushes.Black, 0, 0, bm.Width, bm.Height)
                     g.InterpolationMode = Drawing2D.InterpolationMode.NearestNeighbor
@@ -357,7 +365,7 @@ Public Class Class_LAN
                     Dim n As Integer = 4
                     For j As Integer = 0 To CombinedImage.Height - 1 Step 75
                         For i As Integer = 0 To CombinedImage.Width - 1 Step 50
-                            Dim nDestHeight As Integer = data(n)
+                            Dim nDestHeight As Integer = ByteToShort(data, n)
                             Dim srcRect As Rectangle = _
                                 New Rectangle(i, j, nWidth, nDestHeight)
                             Dim dstRect As Rectangle = _
@@ -377,17 +385,20 @@ Public Class Class_LAN
                             End If
                         Next
                     Next
+                    End Using
 
                     bm.Save(sPath, Imaging.ImageFormat.Jpeg)
 
                     CombinedImage.Dispose()
                     bm.Dispose()
+                    End Using
+                    End Using
 
                 Else
 
                     Dim bm As New Bitmap(2500, CInt(((nHeight + 24) / 25) * 100), Imaging.PixelFormat.Format32bppRgb)
 
-                    Dim g As Graphics = Graphics.FromImage(bm)
+                    Using g As Graphics = Graphics.FromImage(bm)
                     g.PixelOffsetMode = Drawing2D.PixelOffsetMode.Half
                     g.FillRectangle(System.Drawing.Brushes.Black, 0, 0, bm.Width, bm.Height)
                     g.InterpolationMode = Drawing2D.InterpolationMode.NearestNeighbor
@@ -399,7 +410,7 @@ Public Class Class_LAN
 
                         For i As Integer = 0 To CombinedImage.Width - 1 Step 100
 
-                            Dim nDestHeight As Integer = data(n)
+                            Dim nDestHeight As Integer = ByteToShort(data, n)
 
                             Dim srcRect As Rectangle = _
                                 New Rectangle(i, j, nWidth, nDestHeight)
@@ -420,6 +431,7 @@ Public Class Class_LAN
 
                         Next
                     Next
+                    End Using
 
                     bm.Save(sPath, Imaging.ImageFormat.Jpeg)
 
