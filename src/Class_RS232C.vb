@@ -31,7 +31,7 @@ Public Class Class_RS232C
             ' The port number comes from the RS232C column of 初期値, so a stored 3 becomes the name
             ' "COM3".
             .PortName = "COM" & rsTmp.Fields("RS232C").Value
-            .BaudRate = 115200
+            .BaudRate = CInt(rsTmp.Fields("通信速度").Value)
             .Parity = System.IO.Ports.Parity.None
             .DataBits = 8
             .StopBits = System.IO.Ports.StopBits.One
@@ -65,7 +65,7 @@ COMERROR:
     End Function
     Sub Communication_End()
         '接続終了
-        If objPort.IsOpen Then objPort.Close()
+        If objPort IsNot Nothing AndAlso objPort.IsOpen Then objPort.Close()
     End Sub
     Function Communication_Write(ByVal strCommand As String) As Boolean
         'strCommand を送信
