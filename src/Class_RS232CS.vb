@@ -62,7 +62,7 @@ ERR1:
     End Function
     Sub Communication_End()
         '接続終了
-        If objPort.IsOpen Then objPort.Close()
+        If objPort IsNot Nothing AndAlso objPort.IsOpen Then objPort.Close()
     End Sub
     Function Communication_Write(ByVal strCommand As String) As Boolean
         'strCommand を送信
