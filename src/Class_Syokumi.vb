@@ -213,6 +213,7 @@ Public Class Class_Syokumi
         Dim rs As ADODB.Recordset
         Dim strTable As String
         Dim strSql As String
+        Dim bTrans As Boolean
 
         strTable = ""
 
@@ -252,6 +253,7 @@ Public Class Class_Syokumi
                 rs.Open(strSql, mCn8, 2, 3, 1)
                 mCn8.BeginTrans()
         End Select
+        bTrans = True
 
 
         ' There is no AddNew, so the row for ソフトNo and サンプルNo must already exist. An empty result
@@ -289,6 +291,11 @@ Public Class Class_Syokumi
 
 ' Errors are not reported. Only the transaction of the selected category is rolled back.
 Err_:
+        If rs Is Nothing = False AndAlso rs.State <> 0 Then
+            If rs.EOF = False AndAlso rs.BOF = False AndAlso rs.EditMode <> 0 Then rs.CancelUpdate()
+            rs.Close()
+        End If
+        If bTrans Then
         Select Case cmdsw1
             Case 0
                 mCn2.RollbackTrans()
@@ -299,6 +306,7 @@ Err_:
             Case 3
                 mCn8.RollbackTrans()
         End Select
+        End If
 
     End Sub
     ''' <summary>
@@ -329,6 +337,7 @@ Err_:
         Exit Function
 
 Err_:
+        If rsTmp Is Nothing = False AndAlso rsTmp.State <> 0 Then rsTmp.Close()
         Communication_Start = False
         setMessage(1, "RS232Cケーブルが接続されていません。" & vbCrLf & _
                       "または食味計の電源がオフになっています。")
