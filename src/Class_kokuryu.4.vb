@@ -19,10 +19,10 @@ Partial Public Class Class_kokuryu
         ' averaged result, or 1 to 3 for a single measurement run. Each table gets its own Update,
         ' one after another. If a later table fails, the earlier ones stay written and the method
         ' still returns False.
+        ' One Recordset serves every table in turn. Opening a table only after the previous
+        ' one is closed is what lets this single object be reused.
+        Dim rs As New Recordset
         Try
-            ' One Recordset serves every table in turn. Opening a table only after the previous
-            ' one is closed is what lets this single object be reused.
-            Dim rs As New Recordset
 
             Dim ssql As String
             Dim iLengthB As Integer
@@ -1106,6 +1106,16 @@ Partial Public Class Class_kokuryu
             ' just False, with no detail on which table failed.
             Console.WriteLine(ex.Message)
             Console.WriteLine(ex.StackTrace)
+            Try
+                If rs.State <> ObjectStateEnum.adStateClosed Then
+                    If rs.EditMode <> EditModeEnum.adEditNone Then
+                        rs.CancelUpdate()
+                    End If
+                    rs.Close()
+                End If
+            Catch ex2 As Exception
+                Console.WriteLine(ex2.Message)
+            End Try
             Return False
         End Try
         ' Also reached when 米の種類 is none of "1", "2" or "3". In that case nothing is written and
