@@ -93,6 +93,8 @@ Partial Public Class Class_kokuryu
     ''' <returns>成否</returns>
     ''' <remarks></remarks>
     Public Function Save_Detail(ByRef dic As Class_Dictionary) As Boolean
+        Dim cnwk As Connection = Nothing
+        Dim rs As Recordset = Nothing
         Try
             Dim sPath As String
             Dim sFileName As String
@@ -100,7 +102,6 @@ Partial Public Class Class_kokuryu
             Dim sFile As String
             Dim sConnect As String
             Dim newCatalog As Catalog
-            Dim cnwk As Connection
             Dim newTable As Table
             Dim newColumn As Column
             Dim newKey As ADOX.Key
@@ -184,7 +185,6 @@ Partial Public Class Class_kokuryu
 
             cnwk = CType(newCatalog.ActiveConnection, Connection)
 
-            Dim rs As Recordset
             rs = New Recordset
             ' Option 2 opens the table by name; option 1 on the main-table queries runs SQL text.
             rs.Open(sFileName, cnwk, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, 2)
@@ -242,6 +242,17 @@ Partial Public Class Class_kokuryu
         Catch ex As Exception
             Console.WriteLine(ex.Message)
             Console.WriteLine(ex.StackTrace)
+            Try
+                If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then
+                    If rs.EditMode <> ADODB.EditModeEnum.adEditNone Then rs.CancelUpdate()
+                    rs.Close()
+                End If
+            Catch
+            End Try
+            Try
+                If cnwk IsNot Nothing AndAlso cnwk.State <> ADODB.ObjectStateEnum.adStateClosed Then cnwk.Close()
+            Catch
+            End Try
         End Try
         Return False
     End Function
