@@ -550,7 +550,7 @@ Partial Public Class Class_kokuryu
         Dim strPath As String
         Dim strTable As String
         Dim cate As ADOX.Catalog
-        Dim con As ADODB.Connection
+        Dim con As ADODB.Connection = Nothing
         Dim col As ADOX.Column
         Dim key As ADOX.Key
         Dim rst As ADODB.Recordset
@@ -623,6 +623,7 @@ Partial Public Class Class_kokuryu
                 key.RelatedTable = strTable         'テーブル名
                 key.Columns.Append("GazouNo",
                                     ADOX.DataTypeEnum.adVarWChar, 0)
+                cate.Tables(strTable).Keys.Append(key)
 
             Catch ex As Exception
 
@@ -707,6 +708,8 @@ Partial Public Class Class_kokuryu
             Console.WriteLine(ex.StackTrace)
 
             Return False
+        Finally
+            If con IsNot Nothing AndAlso con.State = ADODB.ObjectStateEnum.adStateOpen Then con.Close()
         End Try
 
 
