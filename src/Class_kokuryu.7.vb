@@ -60,7 +60,7 @@ Partial Public Class Class_kokuryu
                         timeoutCount += 1
                     End If
                     If timeoutCount > TIMEOUT_COUNT Then
-                        setMessage(1, String.Format("[Test]受信データが不足しています。必要数={0} 受信数={1}", 2 + IKKATSU_ONE_DATA_SIZE * dataCount, totalReceiveSize))
+                        setMessage(1, String.Format("[Test]受信データが不足しています。必要数={0} 受信数={1}", If(dataCount = Long.MinValue, "-", CStr(2 + IKKATSU_ONE_DATA_SIZE * dataCount)), totalReceiveSize))
                         Return False
                     End If
 
@@ -134,7 +134,7 @@ Partial Public Class Class_kokuryu
                 If b IsNot Nothing Then
                     Dim nWidth As Integer = ByteToInt16(b, 2, False)
                     For j As Integer = 4 To b.Length - 1 Step 2
-                        dic.Add("GazouHeight" & i, CStr(CInt(b(j))))
+                        dic.Add("GazouHeight" & i, CStr(ByteToInt16(b, j, False)))
                         dic.Add("GazouWidth" & i, CStr(nWidth))
                         i += 1
                     Next
