@@ -95,6 +95,8 @@ Partial Public Class Class_kokuryu
             ' RecordCount gives a real count only with the static cursor opened above. MoveFirst
             ' further down also needs that cursor to scroll back.
             If mRs1.RecordCount = 0 Then
+                mRs1.Close()
+                mCn1.Close()
                 Return (False)
             End If
 
@@ -135,6 +137,9 @@ Partial Public Class Class_kokuryu
             End Select
 
             If mRs3.RecordCount = 0 Then
+                mRs3.Close()
+                mRs1.Close()
+                mCn1.Close()
                 Return (False)
             End If
 
@@ -213,6 +218,9 @@ Partial Public Class Class_kokuryu
 
         Catch ex As Exception
             setMessage(1, "グラフデータ作成時にエラーが発生しました。")
+            If (mRs3.State And ObjectStateEnum.adStateOpen) <> 0 Then mRs3.Close()
+            If (mRs1.State And ObjectStateEnum.adStateOpen) <> 0 Then mRs1.Close()
+            If (mCn1.State And ObjectStateEnum.adStateOpen) <> 0 Then mCn1.Close()
             Return False
         End Try
 
@@ -418,6 +426,9 @@ Partial Public Class Class_kokuryu
                 Case 3
                     mCn6.RollbackTrans()
             End Select
+            mRs1.Close()
+            mRs3.Close()
+            mCn1.Close()
             Return False
         End Try
 
