@@ -149,15 +149,14 @@ Partial Public Class Class_kokuryu
     '
     '   備考      :  none
     '----------------------------------------------------------------------------
-    Function StrToLong(ByRef s As String) As Integer
+    Function StrToLong(ByRef s As String) As Long
         Dim ret As Long
 
         If Not Long.TryParse(s, ret) Then
             ret = 0
         End If
 
-        ' A Long outside the Integer range raises OverflowException here.
-        StrToLong = CInt(ret)
+        StrToLong = ret
     End Function
 
 #End Region
