@@ -54,9 +54,10 @@ Partial Public Class Form_DatabaseUpdate
                     RS.Update()
                     RS.MoveNext()
                 Loop
-                RS.Close()
             Catch ex As Exception
 
+            Finally
+                If (RS.State And ObjectStateEnum.adStateOpen) <> 0 Then RS.Close()
             End Try
         End If
 
