@@ -235,7 +235,7 @@ Partial Public Class Form_DatabaseUpdate
 
     End Sub
 
-    Private Sub btnStart_Click(sender As Object, e As EventArgs) Handles btnStart.Click
+    Private Async Sub btnStart_Click(sender As Object, e As EventArgs) Handles btnStart.Click
         ' Runs only from the start panel; once it is hidden, further clicks do nothing.
         If PanelStart.Visible = True Then
             btnStart.Enabled = False
@@ -247,9 +247,9 @@ Partial Public Class Form_DatabaseUpdate
             PanelProgress.Visible = True
 
             Dim regTask = Task.Run(Function() PrgRegisterDB())
-            ' Wait returns only after PrgRegisterDB ends; if it throws, Wait raises an
-            ' AggregateException here instead of giving a False result.
-            regTask.Wait()
+            ' Await resumes here only after PrgRegisterDB ends; if it throws, the exception
+            ' is raised here instead of giving a False result.
+            Await regTask
 
             If regTask.Result = True Then
                 PanelProgress.Visible = False
