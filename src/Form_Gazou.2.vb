@@ -81,8 +81,8 @@ Partial Public Class Form_Gazou
             Next k
 
             bFound = False
-            For k = 100 To 300 Step 100
-                If htValidGazou.ContainsKey((k + cmbHeikinNormal.SelectedIndex)) Then
+            For n = 10 To 50 Step 10
+                If htValidGazou.ContainsKey((cmbHeikinNormal.SelectedIndex * 100 + n)) Then
                     bFound = True
                     Exit For
                 End If
