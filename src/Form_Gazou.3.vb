@@ -313,7 +313,9 @@ Partial Public Class Form_Gazou
             Console.WriteLine(Path)
             Try
                 Dim fs As New System.IO.FileStream(Path, System.IO.FileMode.Open, IO.FileAccess.Read)
-                img = Image.FromStream(fs)
+                Using tmp As Image = Image.FromStream(fs)
+                    img = New Bitmap(tmp)
+                End Using
                 fs.Close()
             Catch ex As Exception
                 ' A missing or unreadable file leaves Img2 as Nothing, and the views then draw
@@ -366,6 +368,7 @@ Partial Public Class Form_Gazou
                                New Rectangle(0, 0, img.Width, height), _
                                New Rectangle(0, y, img.Width, height), _
                                GraphicsUnit.Pixel)
+                        gr.Dispose()
                         cnt += 1
                     Next
 
@@ -482,6 +485,9 @@ Partial Public Class Form_Gazou
                 Dim PictureA As PictureBox
                 Label1 = CType(Me.panel通常画像.Controls("Label1_" & row), Label)
                 PictureA = CType(Me.panel通常画像.Controls("PictureA_" & row), PictureBox)
+                If Not PictureA.Image Is Nothing Then
+                    PictureA.Image.Dispose()
+                End If
                 PictureA.Image = Nothing
 
                 Img3 = New Bitmap(PictureA.Width, PictureA.Height)
@@ -524,6 +530,7 @@ Partial Public Class Form_Gazou
                     End If
                 End If
 
+                gr.Dispose()
                 PictureA.Update()
                 Label1.Update()
             Next
@@ -628,9 +635,9 @@ Partial Public Class Form_Gazou
                 End If
             Next row
 
-            ' The scroll bar is kept on the row that holds the current first tile. CInt rounds the
-            ' row value, for example 24 / 10 = 2.4 becomes 2.
-            Call SetScrollBarMinMax(CInt(nStartNo / nColumn))
+            ' The scroll bar is kept on the row that holds the current first tile. Integer division
+            ' gives the row, for example 24 \ 10 = 2.
+            Call SetScrollBarMinMax(CInt(nStartNo \ nColumn))
 
             Me.panel通常画像.Update()
 
@@ -677,6 +684,7 @@ Partial Public Class Form_Gazou
 
                 ' The sheet holds 25 tiles per row, each 100 × 150 px. For example, 60 tiles give
                 ' 2500 × 450, and fewer than 25 give a single row of i × 100 px.
+                If i = 0 Then Exit Sub
                 If i < 25 Then
                     imgWidth = i * 100
                     imgHeight = 150
@@ -730,6 +738,8 @@ Partial Public Class Form_Gazou
             End If
 
             bmp.Save(SaveFileDialog1.FileName, ImageFormat.Jpeg)
+            gr.Dispose()
+            bmp.Dispose()
         End If
 
     End Sub
