@@ -49,6 +49,7 @@ Public Class Form_IkkatuKomeKantei
                         mRecordList = m_Sokutei.GetFileList
                         If mRecordList.Count <= 0 Then
                             mState = STATE.FAILED
+                            Exit Select
                         End If
 
                         mRecordCount = mRecordList.Count
@@ -103,9 +104,11 @@ Public Class Form_IkkatuKomeKantei
                             Dim rs As ADODB.Recordset = mCn2.Execute(strSQL01)
 
                             If rs.EOF = False Then
+                                rs.Close()
                                 mState = STATE.RECEIVE
                                 Exit Select
                             End If
+                            rs.Close()
 
                             frmMainSokutei.insDataW()
 
@@ -113,8 +116,9 @@ Public Class Form_IkkatuKomeKantei
 
                             rs = mCn2.Execute(strSQL03)
                             m_Sokutei.SetSampleNo(rs.Fields(0).Value)
+                            rs.Close()
                         Catch ex As Exception
-                            mState = STATE.RECEIVE
+                            mState = STATE.FAILED
                             Exit Select
                         End Try
                     ElseIf cmdsw1 = 1 And dicMain("米の種類") = "1" Then
@@ -124,9 +128,11 @@ Public Class Form_IkkatuKomeKantei
                             Dim rs As ADODB.Recordset = mCn4.Execute(strSQL01)
 
                             If rs.EOF = False Then
+                                rs.Close()
                                 mState = STATE.RECEIVE
                                 Exit Select
                             End If
+                            rs.Close()
 
                             frmMainSokutei.insDataB()
 
@@ -134,8 +140,9 @@ Public Class Form_IkkatuKomeKantei
 
                             rs = mCn4.Execute(strSQL03)
                             m_Sokutei.SetSampleNo(rs.Fields(0).Value)
+                            rs.Close()
                         Catch ex As Exception
-                            mState = STATE.RECEIVE
+                            mState = STATE.FAILED
                             Exit Select
                         End Try
                     Else
@@ -308,6 +315,10 @@ Public Class Form_IkkatuKomeKantei
             setMessage(1, "判別器にエラーが発生しました。")
             m_Sokutei.Communication_End()
             mState = STATE.IDLE
+            SSRibbon_Start.Visible = False
+            SSRibbon_Cancel.Visible = False
+            SSRibbon_Close.Visible = True
+            SSRibbon_Close.Enabled = True
         End Try
         mTimerLock = False
     End Sub
