@@ -69,6 +69,7 @@ Public Class Form_QRChoose
         ' strLogicalOp is passed on as the encoder's character set.
         Dim strQR = GetQRCodeString(cmdsw1, nQRNumber, frmMainSokutei.dic分類, strLogicalOp)
 
+        Dim oldImage = Me.picQRCode.Image
         If strQR <> String.Empty Then
 
             'ビットマップクラスとしてみたいので Bitmap で取得します
@@ -88,6 +89,7 @@ Public Class Form_QRChoose
             ' With no image, picQRCode_Paint draws the placeholder message instead.
             Me.picQRCode.Image = Nothing
         End If
+        If oldImage IsNot Nothing Then oldImage.Dispose()
 
 
         ' The index is 0-based and the label is 1-based: index 2 shows "QRコード 3".
@@ -118,6 +120,7 @@ Public Class Form_QRChoose
             e.Graphics.FillRectangle(SystemBrushes.ButtonFace, Me.picQRCode.ClientRectangle)
             e.Graphics.DrawString("QRコード項目が未指定です。", ftQR, Brushes.Black, Me.picQRCode.ClientRectangle, sf)
             ftQR.Dispose()
+            sf.Dispose()
         End If
     End Sub
 
