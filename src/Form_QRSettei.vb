@@ -121,6 +121,9 @@ Public Class Form_QRSettei
             rcMoji.Offset(0, 30)
         Next
 
+        fnt.Dispose()
+        ssfcOut_H.Dispose()
+        ssfcMoji_V.Dispose()
         g = Nothing
 
     End Sub
@@ -165,6 +168,9 @@ Public Class Form_QRSettei
             rcMoji.Offset(0, 30)
         Next
 
+        fnt.Dispose()
+        ssfcOut_H.Dispose()
+        ssfcMoji_V.Dispose()
         g = Nothing
 
     End Sub
@@ -212,6 +218,7 @@ Public Class Form_QRSettei
     Private Sub Btn_SetFreeItemTitle_Click(sender As Object, e As EventArgs) Handles Btn_SetFreeItemTitle.Click
         '自由項目のタイトルを設定
         If GcTabControl1.SelectedIndex = 0 Then '玄米用自由項目の登録
+            If arGenmaiEdit.Count < 14 Then Exit Sub
             arGenmaiEdit(7).Text = frmMainSettei.txtJkoumoku_0.Text
             arGenmaiEdit(8).Text = frmMainSettei.txtJkoumoku_1.Text
             arGenmaiEdit(9).Text = frmMainSettei.txtJkoumoku_2.Text
@@ -220,6 +227,7 @@ Public Class Form_QRSettei
             arGenmaiEdit(12).Text = frmMainSettei.txtJkoumoku_5.Text
             arGenmaiEdit(13).Text = frmMainSettei.txtJkoumoku_6.Text
         Else '精米用自由項目の登録
+            If arSeimaiEdit.Count < 14 Then Exit Sub
             arSeimaiEdit(7).Text = frmMainSettei.txtJkoumoku_0.Text
             arSeimaiEdit(8).Text = frmMainSettei.txtJkoumoku_1.Text
             arSeimaiEdit(9).Text = frmMainSettei.txtJkoumoku_2.Text
