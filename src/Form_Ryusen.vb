@@ -569,6 +569,7 @@ Public Class Form_Ryusen
                     rsQ1.MoveNext()
                 Loop
                 rsQ1.Close()
+                mCn2.Close()
 
             End If
 
@@ -803,7 +804,7 @@ Public Class Form_Ryusen
         ElseIf s3 = 0.05 Then
             If (dData(0, 0) - Int(CDbl(CStr(dData(0, 0))) / 0.05) * 0.05) = 0 Then Mj = True
         ElseIf s3 = 0.1 Then
-            If (dData(0, 0) - Int(CDbl(CStr(dData(0, 0))) / 0.1!) * 0.1) = 0 Then Mj = True
+            If (dData(0, 0) - Int(CDbl(CStr(dData(0, 0))) / 0.1) * 0.1) = 0 Then Mj = True
         ElseIf s3 = 0.5 Then
             If (dData(0, 0) - Int(CDbl(CStr(dData(0, 0))) / 0.5) * 0.5) = 0 Then Mj = True
         ElseIf s3 = 1 Then
@@ -905,7 +906,9 @@ Public Class Form_Ryusen
         ' A new bitmap replaces the PictureBox image on each call. The image of VSDraw2 is the one
         ' pdc1_PrintPage places on the page.
         Dim objBMP As Image = New Bitmap(vd.Width, vd.Height)
+        Dim oldImg As Image = vd.Image
         vd.Image = objBMP
+        If oldImg IsNot Nothing Then oldImg.Dispose()
 
         Dim gr As Graphics = Graphics.FromImage(vd.Image)
 
@@ -919,6 +922,7 @@ Public Class Form_Ryusen
 
             '表記フォントサイズと座標位置の設定
             Dim ff1 As New System.Drawing.Font("ＭＳ ゴシック", 11, System.Drawing.FontStyle.Regular, GraphicsUnit.Point)
+            ff1.Dispose()
             If bPrint Then
                 ff1 = New System.Drawing.Font("ＭＳ ゴシック", 16, System.Drawing.FontStyle.Regular, GraphicsUnit.Point)
             Else
@@ -1007,6 +1011,7 @@ Public Class Form_Ryusen
                             API_Hatch2 = New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.Horizontal, System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer)), System.Drawing.Color.White)
 
                             .FillRectangle(API_Hatch2, x1 * f, y1 * d, (x2 - x1) * f, (0 - (y1 - s2)) * d)
+                            API_Hatch2.Dispose()
 
                             .DrawRectangle(p, x1 * f, y1 * d, (x2 - x1) * f, (0 - (y1 - s2)) * d)
                         Else
@@ -1024,6 +1029,7 @@ Public Class Form_Ryusen
                         If bPrint Then
                             API_Hatch2 = New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.Vertical, System.Drawing.Color.FromArgb(128, 128, 128), System.Drawing.Color.White)
                             .FillRectangle(API_Hatch2, x1 * f, y1 * d, (x2 - x1) * f, (0 - (y1 - s2)) * d)
+                            API_Hatch2.Dispose()
                             .DrawRectangle(p, x1 * f, y1 * d, (x2 - x1) * f, (0 - (y1 - s2)) * d)
                         Else
                             API_Hatch.Color = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer))
@@ -1043,6 +1049,7 @@ Public Class Form_Ryusen
                         If bPrint Then
                             API_Hatch2 = New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.BackwardDiagonal, System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer)), System.Drawing.Color.White)
                             .FillRectangle(API_Hatch2, x1 * f, y1 * d, (x2 - x1) * f, (0 - (y1 - s2)) * d)
+                            API_Hatch2.Dispose()
                             .DrawRectangle(p, x1 * f, y1 * d, (x2 - x1) * f, (0 - (y1 - s2)) * d)
                         Else
                             API_Hatch.Color = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
@@ -1051,6 +1058,7 @@ Public Class Form_Ryusen
                         End If
                     End If
 
+                    API_Hatch.Dispose()
                 End If
 
                 ' ************************
@@ -1146,7 +1154,11 @@ Public Class Form_Ryusen
             .DrawLine(p, 0, 0, 1000 * f, 0)
             p.Width = 2
             .DrawLine(p, 0, 0, 0, 1000 * d)
+            p.Dispose()
+            ff1.Dispose()
         End With
+        gr.Dispose()
+        Ao.Dispose()
 
     End Sub
 
@@ -1184,7 +1196,12 @@ Public Class Form_Ryusen
         Dim f1S0021 As frmS0021 = New frmS0021
         Dim p01 As New System.Drawing.Printing.PrinterSettings
 
-        p01.PrinterName = System.Drawing.Printing.PaperKind.A4Rotated.ToString 'パスが通っている場合
+        For Each ps As System.Drawing.Printing.PaperSize In pdc1.PrinterSettings.PaperSizes   'A4横に設定
+            If ps.Kind = System.Drawing.Printing.PaperKind.A4 Then
+                pdc1.DefaultPageSettings.PaperSize = ps
+                Exit For
+            End If
+        Next
         pdc1.DefaultPageSettings.Landscape = True
 
         'プリンタドキュメントとPrintControlを関連づける
@@ -1276,8 +1293,8 @@ Public Class Form_Ryusen
         ' page is drawn.
         str3 = "SELECT 単票ヘッダー,単票フッター FROM 初期値 "
         rec = mCn1.Execute(str3)
-        str1 = rec.Fields("単票ヘッダー").Value     '単票ヘッダー
-        str2 = rec.Fields("単票フッター").Value     '単票フッター
+        str1 = fncNullString(rec.Fields("単票ヘッダー").Value, "")     '単票ヘッダー
+        str2 = fncNullString(rec.Fields("単票フッター").Value, "")     '単票フッター
         rec.Close()
 
 
