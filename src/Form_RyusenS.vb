@@ -86,6 +86,10 @@ Public Class Form_RyusenS
         cButtonName = CType(sender, GrapeCity.Win.Buttons.GcShapeButton)
 
         Call Check_USBKEY()
+        If cmdsw1 = 3 Then
+            Me.Close()
+            Exit Sub
+        End If
         Me.Cursor = Cursors.WaitCursor
         If Check_Proc() = True Then
             With Form_Ryusen
