@@ -251,7 +251,7 @@ L0:
         'ファイルオープン(I / O用記録サイズ設定)
         FileOpen(sFile, sLogFile, OpenMode.Binary)
         For i = 0 To nReadBytes - 1
-            FilePut(sFile, strMessage(i))
+            FilePut(sFile, strMessage(i), nBytes + i + 1)
         Next
         'ファイルを閉じる
         FileClose(sFile)
