@@ -34,6 +34,7 @@ Partial Public Class frmS0034
             Dim gr As System.Drawing.Graphics = e.Graphics
             myPen = New Pen(System.Drawing.Color.Black)
             myPen.Width = 0.1F
+            myPen.Dispose()
 
             ' intCol is the vertical position: rows start at 50 and sit 10 apart, so j = 3 is
             ' drawn at 80.
@@ -56,6 +57,7 @@ Partial Public Class frmS0034
             ' Columns run left to right, each starting one unit past the previous cell's width:
             ' sample number 5–18, receipt number from 19.
             Cnt = Cnt + 14
+            GothicFont27B.Dispose()
             GothicFont27B = New Font("ＭＳ ゴシック", 7, FontStyle.Bold, GraphicsUnit.Point)
             '受付番号
             If (modFnc.fncNullDataL(RS3.Fields("食味測定受付番号").Value, -1)) <> -1 Then
@@ -106,6 +108,7 @@ Partial Public Class frmS0034
                 Call NextRecord(True)
             End If
         Next
+        GothicFont27B.Dispose()
 
     End Sub
 
