@@ -7,9 +7,9 @@ Partial Public Class frmMainIchiran
     ''' when no settings row exists, or on an error.
     ''' </summary>
     Public Function fnc_SpreadChg() As Integer
+        Dim rs As New ADODB.Recordset
         Try
 
-            Dim rs As New ADODB.Recordset
             Dim cn As ADODB.Connection
             Dim iIdx As Integer
             Dim sTable As String
@@ -125,7 +125,7 @@ Partial Public Class frmMainIchiran
                             ' MasFlags_O bit is set: 1 for 食味値, 2 for タンパク質 or D/W/A, 4 for 水分, 8
                             ' for アミロース, 16 for 脂肪酸度.
                             If cmdsw1 = 3 Then
-                                Select Case rs.Fields("項目" & iCol).Value
+                                Select Case fncNullString(rs.Fields("項目" & iCol).Value, "")
                                     Case "食味値"
                                         If ((MasFlags_O And 1) = 0) Then bolSonohokaChk2 = False
                                     Case "アミロース"
@@ -177,6 +177,7 @@ Partial Public Class frmMainIchiran
             Return -1
 
         Catch ex As Exception
+            If (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
             MsgBox(ex.Message & ex.StackTrace)
             Return 0
         End Try
@@ -396,6 +397,8 @@ Partial Public Class frmMainIchiran
         Dim fnt As Font = New Font("MS UI Gothic", 20, FontStyle.Bold, GraphicsUnit.Pixel)
         ' The caption is centred in both directions within the picture box bounds.
         e.Graphics.DrawString(MasName_Sokutei, fnt, Brushes.Black, New Rectangle(0, 0, Image_SonohokaS.Width, Image_SonohokaS.Height), sf)
+        fnt.Dispose()
+        sf.Dispose()
 
     End Sub
 
