@@ -177,11 +177,12 @@ PensFin:
 
       Dim Haba As Single
       .ColumnCount = 150
-      ' The column count is raised to the 150 maximum first so that every index written in the
-      ' loop is valid; it is trimmed to the columns actually used after the loop.
+      ' The column count starts at 150 and is raised in the loop whenever an index would pass it;
+      ' it is trimmed to the columns actually used after the loop.
       For i As Long = 1 To 150
 
         Haba = KensakusData(i).Haba
+        If setcol >= .ColumnCount Then .ColumnCount = setcol + 1
         Console.WriteLine("{2},{0},{1}", i, KensakusData(i).Koumoku, Haba)
         Select Case KensakusData(i).Koumoku
 
@@ -301,6 +302,7 @@ PensFin:
             If mUsbMode = USB_MODE.KANTEI_UNIT Then
               If HashSpread.ContainsKey(KensakusData(i).Koumoku) = True Then
                 For Each strKoumokuPart As String In HashSpread.Item(KensakusData(i).Koumoku)
+                  If setcol >= .ColumnCount Then .ColumnCount = setcol + 1
 
                   '上下左右から成っていれば、分割コードを代入する
                   .ColumnHeader.Cells(0, setcol).Text = strKoumokuPart
@@ -322,6 +324,7 @@ PensFin:
             ' starts at 9.
             If HashSpread.ContainsKey(KensakusData(i).Koumoku) = True Then
               For Each strKoumokuPart As String In HashSpread.Item(KensakusData(i).Koumoku)
+                If setcol >= .ColumnCount Then .ColumnCount = setcol + 1
 
                 '上下左右から成っていれば、分割コードを代入する
                 .ColumnHeader.Cells(0, setcol).Text = strKoumokuPart
