@@ -306,9 +306,13 @@ Partial Public Class frmMainIchiran
                     Else
                         .Rows(i).Visible = True			'add 20190604
                     End If
+                ElseIf (strWk = "米鑑定ユニット受付番号" OrElse strWk = "米鑑定ユニット測定日付" OrElse strWk = "容積重" _
+                OrElse strWk = "水分(米鑑定)" OrElse strWk = "水分標準偏差(米鑑定)" OrElse strWk = "米鑑定ユニット機体番号" OrElse strWk = "米鑑定ユニット精度確認日" _
+                    OrElse strWk = "米鑑定ユニットUUID" OrElse strWk = "目視判定" OrElse strWk = "米鑑定ユニット型式") AndAlso mUsbMode <> USB_MODE.KANTEI_UNIT Then
+                    .Rows(i).Visible = False
                 Else
-                    ' Every other item is set visible. This does not depend on cmdsw1, MasFlags_O
-                    ' or the USB mode.
+                    ' Every other item is set visible. This does not depend on cmdsw1 or
+                    ' MasFlags_O.
                     .Rows(i).Visible = True				'add 20190604
                 End If
             Next i
@@ -388,6 +392,10 @@ Partial Public Class frmMainIchiran
                         .Rows(i).Visible = True			'add 20190604
                     End If
 
+                ElseIf (strWk = "米鑑定ユニット受付番号" OrElse strWk = "米鑑定ユニット測定日付" OrElse strWk = "容積重" _
+                OrElse strWk = "水分(米鑑定)" OrElse strWk = "水分標準偏差(米鑑定)" OrElse strWk = "米鑑定ユニット機体番号" OrElse strWk = "米鑑定ユニット精度確認日" _
+                    OrElse strWk = "米鑑定ユニットUUID" OrElse strWk = "目視判定" OrElse strWk = "米鑑定ユニット型式") AndAlso mUsbMode <> USB_MODE.KANTEI_UNIT Then
+                    .Rows(i).Visible = False
                 Else
                     .Rows(i).Visible = True				'add 20190604
                 End If
