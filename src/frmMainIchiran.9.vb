@@ -99,6 +99,7 @@ Partial Public Class frmMainIchiran
                     If Len(strImgNon) > 0 Then
                         ' Output mode overwrites an existing CSV with the same name.
                         FileOpen(gu8FileNum, strJudgeDtlFile, OpenMode.Output)
+                        Try
 
                         ' WriteLine separates values with commas and quotes strings, so the header
                         ' row matches the data rows.
@@ -130,7 +131,14 @@ Partial Public Class frmMainIchiran
                             rr.MoveNext()
                         Loop
                         rr.Close()
-                        FileClose(gu8FileNum)
+                        Catch
+                            Me.Cursor = System.Windows.Forms.Cursors.Default
+                            Throw
+                        Finally
+                            FileClose(gu8FileNum)
+                            If rr IsNot Nothing AndAlso rr.State <> ADODB.ObjectStateEnum.adStateClosed Then rr.Close()
+                            If Cn2 IsNot Nothing AndAlso Cn2.State <> ADODB.ObjectStateEnum.adStateClosed Then Cn2.Close()
+                        End Try
                     End If
 
                     ' k advances even when no detail file was found, which keeps later checked
