@@ -138,6 +138,7 @@ Partial Public Class frmMainKensaku
                                 strMojiDB2 = SSpanel.Controls("imText1_T" & I).Text
                                 ' The combo shows names, so each name is turned into its code.
                                 ' When a name appears more than once, the last match wins.
+                                lngMCode1 = 0 : lngMCode2 = 0
                                 Select Case VB.Mid(strItemName, 1, 1)
                                     Case "d"
                                         For MCode = 0 To UBound(MenuData1, 1)
@@ -205,6 +206,7 @@ Partial Public Class frmMainKensaku
                                 strMojiDB1 = SSpanel.Controls("imText1_F" & I).Text
                                 strMojiDB2 = SSpanel.Controls("imText1_T" & I).Text
 
+                                lngMCode1 = 0 : lngMCode2 = 0
                                 For MCode = 0 To UBound(MenuData6, 1)
                                     If strMojiDB1 = MenuData6(MCode).strMeisyou Then
                                         lngMCode1 = MenuData6(MCode).lngCode
