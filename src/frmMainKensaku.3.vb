@@ -433,7 +433,7 @@ Partial Public Class frmMainKensaku
                     .Cells(iRow, iCol).CellType = comboStyle
                     .Cells(iRow, iCol).HorizontalAlignment = CellHorizontalAlignment.Left
                     .Cells(iRow, iCol).VerticalAlignment = CellVerticalAlignment.Center
-                    .Cells(iRow, iCol).Text = CStr(Rs3.Fields(sTableName & "_米鑑定.受付番号").Value)
+                    .Cells(iRow, iCol).Text = fncNullString(Rs3.Fields(sTableName & "_米鑑定.受付番号").Value, "")
                 Case "米鑑定ユニット測定日付"
 
                     If mUsbMode <> USB_MODE.KANTEI_UNIT Then
@@ -575,14 +575,14 @@ Partial Public Class frmMainKensaku
                     .Cells(iRow, iCol).VerticalAlignment = CellVerticalAlignment.Center
 
                     ' The result is built from three parts. First come nine zeros. Next is the
-                    ' machine number, left-padded with zeros to 9 digits. Last is the yyMMddhhmmss
+                    ' machine number, left-padded with zeros to 9 digits. Last is the yyMMddHHmmss
                     ' measurement date, left-padded to 14 characters. The total is 32 characters,
                     ' the same length as a UUID with its hyphens removed. For example, machine 123
                     ' gives "000000000" + "000000123" + "00" followed by the 12 date digits. A
                     ' missing date gives 14 zeros.
                     .Cells(iRow, iCol).Text = "000000000" +
                     Strings.Right("000000000" + fncNullDataL(Rs1("機体番号").Value, "0").ToString, 9) +
-                    Strings.Right("00000000000000" + fncNullDateS(Rs1("測定日付").Value, "yyMMddhhmmss", ""), 14)
+                    Strings.Right("00000000000000" + fncNullDateS(Rs1("測定日付").Value, "yyMMddHHmmss", ""), 14)
 
                 Case "目視判定"
                     If mUsbMode <> USB_MODE.KANTEI_UNIT Then
