@@ -36,6 +36,7 @@ Partial Public Class frmMainKensaku
         Dim strTWhere As String
         Dim lngFCode As Long
         Dim lngTCode As Long
+        Dim sDateWhere As String = ""
 
         'テーブルリストよりレコードのSQL作成処理
         sSQL1 = "SELECT "
@@ -156,66 +157,82 @@ Partial Public Class frmMainKensaku
                                     strTWhere = SSPanel.Controls.Item("imText1_T" & nIndex).Text
                                     Dim First As String
                                     First = Mid(sText, 1, 1)
+                                    Dim bFFound As Boolean = False
+                                    Dim bTFound As Boolean = False
                                     Select Case First
                                         Case "d", "D"
                                             ' Maps the displayed names to codes, and the last
-                                            ' matching row wins. A name with no match leaves
-                                            ' lngFCode or lngTCode at the value from an earlier
-                                            ' entry, or at 0 for the first one.
+                                            ' matching row wins. A name with no match raises
+                                            ' an error below.
                                             For i As Long = 0 To UBound(MenuData1)
                                                 If (strFWhere = MenuData1(i).strMeisyou) Then
                                                     lngFCode = MenuData1(i).lngCode
+                                                    bFFound = True
                                                 End If
                                                 If (strTWhere = MenuData1(i).strMeisyou) Then
                                                     lngTCode = MenuData1(i).lngCode
+                                                    bTFound = True
                                                 End If
                                             Next
                                         Case "e", "E"
                                             For i As Long = 0 To UBound(MenuData2)
                                                 If (strFWhere = MenuData2(i).strMeisyou) Then
                                                     lngFCode = MenuData2(i).lngCode
+                                                    bFFound = True
                                                 End If
                                                 If (strTWhere = MenuData2(i).strMeisyou) Then
                                                     lngTCode = MenuData2(i).lngCode
+                                                    bTFound = True
                                                 End If
                                             Next
                                         Case "f", "F"
                                             For i As Long = 0 To UBound(MenuData3)
                                                 If (strFWhere = MenuData3(i).strMeisyou) Then
                                                     lngFCode = MenuData3(i).lngCode
+                                                    bFFound = True
                                                 End If
                                                 If (strTWhere = MenuData3(i).strMeisyou) Then
                                                     lngTCode = MenuData3(i).lngCode
+                                                    bTFound = True
                                                 End If
                                             Next
                                         Case "g", "G"
                                             For i As Long = 0 To UBound(MenuData4)
                                                 If (strFWhere = MenuData4(i).strMeisyou) Then
                                                     lngFCode = MenuData4(i).lngCode
+                                                    bFFound = True
                                                 End If
                                                 If (strTWhere = MenuData4(i).strMeisyou) Then
                                                     lngTCode = MenuData4(i).lngCode
+                                                    bTFound = True
                                                 End If
                                             Next
                                         Case "h", "H"
                                             For i As Long = 0 To UBound(MenuData5)
                                                 If (strFWhere = MenuData5(i).strMeisyou) Then
                                                     lngFCode = MenuData5(i).lngCode
+                                                    bFFound = True
                                                 End If
                                                 If (strTWhere = MenuData5(i).strMeisyou) Then
                                                     lngTCode = MenuData5(i).lngCode
+                                                    bTFound = True
                                                 End If
                                             Next
                                         Case "i", "I"
                                             For i As Long = 0 To UBound(MenuData6)
                                                 If (strFWhere = MenuData6(i).strMeisyou) Then
                                                     lngFCode = MenuData6(i).lngCode
+                                                    bFFound = True
                                                 End If
                                                 If (strTWhere = MenuData6(i).strMeisyou) Then
                                                     lngTCode = MenuData6(i).lngCode
+                                                    bTFound = True
                                                 End If
                                             Next
                                     End Select
+                                    If Not bFFound Or Not bTFound Then
+                                        Throw New ArgumentException("No menu entry matches the range: " & Mid(sText, 2))
+                                    End If
                                     Select Case First
                                         ' Menu 6 codes are compared as quoted text, while the
                                         ' other menus compare as numbers.
@@ -266,6 +283,7 @@ Partial Public Class frmMainKensaku
                         ' only into sSQL2, other uppercase codes only into sSQL4. An unchecked
                         ' entry appends an empty string.
                         If Char.ToUpper(sText(0)) = "B" Then
+                            sDateWhere = sDateWhere & sFrom
                             sSQL1 = sSQL1 & sFrom
                             sSQL2 = sSQL2 & sFrom
                             sSQL3 = sSQL3 & sFrom
@@ -288,6 +306,7 @@ Partial Public Class frmMainKensaku
         Catch ex As Exception
             Console.WriteLine(ex.StackTrace)
             Console.WriteLine(ex.Message)
+            Throw
         End Try
 
         '並び順SQL作成
@@ -295,8 +314,8 @@ Partial Public Class frmMainKensaku
         sSQL2 = sSQL2 & " ORDER BY " & sName & "_Main.Sort"
         sSQL4 = sSQL4 & " ORDER BY " & sName & "_Main.Sort"
 
-        ' sSQL3 is rebuilt here from the 5002 columns and the same joins only, so no range filter
-        ' reaches it. When 5002 is empty it stays "" and the sub ends after the other three
+        ' sSQL3 is rebuilt here from the 5002 columns and the same joins, and only the date
+        ' filters are appended to it. When 5002 is empty it stays "" and the sub ends after the other three
         ' queries already have ORDER BY.
         sSQL3 = ""
         For Each key In Hash.Item(5002)
@@ -322,6 +341,7 @@ Partial Public Class frmMainKensaku
             sSQL3 = sSQL3 & " AND " & sName & "_Main.サンプルNo = " & sName & "_" & Hash.Item(5000)(lngCnt) & ".サンプルNo"
         Next lngCnt
 
+        sSQL3 = sSQL3 & sDateWhere
         sSQL3 = sSQL3 & " ORDER BY " & sName & "_Main.Sort"
     End Sub
 End Class
