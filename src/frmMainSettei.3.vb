@@ -205,10 +205,11 @@ L0:
         ' updData runs only when updSpread returns 0.
         If updSpread() = 0 Then
             updData()
+            Me.Cursor = Cursors.Default
+            MessageBox.Show("設定を保存しました。")
         End If
 
         Me.Cursor = Cursors.Default
-        MessageBox.Show("設定を保存しました。")
 
     End Sub
 
