@@ -293,7 +293,7 @@ Partial Public Class frmMainSettei
             KomeKanteiHyouji_Suibun = True
             STR1 = STR1 & "1"
         Else
-            KomeKanteiHyouji_Suibun = True
+            KomeKanteiHyouji_Suibun = False
             STR1 = STR1 & "0"
         End If
 
@@ -301,35 +301,35 @@ Partial Public Class frmMainSettei
             KomeKanteiPrint_Nagasa = True
             STR1 = STR1 & "1"
         Else
-            KomeKanteiPrint_Nagasa = True
+            KomeKanteiPrint_Nagasa = False
             STR1 = STR1 & "0"
         End If
         If chkKomeKanteiPrintHaba.Checked = True Then
             KomeKanteiPrint_Haba = True
             STR1 = STR1 & "1"
         Else
-            KomeKanteiPrint_Haba = True
+            KomeKanteiPrint_Haba = False
             STR1 = STR1 & "0"
         End If
         If chkKomeKanteiPrintAtumi.Checked = True Then
             KomeKanteiPrint_Atsumi = True
             STR1 = STR1 & "1"
         Else
-            KomeKanteiPrint_Atsumi = True
+            KomeKanteiPrint_Atsumi = False
             STR1 = STR1 & "0"
         End If
         If chkKomeKanteiPrintHakudo.Checked = True Then
             KomeKanteiPrint_Hakudo = True
             STR1 = STR1 & "1"
         Else
-            KomeKanteiPrint_Hakudo = True
+            KomeKanteiPrint_Hakudo = False
             STR1 = STR1 & "0"
         End If
         If chkKomeKanteiPrintSuibun.Checked = True Then
             KomeKanteiPrint_Suibun = True
             STR1 = STR1 & "1"
         Else
-            KomeKanteiPrint_Suibun = True
+            KomeKanteiPrint_Suibun = False
             STR1 = STR1 & "0"
         End If
         strSql = strSql & " , 初期値.FLAGS_米鑑定表示項目 = '" & STR1 & "'"
