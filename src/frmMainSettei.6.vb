@@ -82,12 +82,14 @@ Partial Public Class frmMainSettei
     Private Function updSpread() As Integer
 
         Dim strMsg As String
+        Dim intSave7 As Integer = intCount7
 
-        ' intCount7 drops by one on every call, never below zero. This happens even when a check
-        ' below ends the save.
+        ' intCount7 is lowered by one for the duration of this call, never below zero, and is
+        ' restored on every exit, including when a check below ends the save.
         If intCount7 > 0 Then
             intCount7 = intCount7 - 1
         End If
+        Try
 
 
         ' chkSpace reports through errSw, not through its return value.
@@ -165,6 +167,9 @@ Partial Public Class frmMainSettei
 
         Call insMaster6()   '自由項目４
 
+        Finally
+            intCount7 = intSave7
+        End Try
     End Function
 
     Private Sub updMaster1()
