@@ -103,9 +103,10 @@ Partial Public Class frmMainSokutei
             mFormSyokumi = Form_SokuteiS
             Form_SokuteiS.Show(Me) 'コマンドスイッチをパラメータで渡すためModellessに。
         Catch ex As Exception
-            ' Any failure here is swallowed without a message. Only the cursor, the flag and the
-            ' lock are restored.
+            ' Any failure here shows the error text, and the cursor, the flag and the lock are
+            ' restored.
             Me.Cursor = System.Windows.Forms.Cursors.Default
+            Call setErrMessage(1, ex.Message)
             blnSyokumiSokutei = False
             Call fncLockUnlock(True, 1)
             Exit Sub
@@ -328,14 +329,14 @@ Partial Public Class frmMainSokutei
             End If
 
             If chkNyuryoku1() <> 0 Then
-                Me.Cursor = System.Windows.Forms.Cursors.Hand
+                Me.Cursor = System.Windows.Forms.Cursors.Default
                 blnKokuryuSokutei = False
                 Call fncLockUnlock(True, 1)
                 Exit Sub
             End If
 
             If chkNyuryoku2() <> 0 Then
-                Me.Cursor = System.Windows.Forms.Cursors.Hand
+                Me.Cursor = System.Windows.Forms.Cursors.Default
                 blnKokuryuSokutei = False
                 Call fncLockUnlock(True, 1)
                 Exit Sub
@@ -546,6 +547,10 @@ Partial Public Class frmMainSokutei
                 Case 3
 
                     '改版時：大粒はカット
+                    Me.Cursor = System.Windows.Forms.Cursors.Default
+                    blnKokuryuSokutei = False
+                    Call fncLockUnlock(True, 1)
+                    Exit Sub
 
             End Select
 
@@ -562,9 +567,10 @@ Partial Public Class frmMainSokutei
 
 
         Catch ex As Exception
-            ' As in SyokumiStart, an exception is swallowed and only the cursor, the flag and the
-            ' lock are restored.
+            ' As in SyokumiStart, an exception shows the error text, and the cursor, the flag and
+            ' the lock are restored.
             Me.Cursor = System.Windows.Forms.Cursors.Default
+            Call setErrMessage(1, ex.Message)
             blnKokuryuSokutei = False
             Call fncLockUnlock(True, 1)
             Exit Sub
@@ -604,14 +610,14 @@ Partial Public Class frmMainSokutei
             End If
 
             If chkNyuryoku1() <> 0 Then
-                Me.Cursor = System.Windows.Forms.Cursors.Hand
+                Me.Cursor = System.Windows.Forms.Cursors.Default
                 blnKokuryuSokutei = False
                 Call fncLockUnlock(True, 1)
                 Exit Sub
             End If
 
             If chkNyuryoku2() <> 0 Then
-                Me.Cursor = System.Windows.Forms.Cursors.Hand
+                Me.Cursor = System.Windows.Forms.Cursors.Default
                 blnKokuryuSokutei = False
                 Call fncLockUnlock(True, 1)
                 Exit Sub
@@ -782,6 +788,7 @@ Partial Public Class frmMainSokutei
 
         Catch ex As Exception
             Me.Cursor = System.Windows.Forms.Cursors.Default
+            Call setErrMessage(1, ex.Message)
             blnKokuryuSokutei = False
             Call fncLockUnlock(True, 1)
             Exit Sub
