@@ -435,6 +435,13 @@ Partial Public Class frmMainSokutei
             g.DrawString(dic("現平均回数") & " 回平均", fnt計数管理_8pt, Brushes.Black, Location_3, sf_Right)
         End If
 
+        fnt計数管理_8pt.Dispose()
+        fnt計数管理_16pt.Dispose()
+        fnt計数管理_14pt.Dispose()
+        sf.Dispose()
+        sf_Right.Dispose()
+        sf_Left.Dispose()
+
     End Sub
 
 #End Region
