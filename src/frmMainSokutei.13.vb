@@ -109,6 +109,8 @@ Partial Public Class frmMainSokutei
             ' Val gives 0 for empty or non-numeric text, so the note is hidden then and for a
             ' single measurement.
             If Val(dic("現平均回数")) >= 2 Then .DrawString(dic("現平均回数") & " 回平均", fnt, Brushes.Black, rc2, sf2)
+            fnt.Dispose() : fntA.Dispose() : fntB.Dispose()
+            sf.Dispose() : sf2.Dispose() : sf3.Dispose()
 
         End With
     End Sub
@@ -253,6 +255,8 @@ Partial Public Class frmMainSokutei
             .DrawString(dic("全面着色粒"), fnt, Brushes.Black, rc粒数, sf2) : rc粒数.Y += rct項目名_Model.Height
             .DrawString(dic("部分着色粒"), fnt, Brushes.Black, rc粒数, sf2) : rc粒数.Y += rct項目名_Model.Height
             .DrawString(dic("胴割粒"), fnt, Brushes.Black, rc粒数, sf2) : rc粒数.Y += rct項目名_Model.Height
+            fnt.Dispose()
+            sf.Dispose() : sf2.Dispose() : sf3.Dispose()
 
         End With
     End Sub
