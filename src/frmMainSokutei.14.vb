@@ -227,6 +227,8 @@ Partial Public Class frmMainSokutei
             .DrawLine(Pens.Black, New Point(11, 273), New Point(8 + 154 + 80 + 100 + 4, 273))
             .DrawString("◆：精米JAS認定項目             〇：サタケ独自項目", fontKomoku14Normal, Brushes.Black, New Rectangle(13, 280, 333, 21), sfLeft)
             .DrawString("●：農林水産省仕様確認項目", fontKomoku14Normal, Brushes.Black, New Rectangle(13, 300, 333, 21), sfLeft)
+            sf.Dispose() : sfRight.Dispose() : sfLeft.Dispose()
+            fontKomoku14Normal.Dispose() : fontKomoku14Bold.Dispose() : fontKomoku10Normal.Dispose() : fontシンボル.Dispose()
 
         End With
     End Sub
