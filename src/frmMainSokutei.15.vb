@@ -164,6 +164,10 @@ Partial Public Class frmMainSokutei
         rcE.Y += hI
         g.DrawString(dic("異物"), fnt, Brushes.Black, rcE, strFmtV)
         rcE.Y += hI
+        fnt.Dispose()
+        strFmt.Dispose()
+        strFmtV.Dispose()
+        strFmtN.Dispose()
     End Sub
 
 
@@ -336,5 +340,13 @@ Partial Public Class frmMainSokutei
         g.DrawString("測定粒数", fnt, Brushes.Black, rcm, strFmtV)
         g.DrawRectangle(Pens.Black, rcb)
         g.DrawString(dic("測定粒数"), fntL, Brushes.Black, rcb, strFmtV)
+        fnt.Dispose()
+        fntS.Dispose()
+        fntM.Dispose()
+        fntL.Dispose()
+        strFmt.Dispose()
+        strFmtV.Dispose()
+        strFmtN.Dispose()
+        myPen.Dispose()
     End Sub
 End Class
