@@ -201,6 +201,10 @@ Partial Public Class frmMainSokutei
         rcTextVertical3.Y += rcText.Height
         g.DrawString(dic.item("胴割粒"), fontTitle, Brushes.Black, rcTextVertical3, strFormatRight)
         rcTextVertical3.Y += rcText.Height
+        fontTitle.Dispose()
+        strFormatCenter.Dispose()
+        strFormatRight.Dispose()
+        strFormatKeta2.Dispose()
     End Sub
 
     Private Sub Frame_その他_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles Frame_その他.Paint
@@ -396,6 +400,14 @@ Partial Public Class frmMainSokutei
 
             End If
 
+            fontTitle.Dispose()
+            fontPoint.Dispose()
+            fontData.Dispose()
+            fontSmall.Dispose()
+            strFormatCenter.Dispose()
+            strFormatRight.Dispose()
+            strFormatKeta2.Dispose()
+            strFormatKeta3.Dispose()
         End With
     End Sub
 
