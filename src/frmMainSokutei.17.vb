@@ -47,6 +47,11 @@ Partial Public Class frmMainSokutei
         g.DrawString(dic("受付番号"), fnt, Brushes.Black, New Rectangle(x + 60, y, 80, 20), midasi)                 '//受付番号の表示
         g.DrawString(dic("測定日付"), fnt, Brushes.Black, New Rectangle(x + 60, y + 20, 80, 20), midasi)          '//測定日付の表示
 
+        fnt.Dispose()
+        midasi.Dispose()
+        sf2.Dispose()
+        sf.Dispose()
+
         ' This clears only the local copy. The Graphics passed in through e is left as it was.
         g = Nothing
     End Sub
@@ -99,6 +104,11 @@ Partial Public Class frmMainSokutei
         End If
         '2015/11/17 Ver1.7.0.1    E
 
+        fnt.Dispose()
+        midasi.Dispose()
+        sf2.Dispose()
+        sf.Dispose()
+
         g = Nothing
     End Sub
 
@@ -138,6 +148,11 @@ Partial Public Class frmMainSokutei
         g.DrawString(dic("食味測定受付番号"), fnt, Brushes.Black, New Rectangle(x + 60, y, 80, 20), midasi)
         g.DrawString(dic("食味値測定日"), fnt, Brushes.Black, New Rectangle(x + 60, y + 20, 80, 20), midasi)
 
+        fnt.Dispose()
+        midasi.Dispose()
+        sf2.Dispose()
+        sf.Dispose()
+
         g = Nothing
     End Sub
 
@@ -160,6 +175,9 @@ Partial Public Class frmMainSokutei
 
         '文字列を描画する
         e.Graphics.DrawString(MasName_Sokutei, fnt, Brushes.Black, New Rectangle(0, 0, Image_SonohokaS.Width, Image_SonohokaS.Height), sf)
+
+        fnt.Dispose()
+        sf.Dispose()
 
     End Sub
 
@@ -541,7 +559,7 @@ Partial Public Class frmMainSokutei
             MessageBox.Show("保存しました")
 
         Catch ex As Exception
-
+            Call setErrMessage(1, ex.Message)
         End Try   '-------------------------------- 2013.06.18
 
     End Sub
