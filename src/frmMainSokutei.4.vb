@@ -59,7 +59,7 @@ Partial Public Class frmMainSokutei
                     Strings.Right("000000000" & _
                     fncNullString(db1.Fields("機体番号").Value, ""), 9) & _
                     Strings.Right("00000000000000" & _
-                    fncNullDateS(db1.Fields("測定日付").Value, "yyyyMMddhhmmss", ""), 14))
+                    fncNullDateS(db1.Fields("測定日付").Value, "yyyyMMddHHmmss", ""), 14))
             ' These numeric flags and counts go through CStr without grouping, so a null gives
             ' "0". They stay plain digits, unlike the "#,##0" counts below.
             dic.Add("画像圧縮フラグ", CStr(fncNullDataL(db1.Fields("画像圧縮フラグ").Value, "0")))
