@@ -102,7 +102,7 @@ Partial Public Class frmMainSokutei
                 Case "2"
                     If btn精米平均.Checked = False Then
                         If btn精米1回目.Checked = False Then
-                            If btn精米2回目.Checked = True Then
+                            If btn精米2回目.Checked = False Then
                                 btn精米平均.Checked = True
                             End If
                         End If
@@ -114,7 +114,7 @@ Partial Public Class frmMainSokutei
 
                     If btn精米米鑑定平均.Checked = False Then
                         If btn精米米鑑定1回目.Checked = False Then
-                            If btn精米米鑑定2回目.Checked = True Then
+                            If btn精米米鑑定2回目.Checked = False Then
                                 btn精米米鑑定平均.Checked = True
                             End If
                         End If
