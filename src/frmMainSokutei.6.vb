@@ -81,7 +81,7 @@ Partial Public Class frmMainSokutei
 
 			'TDB_Main.穀粒判別器UUID
 			'UUIDは機体番号を9桁に0サプレスして、それに測定日時（YYYYMMDDHHMMSS形式）を付け加える
-			dic.Add("穀粒判別器UUID", "000000000" + Strings.Right("000000000" + fncNullString(db1.Fields("機体番号").Value, ""), 9) + Strings.Right("00000000000000" & fncNullDateS(db1.Fields("測定日付").Value, "yyyyMMddhhmmss", ""), 14))
+			dic.Add("穀粒判別器UUID", "000000000" + Strings.Right("000000000" + fncNullString(db1.Fields("機体番号").Value, ""), 9) + Strings.Right("00000000000000" & fncNullDateS(db1.Fields("測定日付").Value, "yyyyMMddHHmmss", ""), 14))
 
 			'TDB_Main.画像圧縮フラグ
 			dic.Add("画像圧縮フラグ", fncNullDataL(db1.Fields("画像圧縮フラグ").Value, "0"))
