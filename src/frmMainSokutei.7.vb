@@ -84,7 +84,7 @@ Partial Public Class frmMainSokutei
                     Case "2" '(3-2)
                         If btn玄米平均.Checked <> True Then '2006.12.09
                             If btn玄米1回目.Checked <> True Then
-                                If btn玄米2回目.Checked = True Then
+                                If btn玄米2回目.Checked <> True Then
                                     btn玄米平均.Checked = True
                                 End If
                             End If
@@ -94,7 +94,7 @@ Partial Public Class frmMainSokutei
                         btn玄米3回目.Visible = False '2014/07/05  add
                         If btn玄米米鑑定平均.Checked <> True Then '2013/09/10
                             If btn玄米米鑑定1回目.Checked <> True Then
-                                If btn玄米米鑑定2回目.Checked = True Then
+                                If btn玄米米鑑定2回目.Checked <> True Then
                                     btn玄米米鑑定平均.Checked = True
                                 End If
                             End If
