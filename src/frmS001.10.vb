@@ -506,7 +506,7 @@ Partial Public Class frmS001
         Dim obj As GrapeCity.Win.Buttons.GcShapeButton
 
         obj = CType(sender, GrapeCity.Win.Buttons.GcShapeButton)
-        Me.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
         '入力チェック
         If chkNyuryoku1() <> 0 Then
