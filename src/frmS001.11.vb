@@ -227,9 +227,10 @@ Partial Public Class frmS001
 			mCn2.Execute(strSQL, , ADODB.CommandTypeEnum.adCmdText)
 
 		Catch ex As Exception
-			' Any exception is shown to the user and not passed on to the caller.
+			' Any exception is shown to the user and reported to the caller as -1.
 			MsgBox(ex.Message)
 			Console.WriteLine(ex.StackTrace)
+			Return -1
 		End Try
 
 		Return Nothing
@@ -432,6 +433,7 @@ Partial Public Class frmS001
 		Catch ex As Exception
 			MsgBox(ex.Message)
 			Console.WriteLine(ex.StackTrace)
+			Return -1
 		End Try
 
 		Return Nothing
@@ -634,6 +636,7 @@ Partial Public Class frmS001
 		Catch ex As Exception
 			MsgBox(ex.Message)
 			Console.WriteLine(ex.StackTrace)
+			Return -1
 		End Try
 
 		Return Nothing
