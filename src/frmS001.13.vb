@@ -305,7 +305,7 @@ Partial Public Class frmS001
 
             objSyokumi.m_nSoftNo = SOFTNO
             ' CInt raises on an empty or non-numeric sample number. The Catch below then clears
-            ' the flag and unlocks without showing a message.
+            ' the flag, unlocks and shows the error message.
             objSyokumi.m_nSampleNo = CInt(txtSampleno.Text)
 
             ' A measurement number other than blank or "0" marks an existing result, which must be
@@ -333,6 +333,7 @@ Partial Public Class frmS001
             '*** 例外が発生した時の処理 ***
 
             Me.Cursor = System.Windows.Forms.Cursors.Default
+            setErrMessage(1, ex.Message)
 
             '穀粒判別器 処理中状態を解除
             blnSyokumiSokutei = False
@@ -519,7 +520,7 @@ Partial Public Class frmS001
 
             '---入力チェック（１）
             If chkNyuryoku1() <> 0 Then
-                Me.Cursor = System.Windows.Forms.Cursors.Hand
+                Me.Cursor = System.Windows.Forms.Cursors.Default
 
                 '穀粒判別器 処理中状態を解除
                 blnKokuryuSokutei = False
@@ -529,7 +530,7 @@ Partial Public Class frmS001
 
             '---入力チェック（２）
             If chkNyuryoku2() <> 0 Then
-                Me.Cursor = System.Windows.Forms.Cursors.Hand
+                Me.Cursor = System.Windows.Forms.Cursors.Default
                 blnKokuryuSokutei = False
                 fncLockUnlock(True, 1)
                 Exit Sub
@@ -538,7 +539,7 @@ Partial Public Class frmS001
             '入力チェック処理
             Dim blnDNANyuryokuChk As Boolean = False
             If chkDNANyuryokuChk(blnDNANyuryokuChk) = False Then
-                Me.Cursor = System.Windows.Forms.Cursors.Hand
+                Me.Cursor = System.Windows.Forms.Cursors.Default
                 blnKokuryuSokutei = False
                 fncLockUnlock(True, 1)
                 Exit Sub
@@ -757,6 +758,7 @@ Partial Public Class frmS001
             '*** 例外が発生した時の処理 ***
 
             Me.Cursor = System.Windows.Forms.Cursors.Default
+            setErrMessage(1, ex.Message)
 
             '穀粒判別器 処理中状態を解除
             blnKokuryuSokutei = False
