@@ -156,6 +156,11 @@ Partial Public Class frmS001
         g.DrawString(dic("異種"), catFont, Brushes.Black, rect3rate, sfRight) : rect3rate.Y += vposL
         g.DrawString(dic("異物"), catFont, Brushes.Black, rect3rate, sfRight) : rect3rate.Y += vposL
 
+        catFont.Dispose()
+        sf.Dispose()
+        sfRight.Dispose()
+        sfLeft.Dispose()
+
     End Sub
 
 #End Region
@@ -318,6 +323,11 @@ Partial Public Class frmS001
         g.DrawString(dic("全面着色粒"), catFont, Brushes.Black, rect3rate, sfRight) : rect3rate.Y = CInt(rect3rate.Y + lineWK.Height)
         g.DrawString(dic("部分着色粒"), catFont, Brushes.Black, rect3rate, sfRight) : rect3rate.Y = CInt(rect3rate.Y + lineWK.Height)
         g.DrawString(dic("胴割粒"), catFont, Brushes.Black, rect3rate, sfRight) : rect3rate.Y = CInt(rect3rate.Y + lineWK.Height)
+
+        catFont.Dispose()
+        sf.Dispose()
+        sfRight.Dispose()
+        sfLeft.Dispose()
 
     End Sub
 
