@@ -184,6 +184,10 @@ Partial Public Class frmS001
         g.DrawString(dic("胴割粒"), f, Brushes.Black, rect3rd, sf右)
         rect3rd.Y += Box項目小.Height
 
+        f.Dispose()
+        sf心白中.Dispose()
+        sf右.Dispose()
+        sf左.Dispose()
     End Sub
 
     Private Sub Frame_精米中分類_Paint(sender As Object, e As PaintEventArgs) Handles Frame_精米中分類.Paint
