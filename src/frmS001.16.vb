@@ -198,6 +198,9 @@ Partial Public Class frmS001
                 .DrawString(dic("現平均回数") + " 回平均", fnt, Brushes.Black, rect_rate, sf_right)
             End If
 
+            fnt.Dispose() : fnt_item.Dispose() : fnt2.Dispose()
+            sf.Dispose() : sf_right.Dispose() : sf_left.Dispose()
+
         End With
     End Sub
 
@@ -327,6 +330,9 @@ Partial Public Class frmS001
             If Val(dic("現平均回数")) >= 2 Then
                 .DrawString(dic("現平均回数") + " 回平均", fnt, Brushes.Black, rect_rate, sf_right)
             End If
+
+            fnt.Dispose() : fnt_item.Dispose() : fnt2.Dispose()
+            sf.Dispose() : sf_right.Dispose() : sf_left.Dispose()
 
         End With
     End Sub
