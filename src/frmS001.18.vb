@@ -330,6 +330,12 @@ Partial Public Class frmS001
             If Val(dic.Item("現平均回数")) >= 2 Then
                 .DrawString(dic.Item("現平均回数") + " 回平均", fnt10, Brushes.Black, rct_2, sf_rc)
             End If
+            fnt10.Dispose()
+            fnt20.Dispose()
+            fnt30.Dispose()
+            sf_cc.Dispose()
+            sf_rc.Dispose()
+            sf_lc.Dispose()
         End With
     End Sub
 
