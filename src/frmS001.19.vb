@@ -18,6 +18,7 @@ Partial Public Class frmS001
 
         e.Graphics.DrawString(MasName_Sokutei, fnt1, _
         Brushes.Black, New Rectangle(0, 0, Image_SonohokaS.Width, Image_SonohokaS.Height), sf1)
+        fnt1.Dispose()
 
     End Sub
 
@@ -61,6 +62,8 @@ Partial Public Class frmS001
 
         gx.DrawString(dic("食味値測定日"), fnt1, Brushes.Black, New Rectangle(x + 60, y + 20, _
         80, 20), Sfl)
+
+        fnt1.Dispose()
 
         ' This clears only the local reference and does not dispose the caller's Graphics.
         gx = Nothing
