@@ -35,11 +35,11 @@ Partial Public Class frmS001
                     ' "2", 2 gives "1". Any other index adds nothing.
                     Select Case Me.cmbHeikin.SelectedIndex
                         Case 0
-                            dic分類.Add("総平均回数", "3")
+                            dic分類("総平均回数") = "3"
                         Case 1
-                            dic分類.Add("総平均回数", "2")
+                            dic分類("総平均回数") = "2"
                         Case 2
-                            dic分類.Add("総平均回数", "1")
+                            dic分類("総平均回数") = "1"
                         Case Else
                     End Select
                 End If
