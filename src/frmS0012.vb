@@ -64,7 +64,7 @@ Public Class frmS0012
         End If
 
         Cursor = Cursors.Default
-        MessageBox.Show("完了")
+        If ActiveBtm.Name = "SSRibbon1_0" Then MessageBox.Show("完了")
         Me.Close()
     End Sub
     '---------------------------------------------------------------------------
@@ -73,12 +73,13 @@ Public Class frmS0012
     Private Sub SSRibbon2_Click1(sender As Object, e As EventArgs) Handles SSRibbon2.Click
         Me.Enabled = False
         Dim cdly As Integer = 1
-        strDirname = ShowFolderDialog(0, cdly, "フォルダ選択")
+        Dim strSelected As String = ShowFolderDialog(0, cdly, "フォルダ選択")
         Me.Enabled = True
 
-        ' strDirname is overwritten either way; Text1 changes only for a non-empty name with cdly
+        ' strDirname and Text1 change only for a non-empty name with cdly
         ' still 1.
-        If strDirname <> String.Empty And cdly = 1 Then
+        If strSelected <> String.Empty And cdly = 1 Then
+            strDirname = strSelected
             Text1.Text = strDirname
         End If
     End Sub
