@@ -400,6 +400,7 @@ Partial Public Class frmS0014
         ' cursor reports -1, which the empty check would not catch.
         mRs6.Open(strSQL, mCn2, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockUnspecified)
         If mRs6.RecordCount = 0 Then
+            mRs6.Close()
             Exit Function
         End If
 
@@ -443,6 +444,7 @@ ErrorHandler:
 
         mRs7.Open(strSQL, mCn4, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockUnspecified)
         If mRs7.RecordCount = 0 Then
+            mRs7.Close()
             Exit Function
         End If
 
@@ -486,6 +488,7 @@ ErrorHandler:
                 ' An empty result returns 3 and an exception returns 1, and callers treat any
                 ' nonzero value as failure.
                 getSel_J = 3
+                mRs107.Close()
                 Exit Function
             End If
         Catch ex As Exception
@@ -517,6 +520,7 @@ ErrorHandler:
                 ' As in getSel_J, success leaves the default 0, an empty result returns 3 and an
                 ' exception returns 1.
                 getSel_O = 3
+                mRs207.Close()
                 Exit Function
             End If
         Catch ex As Exception
