@@ -20,6 +20,7 @@ Partial Public Class frmS0014
         ' 2020.12.24 RQ92 『再抽出の実装（自由項目の追加対応）』 Start
         '表示用１
         With vaSpread2_0_Sheet1
+            .RowCount = lngKencnt
             For i = 0 To lngKencnt - 1
 
                 .Cells(i, 0).Font = New Font("UI Gothic", 9)
@@ -108,6 +109,7 @@ Partial Public Class frmS0014
         ' 2020.12.24 RQ92 『再抽出の実装（自由項目の追加対応）』 Start
         '表示用２
         With vaSpread2_1_Sheet1
+            .RowCount = lngKencnt2
             For i = 0 To lngKencnt2 - 1
                 .Cells(i, 0).Font = New Font("UI Gothic", 9)
                 ' Same mapping as the first grid, over KensakuDatar and lngKencnt2. Here the row
