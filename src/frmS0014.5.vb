@@ -458,6 +458,7 @@ Partial Public Class frmS0014
             End If
 
             If Rs.RecordCount > 0 Then
+                lngKencnt = 50
                 For lngCnt = 1 To 50
                     With KensakuDatal(lngCnt)
                         'UPGRADE_WARNING: ADODB の既定プロパティの変更には、新しいプロパティが必要です。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"' をクリックしてください。
@@ -491,6 +492,7 @@ Partial Public Class frmS0014
 
             ' With only one row, KensakuDatar stays freshly cleared and lngKencnt2 is not set.
             If Rs.RecordCount > 1 Then
+                lngKencnt2 = 50
                 For lngCnt = 1 To 50
                     With KensakuDatar(lngCnt)
                         'UPGRADE_WARNING: ADODB の既定プロパティの変更には、新しいプロパティが必要です。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"' をクリックしてください。
