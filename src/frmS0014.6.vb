@@ -461,6 +461,8 @@ Partial Public Class frmS0014
 
                         'CSV書き込み(FieldName)
                         FileOpen(fs, csvfile, OpenMode.Output)
+                        MyDb = Nothing
+                        Try
 
 
                         ' WriteLine writes the values separated by commas and puts string values
@@ -485,7 +487,12 @@ Partial Public Class frmS0014
                             RS.MoveNext()
                         Loop
                         RS.Close()
-                        FileClose(fs)
+                        Finally
+                            If MyDb IsNot Nothing AndAlso MyDb.State = ADODB.ObjectStateEnum.adStateOpen Then
+                                MyDb.Close()
+                            End If
+                            FileClose(fs)
+                        End Try
 
                     End If
 
