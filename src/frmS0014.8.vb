@@ -338,7 +338,7 @@ Partial Public Class frmS0014
                             ' measurement column. A set bit shows it.
                             If cmdsw1 = 3 Then
 
-                                Select Case tmpRs.Fields("項目" & c).Value
+                                Select Case fncNullString(tmpRs.Fields("項目" & c).Value, "")
                                     Case "食味値"
                                         If (MasFlags_O And 1) = 0 Then
                                             ObjectFlag = False
@@ -376,6 +376,7 @@ Partial Public Class frmS0014
                                 Exit For
                             Case 2
 
+                                tmpRs.Close()
                                 Return 0
                         End Select
 
@@ -392,6 +393,9 @@ Partial Public Class frmS0014
 
 
         Catch ex As Exception
+            If tmpRs IsNot Nothing AndAlso (tmpRs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
+                tmpRs.Close()
+            End If
             MsgBox(ex.Message)
             Return 0
         End Try
@@ -613,6 +617,8 @@ NoData:
         sf.LineAlignment = StringAlignment.Center
         fnt = New Font("MS UI Gothic", 20, FontStyle.Bold, GraphicsUnit.Pixel)
         e.Graphics.DrawString(MasName_Sokutei, fnt, Brushes.Black, New Rectangle(0, 0, Image_SonohokaS.Width, Image_SonohokaS.Height), sf)
+        fnt.Dispose()
+        sf.Dispose()
     End Sub
 
     ''' <summary>
