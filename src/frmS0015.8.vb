@@ -113,10 +113,12 @@ Partial Public Class frmS0015
                             strHinsyu1 = pnlTarget.Controls("imText1_F" & CStr(lngColumn)).Text      '***0108
                             strHinsyu2 = pnlTarget.Controls("imText1_T" & CStr(lngColumn)).Text      '***0108
                             Dim strCommon As String = Mid(varKey, 1, 1)
+                            lngfCode = 0
+                            lngtCode = 0
                             If strCommon = "d" Then
                                 ' The typed names are mapped to master codes, and a later
                                 ' duplicate name overrides an earlier one. A name that matches
-                                ' nothing leaves the code from an earlier condition, or 0.
+                                ' nothing gives 0.
                                 For lngCode = 0 To UBound(MenuData1)
                                     If strHinsyu1 = MenuData1(lngCode).strMeisyou Then lngfCode = MenuData1(lngCode).lngCode
                                     If strHinsyu2 = MenuData1(lngCode).strMeisyou Then lngtCode = MenuData1(lngCode).lngCode
