@@ -247,7 +247,7 @@ J20:
                 '----------------------------------
             Next
 
-            For intIndex = 1121 To 1126
+            For intIndex = 1120 To 1126
                 '----------チェックボックス処理----------
 
                 GcCheck = Nothing
@@ -356,7 +356,7 @@ J20:
                     k = k + 1
                     '----------------------------------------
                     id = intIndex
-                    If 1060 <= id AndAlso id <= 1071 Then
+                    If 1040 <= id AndAlso id <= 1060 Then
                         RtnStatus = chkSuuti(.Controls("imText1_F" & intIndex), .Controls("imText1_T" & intIndex), 5, 2000)  '数値チェック+SUM最大データ
                     End If
 
