@@ -76,13 +76,16 @@ Public Class frmS0021
     End Sub
 
     Private Sub BindingNavigatorMoveNextItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BindingNavigatorMoveNextItem.Click
-        ppc1.StartPage = ppc1.StartPage + 1
-        BindingNavigatorPositionItem.Text = ppc1.StartPage + 1
+        ' Keeps StartPage from going past the last page.
+        If ppc1.StartPage < intPageCount - 1 Then
+            ppc1.StartPage = ppc1.StartPage + 1
+            BindingNavigatorPositionItem.Text = ppc1.StartPage + 1
 
-        BindingNavigatorMoveFirstItem.Enabled = True
-        BindingNavigatorMovePreviousItem.Enabled = True
+            BindingNavigatorMoveFirstItem.Enabled = True
+            BindingNavigatorMovePreviousItem.Enabled = True
+        End If
 
-        If BindingNavigatorPositionItem.Text = intPageCount Then
+        If ppc1.StartPage >= intPageCount - 1 Then
             BindingNavigatorMoveNextItem.Enabled = False
             BindingNavigatorMoveLastItem.Enabled = False
         End If
