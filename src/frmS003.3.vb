@@ -165,13 +165,13 @@ Partial Public Class frmS003
                 '中完全粒
                 SetSibori("中完全粒", SokuteiTime & ".中完全粒" & Genma4, "中完全粒", x1)
                 '中砕粒
-                SetSibori("中砕粒", SokuteiTime & ".中砕粒" & Genma4, "中粉状質粒", x1)
+                SetSibori("中砕粒", SokuteiTime & ".中砕粒" & Genma4, "中砕粒", x1)
                 '中粉状質粒
-                SetSibori("中粉状質粒", SokuteiTime & ".中粉状質粒" & Genma4, "中被害粒", x1)
+                SetSibori("中粉状質粒", SokuteiTime & ".中粉状質粒" & Genma4, "中粉状質粒", x1)
                 '中被害粒
-                SetSibori("中被害粒", SokuteiTime & ".中被害粒" & Genma4, "中着色粒", x1)
+                SetSibori("中被害粒", SokuteiTime & ".中被害粒" & Genma4, "中被害粒", x1)
                 '中着色粒
-                SetSibori("中着色粒", SokuteiTime & ".中着色粒" & Genma4, "中砕粒", x1)
+                SetSibori("中着色粒", SokuteiTime & ".中着色粒" & Genma4, "中着色粒", x1)
                 '中異種異物
                 SetSibori("中異種異物", SokuteiTime & ".中異種異物" & Genma4, "中異種異物", x1)
                 '完全粒
