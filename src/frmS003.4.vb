@@ -329,7 +329,11 @@ Partial Public Class frmS003
 					ElseIf Sibori1(k) = "受付日付" Then
 						Select3 = " WHERE " & Sibori2(k) & " BETWEEN #" & Rs4.Fields("前" & Sibori1(k)).Value & "# AND " & "#" & Rs4.Fields("後" & Sibori1(k)).Value & "#"
 					Else
-						Select3 = " WHERE " & Sibori2(k) & " = " & Rs4.Fields("前" & Sibori1(k)).Value
+						If Rs4.Fields("前" & Sibori1(k)).Value = 1 Then
+							Select3 = " WHERE " & Sibori2(k) & " = FALSE"
+						Else
+							Select3 = " WHERE " & Sibori2(k) & " = TRUE"
+						End If
 					End If
 				Else
 					If Sibori1(k) <> "胴割測定有無" And Sibori1(k) <> "特徴量有無" And Sibori1(k) <> "自由項目４コード" And Sibori1(k) <> "受付コード" And Sibori1(k) <> "受付日付" And Sibori1(k) <> "品種純度" And Sibori1(k) <> "検査機関" And Sibori1(k) <> "穀粒判別器測定日" And Sibori1(k) <> "食味計測定日" And Sibori1(k) <> "DNA判定測定日" And Sibori1(k) <> "自由項目日付" And Sibori1(k) <> "総合判定" Then
