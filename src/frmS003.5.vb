@@ -28,7 +28,9 @@ Partial Public Class frmS003
     Public Sub HyoKensaku3(ByVal vd As PictureBox, ByVal KensakuDataHyo2() As Decimal)                '最小二乗法の場合用
         'PictureBoxの表示先をビットマップとする
         Dim img As Image = New Bitmap(vd.Width, vd.Height)
+        Dim oldImg As Image = vd.Image
         vd.Image = img
+        If oldImg IsNot Nothing Then oldImg.Dispose()
 
         'PictureBoxの描画先を作成する
         Dim g As Graphics = Graphics.FromImage(vd.Image)
@@ -46,8 +48,8 @@ Partial Public Class frmS003
 
         Dim Sw1 As Long
         Sw1 = 0
-' The jump target sits after Clear and TranslateTransform, so a restart draws over the current
-' image without moving the origin a second time. Sw1 is set to 1 before the jump, so the restart
+' The jump target sits after Clear and TranslateTransform, so a restart does not move the origin
+' a second time; the image is cleared before the jump. Sw1 is set to 1 before the jump, so the restart
 ' happens at most once.
 Start1:                                                                'やり直しの場合
         With g                                                                 'graphics
@@ -135,7 +137,7 @@ Start1:                                                                'やり�
                 MoziX = 1061 / ((Plus1 + txt2) * G_Mag) * ((i / 10) - txt3) * G_Mag
                 MoziY = 1061 / ((Plus1 + txt2) * G_Mag) * ((i / 10 - txt3 + txt2) * G_Mag)
 
-                If KensakuDataHyo2(i - (txt3 * 10)) = 0 Then
+                If T_Max = 0 OrElse KensakuDataHyo2(i - (txt3 * 10)) = 0 Then
                     zz = 0
                 Else
                     zz = KensakuDataHyo2(i - (txt3 * 10)) / T_Max
@@ -176,6 +178,7 @@ Start1:                                                                'やり�
                         ' with every X label passed through the "0.0" format.
                         If Not Aa = Int(Aa) And Sw1 = 0 Then
                             Sw1 = 1
+                            .Clear(Color.White)
                             GoTo Start1
                         End If
                     End If
@@ -201,6 +204,7 @@ Start1:                                                                'やり�
             .DrawLine(PenStyle, 0 * G_Mag, -920 * G_Mag2, 0 * G_Mag, 0 * G_Mag2)            'Y軸
 
         End With
+        g.Dispose()
 
     End Sub
 
@@ -287,7 +291,12 @@ Start1:                                                                'やり�
                 Dim printpre As New frmS0021
                 'プレビュー画面-------------------------------------------------------------------
 
-                printpre.ptg1.PrinterSettings.PrinterName = System.Drawing.Printing.PaperKind.A4Rotated.ToString   'A4横に設定　
+                For Each ps As System.Drawing.Printing.PaperSize In pdc1.PrinterSettings.PaperSizes   'A4横に設定　
+                    If ps.Kind = System.Drawing.Printing.PaperKind.A4 Then
+                        pdc1.DefaultPageSettings.PaperSize = ps
+                        Exit For
+                    End If
+                Next
                 pdc1.DefaultPageSettings.Landscape = True
 
                 '用紙縮小----------------------------------
