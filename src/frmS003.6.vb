@@ -21,17 +21,17 @@ Partial Public Class frmS003
         sql = sql & ", 初期値.自由項目名称３ "
         sql = sql & ", 初期値.自由項目名称４ "
         sql = sql & "FROM 初期値 "
-        ' This needs at least one row in 初期値, and only the first row is read. The eight columns
-        ' must not be Null, because each value goes straight into a String.
+        ' This needs at least one row in 初期値, and only the first row is read. An empty header or
+        ' footer reads as ""; the four item names must not be Null, because each goes into a String.
         Rs5.Open(sql, mCn1, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockUnspecified)
         Dim Header As String
         Dim Footer As String
         Dim Title1 As String
         Dim Title2 As String
-        Header = Rs5.Fields("単票ヘッダー").Value
-        Footer = Rs5.Fields("単票フッター").Value
-        Title1 = Rs5.Fields("帳票ヘッダー").Value
-        Title2 = Rs5.Fields("帳票フッター").Value
+        Header = fncNullString(Rs5.Fields("単票ヘッダー").Value, "")
+        Footer = fncNullString(Rs5.Fields("単票フッター").Value, "")
+        Title1 = fncNullString(Rs5.Fields("帳票ヘッダー").Value, "")
+        Title2 = fncNullString(Rs5.Fields("帳票フッター").Value, "")
         Dim NM自由１ As String = Rs5.Fields("自由項目名称１").Value
         Dim NM自由２ As String = Rs5.Fields("自由項目名称２").Value
         Dim NM自由３ As String = Rs5.Fields("自由項目名称３").Value
@@ -197,6 +197,7 @@ Partial Public Class frmS003
         gr.DrawLine(PenStyle, 10, 174, 282, 174)
         gr.DrawLine(PenStyle, 10, 181, 282, 181)
 
+        fontSet.Dispose()
         fontSet = New System.Drawing.Font("ＭＳ ゴシック", 6, FontStyle.Bold, GraphicsUnit.Millimeter)
 
         gr.DrawString(Header, fontSet, Brushes.Black, 12, 26, Align)
@@ -205,9 +206,11 @@ Partial Public Class frmS003
         ' The footer is right-aligned, so its text ends at x 276.5.
         gr.DrawString(Footer, fontSet, Brushes.Black, 276.5, 189, Align)
 
+        fontSet.Dispose()
         fontSet = New System.Drawing.Font("ＭＳ ゴシック", 5, FontStyle.Bold, GraphicsUnit.Millimeter)
         Align.Alignment = StringAlignment.Near
         gr.DrawString("表示グラフ選択", fontSet, Brushes.Black, 234, 35, Align)
+        fontSet.Dispose()
         fontSet = New System.Drawing.Font("ＭＳ ゴシック", 5, FontStyle.Bold, GraphicsUnit.Millimeter)
 
         ' Only values 0 and 1 pick a tab set. Any other value leaves the graph name and type
@@ -236,6 +239,7 @@ Partial Public Class frmS003
             End If
         End If
 
+        fontSet.Dispose()
         fontSet = New System.Drawing.Font("ＭＳ ゴシック", 5, FontStyle.Bold, GraphicsUnit.Millimeter)
         Align.Alignment = StringAlignment.Far
         gr.DrawString(Me.Label3_1.Text, fontSet, Brushes.Black, 230, 154.5, Align)
@@ -243,6 +247,7 @@ Partial Public Class frmS003
         gr.DrawString(Me.Label3_0.Text, fontSet, Brushes.Black, 12, 33.5, Align)
 
 
+        fontSet.Dispose()
         fontSet = New System.Drawing.Font("ＭＳ ゴシック", 5, FontStyle.Bold, GraphicsUnit.Millimeter)
         gr.DrawString("グラフデータ", fontSet, Brushes.Black, 234, 69, Align)
         gr.DrawString("選択サンプル数", fontSet, Brushes.Black, 237, 78, Align)
@@ -270,6 +275,7 @@ Partial Public Class frmS003
 
         Align.Alignment = StringAlignment.Near
         gr.DrawString("絞込み条件", fontSet, Brushes.Black, 12, 161, Align)
+        fontSet.Dispose()
         fontSet = New System.Drawing.Font("ＭＳ ゴシック", 5, FontStyle.Bold, GraphicsUnit.Millimeter)
         gr.DrawString("（最大7件まで表示）", fontSet, Brushes.Black, 45, 161, Align)
         ' The first three slots go in the left half and the next four in the right half. An empty
@@ -302,7 +308,7 @@ Partial Public Class frmS003
                     ' gives y 182.
                     StrPosition = 161 + (7 * (I - 3))
                     Align.Alignment = StringAlignment.Center
-                    If Sibori1(I) <> "胴割測定有無" And Sibori1(I) <> "特徴量有無" And Sibori1(I) <> "総合判定" Then
+                    If Sibori1(I) <> "胴割測定有無" And Sibori1(I) <> "特徴量有無" And Sibori1(I) <> "総合判定" And Sibori1(I) <> "品種純度" And Sibori1(I) <> "検査機関" Then
                         gr.DrawString("～", fontSet, Brushes.Black, 233.5, StrPosition, Align)
                     End If
                     gr.DrawLine(PenStyle, 187, 160 + 7 * (I - 3), 187, 167 + 7 * (I - 3))    '後
@@ -493,6 +499,7 @@ Partial Public Class frmS003
                 Align.Alignment = StringAlignment.Near
             End If
         Next
+        fontSet.Dispose()
         gr = Nothing
 
     End Sub
