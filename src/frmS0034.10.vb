@@ -14,12 +14,14 @@ Partial Public Class frmS0034
         myPen = New Pen(Color.Black)
         myPen.Width = 0.2
 
+        PrintFont.Dispose()
         PrintFont = New Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)
         Dim sf As New System.Drawing.StringFormat()
         ' With Far alignment, x=267 is the right edge of the title and page text, not their start.
         sf.Alignment = StringAlignment.Far
         sf.LineAlignment = StringAlignment.Near
         g.DrawString(strTyouhyou2, PrintFont, System.Drawing.Brushes.Black, 267, 202, sf)
+        PrintFont.Dispose()
         PrintFont = New Font("ＭＳ ゴシック", 10, FontStyle.Bold, GraphicsUnit.Point)
         g.DrawString(intPageCount & "/" & PrPage & "ページ", PrintFont, System.Drawing.Brushes.Black, 267, 20, sf)
         Dim BunkatuN As String = ""
@@ -37,6 +39,7 @@ Partial Public Class frmS0034
 
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Center
+        PrintFont.Dispose()
         PrintFont = New Font("ＭＳ ゴシック", 8, FontStyle.Bold, GraphicsUnit.Point)
         Dim w As Integer
         Dim j As Integer
@@ -141,6 +144,9 @@ Partial Public Class frmS0034
         If Option3_2.Checked = True Then
             一覧_醸造用玄米中分類詳細(2, e)
         End If
+        PrintFont.Dispose()
+        myPen.Dispose()
+        sf.Dispose()
 
         ' This only clears the local reference; the Graphics object belongs to the event
         ' arguments.
