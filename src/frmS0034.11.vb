@@ -76,6 +76,7 @@ Partial Public Class frmS0034
                ' The shared font g is swapped to 6 pt for the grain columns only and set back to
                ' 7 pt afterwards. Moving either swap changes the size of the neighbouring
                ' columns.
+               g.Dispose()
                g = New System.Drawing.Font("ＭＳ ゴシック", 6, FontStyle.Bold, GraphicsUnit.Point)
 
                ' nType picks which six grain columns are printed, and each branch moves X3 right
@@ -128,6 +129,7 @@ Partial Public Class frmS0034
                    X3 = X3 + 12
                End If
 
+               g.Dispose()
                g = New System.Drawing.Font("ＭＳ ゴシック", 7, FontStyle.Bold, GraphicsUnit.Point)
 
                flgPrint = fncNullDataL(RS3.Fields("食味測定受付番号").Value, -1) <> -1
@@ -154,6 +156,7 @@ Partial Public Class frmS0034
                objGraphics.DrawString(Format(fncNullString(RS3.Fields("メモ").Value, ""), ""), g, Brushes.Black, New Rectangle(X3, t, 65, s), sf2)
 
                objGraphics = Nothing
+               myPen.Dispose()
 
                ' SqlLoop counts the records used across all pages. NextRecord is called only
                ' while it is within lngKeycnt, so the last row does not step past the final key.
@@ -162,6 +165,7 @@ Partial Public Class frmS0034
                    NextRecord(True)
                End If
            Next i
+           g.Dispose()
        End Sub
 
        ''' <summary>
@@ -176,6 +180,8 @@ Partial Public Class frmS0034
            With e.Graphics
                '一覧表
                一覧_その他測定_食味計(e)
+               g.Dispose()
+               sf.Dispose()
 
 
            End With
@@ -202,6 +208,7 @@ Partial Public Class frmS0034
                myPen = New System.Drawing.Pen(System.Drawing.Color.Black)
                myPen.Width = 0.2
 
+               g.Dispose()
                g = New System.Drawing.Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)
 
                sf.Alignment = StringAlignment.Far
@@ -210,6 +217,7 @@ Partial Public Class frmS0034
                ' The title is right aligned at x 267, y 202, just below the bottom of the box at
                ' y 200.
                .DrawString(strTyouhyou2, g, Brushes.Black, 267, 202, sf)
+               g.Dispose()
                g = New System.Drawing.Font("ＭＳ ゴシック", 10, FontStyle.Bold, GraphicsUnit.Point)
 
                ' The page number is printed at the top right, above the box, which starts at y
@@ -232,6 +240,7 @@ Partial Public Class frmS0034
                sf.Alignment = StringAlignment.Center
                sf.LineAlignment = StringAlignment.Center
 
+               g.Dispose()
                g = New System.Drawing.Font("ＭＳ ゴシック", 8, FontStyle.Bold, GraphicsUnit.Point)
 
                X1 = 5
@@ -303,6 +312,9 @@ Partial Public Class frmS0034
                Next
 
                一覧_その他測定詳細(e)
+               g.Dispose()
+               myPen.Dispose()
+               sf.Dispose()
            End With
 
        End Sub
