@@ -47,6 +47,7 @@ Partial Public Class frmS0034
         Dim sf As StringFormat
         Dim g As Graphics
         Dim p As Pen
+        Try
         '初期値取得
         strSQL = ""
         strSQL = "SELECT "
@@ -67,12 +68,12 @@ Partial Public Class frmS0034
         ' cursor is needed so that RecordCount gives the real row count for the ReDim and the
         ' loops.
         RS6.Open(strSQL, mCn1, CursorTypeEnum.adOpenStatic)
-        ' Only the first row of 初期値 is read. These fields are assigned with no null check, so each
-        ' must hold a value.
-        strHead1 = RS6.Fields("単票ヘッダー").Value                            '単票ヘッダー
-        strFoot1 = RS6.Fields("単票フッター").Value                            '単票フッター
-        strHead2 = RS6.Fields("帳票ヘッダー").Value                            '帳票ヘッダー
-        strFoot2 = RS6.Fields("帳票フッター").Value                            '帳票フッター
+        ' Only the first row of 初期値 is read. An empty header or footer reads as "", the other
+        ' fields are assigned with no null check, so each must hold a value.
+        strHead1 = fncNullString(RS6.Fields("単票ヘッダー").Value, "")                           '単票ヘッダー
+        strFoot1 = fncNullString(RS6.Fields("単票フッター").Value, "")                           '単票フッター
+        strHead2 = fncNullString(RS6.Fields("帳票ヘッダー").Value, "")                           '帳票ヘッダー
+        strFoot2 = fncNullString(RS6.Fields("帳票フッター").Value, "")                           '帳票フッター
         strJiName1 = RS6.Fields("自由項目名称１").Value                        '自由項目名称1
         strJiName2 = RS6.Fields("自由項目名称２").Value                        '自由項目名称2
         strJiName3 = RS6.Fields("自由項目名称３").Value                        '自由項目名称3
@@ -167,6 +168,7 @@ Partial Public Class frmS0034
         g.DrawLine(p, 215, 44, 215, 186.5F)
 
         ''文字
+        f.Dispose()
         f = New Font("ＭＳ ゴシック", 14, FontStyle.Bold, System.Drawing.GraphicsUnit.Point)
 
         ' There are 19 rules from 44 to 179. Together with the rule at 186.5 they bound 19 rows.
@@ -179,6 +181,7 @@ Partial Public Class frmS0034
         sf.Alignment = StringAlignment.Near             '文字の回転
         sf.LineAlignment = StringAlignment.Center           '文字の中央
 
+        f.Dispose()
         f = New Font("ＭＳ ゴシック", 10, FontStyle.Bold, System.Drawing.GraphicsUnit.Point)
         ' Entries 0–18 fill the left column group, 19–37 the middle one and 38 onward the right
         ' one. Each group has 19 rows of 7.5 mm.
@@ -268,7 +271,7 @@ Partial Public Class frmS0034
                                 RS6.MoveFirst()
                                 ' For item 4 the from value is copied into a String and compared
                                 ' as text. Items 1 to 3 compare the field values directly.
-                                strZen = RS5.Fields("前" & Sibori1(intCount2)).Value
+                                strZen = fncNullString(RS5.Fields("前" & Sibori1(intCount2)).Value, "")
                                 For intFCount = 1 To RS6.RecordCount
                                     If strZen = RS6.Fields("TM_自由項目４.コード").Value Then
                                         g.DrawString(fncNullString(RS6.Fields("TM_自由項目４.名称").Value, ""), f, Brushes.Black, New RectangleF(37, a, 25, 7.5), sf)
@@ -335,7 +338,7 @@ Partial Public Class frmS0034
                                                     If IsNumeric(RS5.Fields("前" & Sibori1(intCount2)).Value) Then sf.Alignment = StringAlignment.Far
                                                     g.DrawString(fncNullString(RS5.Fields("前" & Sibori1(intCount2)).Value, ""), f, Brushes.Black, New RectangleF(37, a, 25, 7.5), sf)
                                                 Else
-                                                    If RS5.Fields("前" & Sibori1(intCount2)).Value = 1 Then
+                                                    If Val(fncNullString(RS5.Fields("前" & Sibori1(intCount2)).Value, "")) = 1 Then
                                                         strHinName2 = "有"
                                                     Else
                                                         strHinName2 = "無"
@@ -390,7 +393,7 @@ Partial Public Class frmS0034
                                 If Sibori1(intCount2) = "自由項目４コード" Then '自由項目１～４
                                     '検索品位か？
                                     RS6.MoveFirst()
-                                    strZen = RS5.Fields("後" & Sibori1(intCount2)).Value
+                                    strZen = fncNullString(RS5.Fields("後" & Sibori1(intCount2)).Value, "")
                                     For intFCount = 1 To RS6.RecordCount
                                         '検索品位か？
                                         If strZen = RS6.Fields("TM_自由項目４.コード").Value Then
@@ -476,7 +479,7 @@ Partial Public Class frmS0034
                                 End If
                                 g.DrawString(fncNullString(RS5.Fields("前" & Sibori1(intCount2)).Value, ""), f, Brushes.Black, New RectangleF(125, a, 25, 7.5), sf)
                             Else
-                                If RS5.Fields("前" & Sibori1(intCount2)).Value = 1 Then
+                                If Val(fncNullString(RS5.Fields("前" & Sibori1(intCount2)).Value, "")) = 1 Then
                                     strHinName2 = "有"
                                 Else
                                     strHinName2 = "無"
@@ -531,7 +534,7 @@ Partial Public Class frmS0034
                                 End If
                                 g.DrawString(fncNullString(RS5.Fields("前" & Sibori1(intCount2)).Value, ""), f, Brushes.Black, New RectangleF(217, a, 25, 7.5), sf)
                             Else
-                                If RS5.Fields("前" & Sibori1(intCount2)).Value = 1 Then
+                                If Val(fncNullString(RS5.Fields("前" & Sibori1(intCount2)).Value, "")) = 1 Then
                                     strHinName2 = "有"
                                 Else
                                     strHinName2 = "無"
@@ -560,10 +563,12 @@ Partial Public Class frmS0034
         ' The header and footer are placed from their top edge, not the row centre used for the
         ' cells.
         sf.LineAlignment = StringAlignment.Near
+        f.Dispose()
         f = New Font("ＭＳ ゴシック", 18, FontStyle.Bold, System.Drawing.GraphicsUnit.Point)
         '帳票ヘッダー
         g.DrawString(strHead2, f, Brushes.Black, 12, 26, sf)
 
+        f.Dispose()
         f = New Font("ＭＳ ゴシック", 12, FontStyle.Bold, System.Drawing.GraphicsUnit.Point)
         ' With Far at a point, the footer text ends at x = 276, 4 mm inside the right edge of the
         ' frame.
@@ -574,11 +579,16 @@ Partial Public Class frmS0034
         ' The Graphics belongs to the print event. Only the local reference is cleared here.
         g = Nothing
 
+        Finally
         '終了処理
-        RS5.Close()
+        If sf IsNot Nothing Then sf.Dispose()
+        If p IsNot Nothing Then p.Dispose()
+        If f IsNot Nothing Then f.Dispose()
+        If RS5.State <> ObjectStateEnum.adStateClosed Then RS5.Close()
         ' This closes the free item join that was opened at 129 and kept open for the lookups.
-        RS6.Close()
+        If RS6.State <> ObjectStateEnum.adStateClosed Then RS6.Close()
         Me.Cursor = Cursors.Default
+        End Try
     End Sub
 #End Region
 
