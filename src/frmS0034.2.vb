@@ -451,6 +451,7 @@ End Sub
             fmtPrint.LineAlignment = StringAlignment.Near
 
             '大見出し
+            fntPrint.Dispose()
             fntPrint = New Font("ＭＳ ゴシック", 20, FontStyle.Bold, GraphicsUnit.Point)   'フォント指定
 
             If Option3_0.Checked = True Then
@@ -465,9 +466,12 @@ End Sub
             g.DrawString(strTyouhyou1, fntPrint, System.Drawing.Brushes.Black, 10, 16, fmtPrint)
 
             '書式設定
+            fntPrint.Dispose()
             fntPrint = New Font("ＭＳ ゴシック", 10, FontStyle.Bold, GraphicsUnit.Point)    'フォント指定
 
             g.DrawString("測定結果一覧表", fntPrint, System.Drawing.Brushes.Black, 5, 25.8, fmtPrint)
+            fntPrint.Dispose()
+            myPen.Dispose()
 
             ' The list layout is chosen by rice type and list kind. A combination not listed here
             ' prints only the headings.
@@ -515,7 +519,7 @@ End Sub
                     If e.PageSettings.PrinterSettings.FromPage <= intPageCount And intPageCount <= e.PageSettings.PrinterSettings.ToPage Then
                         Count1 = Count1 - intGyousuu
                         Count2 = Count1
-                        e.HasMorePages = True
+                        If Count1 > 0 Then e.HasMorePages = True
                     Else
                         If intPageCount > e.PageSettings.PrinterSettings.ToPage Then
                             Exit Sub
