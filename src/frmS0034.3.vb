@@ -30,6 +30,7 @@ Partial Public Class frmS0034
             myPen.Width = 0.2
 
             'タイトルの設定
+            fontSize9.Dispose()
             fontSize9 = New System.Drawing.Font("ＭＳ ゴシック", 12, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point)
 
             Dim sf As New System.Drawing.StringFormat
@@ -40,6 +41,7 @@ Partial Public Class frmS0034
             .DrawString(strTyouhyou2, fontSize9, Brushes.Black, 267, 202, sf) 'タイトル
 
             'ページ数
+            fontSize9.Dispose()
             fontSize9 = New System.Drawing.Font("ＭＳ ゴシック", 10, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point)
             ' PrPage is the total page count shown after the slash.
             .DrawString(intPageCount & "/" & PrPage & "ページ", fontSize9, Brushes.Black, 267, 20, sf)
@@ -52,6 +54,7 @@ Partial Public Class frmS0034
             If Option3_1.Checked Then strHead = Option3_1.Text
             If Option3_2.Checked Then strHead = Option3_2.Text
 
+            fontSize9.Dispose()
             fontSize9 = New System.Drawing.Font("ＭＳ ゴシック", 8, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point)
             sf.Alignment = StringAlignment.Center
             sf.LineAlignment = StringAlignment.Center
@@ -163,6 +166,10 @@ Partial Public Class frmS0034
             If Option3_0.Checked Then Call 一覧_玄米米鑑定分類詳細(0, e)
             If Option3_1.Checked Then Call 一覧_玄米米鑑定分類詳細(1, e)
             If Option3_2.Checked Then Call 一覧_玄米米鑑定分類詳細(2, e)
+
+            fontSize9.Dispose()
+            myPen.Dispose()
+            sf.Dispose()
 
         End With
     End Sub
