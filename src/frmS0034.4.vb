@@ -23,6 +23,7 @@ Partial Public Class frmS0034
 
         'ヘッダ
         'タイトル
+        fnt.Dispose()
         fnt = New Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)
         ' Far alignment makes x 267 the right edge of the title and page number, and the title
         ' sits at y 202, just below the grid's bottom edge at 200.
@@ -31,6 +32,7 @@ Partial Public Class frmS0034
         g.DrawString(strTyouhyou2, fnt, System.Drawing.Brushes.Black, 267, 202, sFormat) '
 
         'ページ数
+        fnt.Dispose()
         fnt = New Font("ＭＳ ゴシック", 10, FontStyle.Bold, GraphicsUnit.Point)
         g.DrawString(intPageCount & "/" & PrPage & "ページ", fnt, System.Drawing.Brushes.Black, 267, 20, sFormat) '
 
@@ -50,6 +52,7 @@ Partial Public Class frmS0034
         ' The same sFormat is reused, so from here on headings are centred in their rectangles.
         sFormat.Alignment = StringAlignment.Center
         sFormat.LineAlignment = StringAlignment.Center
+        fnt.Dispose()
         fnt = New Font("ＭＳ ゴシック", 8, FontStyle.Bold, GraphicsUnit.Point)
         x1 = 5
         g.DrawString("サンプルNo", fnt, System.Drawing.Brushes.Black, New Rectangle(x1, 30, 14, 20), sFormat)
@@ -171,6 +174,10 @@ Partial Public Class frmS0034
         If Option3_2.Checked = True Then
             一覧_玄米主要分類詳細(2, e)
         End If
+
+        fnt.Dispose()
+        myPen.Dispose()
+        sFormat.Dispose()
 
         ' This only drops the local reference and does not dispose the Graphics.
         g = Nothing
