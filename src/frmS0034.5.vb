@@ -76,6 +76,7 @@ Partial Public Class frmS0034
                 p_X += 17
 
                 ' The class columns are only 11 wide, so they use a 6-point font.
+                fontPrint.Dispose()
                 fontPrint = New Font("ＭＳ ゴシック", 6, FontStyle.Bold, GraphicsUnit.Point)
 
                 '主要分類 主整粒重比
@@ -178,6 +179,7 @@ Partial Public Class frmS0034
 
                 ' The 7-point font is restored for the taste and analysis columns. Otherwise the
                 ' next row would start in 6 point.
+                fontPrint.Dispose()
                 fontPrint = New Font("ＭＳ ゴシック", 7, FontStyle.Bold, GraphicsUnit.Point)
 
                 '食味測定受付番号 
@@ -215,6 +217,8 @@ Partial Public Class frmS0034
                 'メモ
                 .DrawString(Format(fncNullString(RS3.Fields("メモ").Value, ""), ""), fontPrint, Brushes.Black, New Rectangle(p_X, Y, 55, H), SF2)
 
+                pen.Dispose()
+
             End With
 
             'レコードポインタ移動
@@ -227,6 +231,8 @@ Partial Public Class frmS0034
             End If
 
         Next
+
+        fontPrint.Dispose()
 
     End Sub
 
