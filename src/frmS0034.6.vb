@@ -18,6 +18,7 @@ Partial Public Class frmS0034
         g = e.Graphics
         pen = New Pen(Color.Black)
         pen.Width = 0.2
+        fnt.Dispose()
         fnt = New Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)
         strFormat.Alignment = StringAlignment.Far
         strFormat.LineAlignment = StringAlignment.Near
@@ -25,6 +26,7 @@ Partial Public Class frmS0034
         ' bottom at 200) and the page count line up on one right edge.
         g.DrawString(strTyouhyou2, fnt, Brushes.Black, 267, 202, strFormat)
 
+        fnt.Dispose()
         fnt = New Font("ＭＳ ゴシック", 10, FontStyle.Bold, GraphicsUnit.Point)
         g.DrawString(intPageCount & "/" & PrPage & "ページ", fnt, Brushes.Black, 267, 20, strFormat)
 
@@ -38,6 +40,7 @@ Partial Public Class frmS0034
         ' From here on, text is centered inside each cell rectangle.
         strFormat.Alignment = StringAlignment.Center
         strFormat.LineAlignment = StringAlignment.Center
+        fnt.Dispose()
         fnt = New Font("ＭＳ ゴシック", 8, FontStyle.Bold, GraphicsUnit.Point)
 
         ' x is the running left edge of the next column; each divider is drawn before x advances.
@@ -137,6 +140,9 @@ Partial Public Class frmS0034
         If Option3_0.Checked = True Then Call 一覧_精米米鑑定分類詳細(0, e)
         If Option3_1.Checked = True Then Call 一覧_精米米鑑定分類詳細(1, e)
         If Option3_2.Checked = True Then Call 一覧_精米米鑑定分類詳細(2, e)
+        fnt.Dispose()
+        pen.Dispose()
+        strFormat.Dispose()
         g = Nothing
 
     End Sub
