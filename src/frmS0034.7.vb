@@ -74,6 +74,7 @@ Partial Public Class frmS0034
 
             ' Bulk weight, moisture and the grade columns use a 6-point font; 7 points is restored
             ' before the taste columns.
+            g12.Dispose()
             g12 = New Font("ＭＳ ゴシック", 6, FontStyle.Bold, GraphicsUnit.Point)
             ' Bulk weight prints as a whole number, so 812.6 shows as 813.
             g.DrawString(Format(fncNullDataD(RS4.Fields("容積重").Value, "0.0"), "###0"), g12, Brushes.Black, New Rectangle(Kurai, lngTop, 11, lngHeight), sfc)
@@ -95,6 +96,7 @@ Partial Public Class frmS0034
 
             Kurai = Kurai + 17
 
+            g12.Dispose()
             g12 = New Font("ＭＳ ゴシック", 6, FontStyle.Bold, GraphicsUnit.Point)
 
             ' For any nType other than 0, 1 or 2 no grade columns are drawn and Kurai does not
@@ -167,6 +169,7 @@ Partial Public Class frmS0034
                 Kurai = Kurai + 15
 
             End If
+            g12.Dispose()
             g12 = New Font("ＭＳ ゴシック", 7, FontStyle.Bold, GraphicsUnit.Point)
 
             If fncNullDataL(RS3.Fields("食味測定受付番号").Value, -1) <> -1 Then
@@ -191,6 +194,7 @@ Partial Public Class frmS0034
             Kurai = Kurai + 12
 
             g = Nothing
+            p1.Dispose()
             ' The next record is fetched only after this row has read all its fields. Fetching
             ' stops once SqlLoop exceeds lngKeycnt.
             SqlLoop = SqlLoop + 1
@@ -199,6 +203,7 @@ Partial Public Class frmS0034
             End If
 
         Next
+        g12.Dispose()
     End Sub
 
 End Class
