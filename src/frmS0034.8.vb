@@ -30,6 +30,7 @@ Partial Public Class frmS0034
         'ペンの太さを設定する。 
         myPen.Width = 0.2
 
+        myFont.Dispose()
         myFont = New Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)
         Dim sf As New StringFormat
         ' Far alignment makes x 267 the right edge of the title and page number.
@@ -40,6 +41,7 @@ Partial Public Class frmS0034
         G.DrawString(strTyouhyou2, myFont, Brushes.Black, 267, 13 + 189, sf)
 
         'ヘッダ情報印刷
+        myFont.Dispose()
         myFont = New Font("ＭＳ ゴシック", 10, FontStyle.Bold, GraphicsUnit.Point)
         ' PrPage is the total page count.
         G.DrawString(intPageCount & "/" & PrPage & "ページ", myFont, Brushes.Black, 267, 13 + 7, sf)
@@ -61,6 +63,7 @@ Partial Public Class frmS0034
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Center
 
+        myFont.Dispose()
         myFont = New Font("ＭＳ ゴシック", 8, FontStyle.Bold, GraphicsUnit.Point)
 
         'サンプルNoテーブル作成
@@ -176,6 +179,8 @@ Partial Public Class frmS0034
         End If
 
         '後始末
+        myFont.Dispose()
+        myPen.Dispose()
         G = Nothing
 
     End Sub
