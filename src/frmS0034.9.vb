@@ -82,6 +82,7 @@ Partial Public Class frmS0034
                 xMdl = xMdl + 17
 
                 ' The breakdown columns use 6pt so their values fit the 11-wide cells.
+                pfont.Dispose()
                 pfont = New Font("ＭＳ ゴシック", 6, FontStyle.Bold, GraphicsUnit.Point)
                 ' Only nType 0, 1 or 2 draws the six breakdown columns (6 × 12 = 72 units). Any
                 ' other value draws none, and the taste columns shift left by 72.
@@ -149,6 +150,7 @@ Partial Public Class frmS0034
 
                 ' The 7pt font is restored here so that the later columns, and the first columns
                 ' of the next row, are not left at 6pt.
+                pfont.Dispose()
                 pfont = New Font("ＭＳ ゴシック", 7, FontStyle.Bold, GraphicsUnit.Point)
                 If fncNullDataL(RS3.Fields("食味測定受付番号").Value, -1) <> -1 Then
                     Gx2.DrawString(Format(fncNullDataL(RS3.Fields("食味測定受付番号").Value, "0"), "######0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 9, intH), sft)
@@ -177,6 +179,7 @@ Partial Public Class frmS0034
                 Gx2.DrawString(Format(fncNullString(RS3.Fields("メモ").Value, ""), ""), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 70, intH), sf)
                 ' This only drops the local reference. The Graphics object still belongs to e.
                 Gx2 = Nothing
+                objP.Dispose()
             End With
 
             ' SqlLoop is a field, so it keeps counting records across pages instead of restarting
@@ -189,6 +192,7 @@ Partial Public Class frmS0034
                 Call NextRecord(True)
             End If
         Next i
+        pfont.Dispose()
     End Sub
 
 End Class
