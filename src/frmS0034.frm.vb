@@ -68,6 +68,7 @@ Partial Public Class frmS0034
 
             ' The numeric columns use a 6-point font so values fit the 11-wide cells. The font
             ' goes back to 7 points before the taste columns.
+            Font9.Dispose()
             Font9 = New Font("ＭＳ ゴシック", 6, FontStyle.Bold, GraphicsUnit.Point)
             '容積重
             Call objGrph.DrawString(Format(fncNullDataD(RS4.Fields("容積重").Value, "0.0"), "###0"), Font9, Brushes.Black, New Rectangle(lngPos, intY, 11, n), sf1)
@@ -87,6 +88,7 @@ Partial Public Class frmS0034
             Call objGrph.DrawString(fncNullDateS(RS3.Fields("測定日付").Value, "yyyy/MM/dd", ""), Font9, Brushes.Black, New Rectangle(lngPos, intY, 17, n), sf3)
             lngPos = lngPos + 17
 
+            Font9.Dispose()
             Font9 = New Font("ＭＳ ゴシック", 6, FontStyle.Bold, GraphicsUnit.Point)
             ' Each nType group draws seven columns of 12, 84 units in all, so the taste columns
             ' that follow sit at the same x for every list type.
@@ -224,6 +226,7 @@ Partial Public Class frmS0034
             End If
 
             '食味測定受付番号
+            Font9.Dispose()
             Font9 = New Font("ＭＳ ゴシック", 7, FontStyle.Bold, GraphicsUnit.Point)
             ' A missing number leaves the cell blank, and the date column stays in place.
             If fncNullDataL(RS3.Fields("食味測定受付番号").Value, -1) <> -1 Then
@@ -252,6 +255,7 @@ Partial Public Class frmS0034
             Call objGrph.DrawString(Format(fncNullDataD(RS3.Fields("脂肪酸度").Value, "0.0"), "##0.0"), Font9, Brushes.Black, New Rectangle(lngPos, intY, 11, n), sf1)
 
             objGrph = Nothing
+            PEN.Dispose()
 
             ' SqlLoop is a form field, so the record count carries over between pages. Records
             ' stop advancing once it passes lngKeycnt.
@@ -265,6 +269,7 @@ Partial Public Class frmS0034
             End If
 
         Next
+        Font9.Dispose()
 
     End Sub
 
