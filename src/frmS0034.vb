@@ -113,7 +113,7 @@ Partial Public Class frmS0034
         '
         'Option2_1
         '
-        Me.Option2_1.Checked = True
+        Me.Option2_1.Checked = False
         resources.ApplyResources(Me.Option2_1, "Option2_1")
         Me.Option2_1.Name = "Option2_1"
         Me.Option2_1.TabStop = True
