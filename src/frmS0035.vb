@@ -64,9 +64,15 @@ Public Class frmS0035
 
         ' All three fields are converted before the branch on the button, so this runs for the
         ' close button too.
-        ptichi = Combo1.Text
-        y = CInt(Me.Text1_3.Text)
-        k = CInt(Me.Text1_4.Text)
+        Dim blnKuuran As Boolean = False
+        Try
+            ptichi = Combo1.Text
+            y = CInt(Me.Text1_3.Text)
+            k = CInt(Me.Text1_4.Text)
+        Catch ex As InvalidCastException
+            ' 空欄は0のまま扱い、OK時は入力チェックで弾く
+            blnKuuran = True
+        End Try
 
         Select Case objButton.Name
 
@@ -97,6 +103,9 @@ Public Class frmS0035
                     w = 1
                 End If
                 If ptichi = 0 Then
+                    w = 1
+                End If
+                If blnKuuran Then
                     w = 1
                 End If
                 If y >= k Then
