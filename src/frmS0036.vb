@@ -384,9 +384,10 @@ Public Class frmS0036
                         st1 = "DELETE FROM " & stTbl & " WHERE ソフトNo = " & ww(0) & " AND サンプルNo = " & ww(1)
                         Try
                             ' Each DELETE runs on the live connection by itself. A table that
-                            ' fails is skipped.
+                            ' fails stops the move with an error.
                             cn.Execute(st1)
                         Catch ex As Exception
+                            Throw
                         End Try
                     Next
                     '詳細データ移動
@@ -452,10 +453,11 @@ Public Class frmS0036
         Dim blnOpen As Integer = 1
         ' The form is disabled while the dialog is open, so it cannot take input.
         Me.Enabled = False
-        DataFolder = ShowFolderDialog(0, blnOpen, "データ出力先のフォルダを選択してください。")
+        Dim strSelected As String = ShowFolderDialog(0, blnOpen, "データ出力先のフォルダを選択してください。")
         Me.Enabled = True
-        ' Text1 is updated only when a folder came back and blnOpen is still 1.
-        If DataFolder <> "" And blnOpen = 1 Then
+        ' DataFolder and Text1 are updated only when a folder came back and blnOpen is still 1.
+        If strSelected <> "" And blnOpen = 1 Then
+            DataFolder = strSelected
             Text1.Text = DataFolder
         End If
         Me.Cursor = Cursors.Default
@@ -586,8 +588,9 @@ Public Class frmS0036
                     End If
                     intRow += 1
                 Catch ex As FileIO.MalformedLineException
-                    ' A malformed line is reported with its line number and skipped. intRow is not
-                    ' advanced, so the next line reuses that slot.
+                    ' A malformed line is reported with its line number and skipped. Its slot is
+                    ' dropped and intRow is not advanced, so the next line reuses that slot.
+                    ReDim Preserve CSVData(intRow - 1)
                     MsgBox(ex.LineNumber & ":CSV取り込み時にエラーが発生しました。")
                 End Try
 
@@ -715,6 +718,7 @@ Public Class frmS0036
                 adoRecordSet.Open(strSQL, mCn1, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockUnspecified)
                 If adoRecordSet.RecordCount > 0 Then
                     Call setMessage(1, CStr(intRow + 1) & "行目のコードが重複しています。")
+                    adoRecordSet.Close()
                     mCn1.RollbackTrans()
                     Exit Sub
                 End If
@@ -758,6 +762,7 @@ Public Class frmS0036
                 adoRecordSet.Open(strSQL, mCn1, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockUnspecified)
                 If adoRecordSet.RecordCount > 0 Then
                     Call setMessage(1, CStr(intRow + 1) & "行目のコードが重複しています。")
+                    adoRecordSet.Close()
                     mCn1.RollbackTrans()
                     Exit Sub
                 End If
@@ -799,6 +804,7 @@ Public Class frmS0036
                 adoRecordSet.Open(strSQL, mCn1, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockUnspecified)
                 If adoRecordSet.RecordCount > 0 Then
                     Call setMessage(1, CStr(intRow + 1) & "行目のコードが重複しています。")
+                    adoRecordSet.Close()
                     mCn1.RollbackTrans()
                     Exit Sub
                 End If
@@ -840,6 +846,7 @@ Public Class frmS0036
                 adoRecordSet.Open(strSQL, mCn1, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockUnspecified)
                 If adoRecordSet.RecordCount > 0 Then
                     Call setMessage(1, CStr(intRow + 1) & "行目のコードが重複しています。")
+                    adoRecordSet.Close()
                     mCn1.RollbackTrans()
                     Exit Sub
                 End If
@@ -881,6 +888,7 @@ Public Class frmS0036
                 adoRecordSet.Open(strSQL, mCn1, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockUnspecified)
                 If adoRecordSet.RecordCount > 0 Then
                     Call setMessage(1, CStr(intRow + 1) & "行目のコードが重複しています。")
+                    adoRecordSet.Close()
                     mCn1.RollbackTrans()
                     Exit Sub
                 End If
@@ -924,6 +932,7 @@ Public Class frmS0036
                 adoRecordSet.Open(strSQL, mCn1, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockUnspecified)
                 If adoRecordSet.RecordCount > 0 Then
                     Call setMessage(1, CStr(intRow + 1) & "行目のコードが重複しています。")
+                    adoRecordSet.Close()
                     mCn1.RollbackTrans()
                     Exit Sub
                 End If
