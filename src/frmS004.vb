@@ -104,6 +104,8 @@ Public Class frmS004
 
                 RecK.Open(strSQL, mCn2, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockUnspecified)
                 If RecK.RecordCount = 0 Then
+                    RecK.Close()
+                    Continue For
                 End If
 
                 ' Reset for each sample so the previous sample's value is never carried over. Any
@@ -131,7 +133,7 @@ Public Class frmS004
                 ' Single quotes in the lot number are doubled. A null lot number becomes an empty
                 ' string, which the aggregate's IS NOT NULL filter does not exclude.
                 strSQL &= ",'" & Replace(RecK.Fields("ロットNo").Value & "", "'", "''") & "'"
-                strSQL &= "," & RecK.Fields("大完全粒重比").Value
+                strSQL &= "," & fncNullString(RecK.Fields("大完全粒重比").Value, "NULL")
                 strSQL &= "," & taya
                 strSQL &= ")"
 
@@ -175,6 +177,7 @@ Public Class frmS004
 
                 setMessage(1, "ロットNoの集計データが0件です。")
                 fncGetLotShukei = False
+                RecK.Close()
                 Exit Function
             End If
 
@@ -197,6 +200,7 @@ Public Class frmS004
             RecK.Close()
 
         Catch ex As Exception
+            If RecK.State <> ADODB.ObjectStateEnum.adStateClosed Then RecK.Close()
             setMessage(1, "ロットNo集計中にエラーが発生しました。")
             Return False
 
@@ -220,9 +224,9 @@ Public Class frmS004
         rdcTmp.Open(sStrSelect, mCn1, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockUnspecified)       ' レコードセットオープン
 
         ' ヘッダー格納
-        strHeader = rdcTmp.Fields("ロット一覧ヘッダー").Value
+        strHeader = fncNullString(rdcTmp.Fields("ロット一覧ヘッダー").Value, "")
         ' フッター格納
-        strFooter = rdcTmp.Fields("ロット一覧フッター").Value
+        strFooter = fncNullString(rdcTmp.Fields("ロット一覧フッター").Value, "")
 
         rdcTmp.Close()
 
@@ -413,6 +417,7 @@ Public Class frmS004
         g.DrawString(strHeader, fontSet, Brushes.Black, 13, 18, Align)
 
         ' 12ポイントのＭＳ ゴシックフォントを作成します。
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)
         '右寄せ、上寄せ 
         Align.Alignment = StringAlignment.Far
@@ -429,6 +434,7 @@ Public Class frmS004
 
 
         ' 14ポイントのＭＳ ゴシックフォントを作成します。
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 14, FontStyle.Bold, GraphicsUnit.Point)
         '中央寄せ
         Align.Alignment = StringAlignment.Center
@@ -454,6 +460,7 @@ Public Class frmS004
 
         Next
 
+        fontSet.Dispose()
         g = Nothing
 
         myPages = e.PageSettings.PrinterSettings.PrintRange
