@@ -109,6 +109,7 @@ Public Class frmS0042
 			PreviewForm.ShowDialog(Me)
 			PreviewForm.ptg1.Document = Nothing
 			PreviewForm.ppc1.Document = Nothing
+			PreviewForm.Dispose()
 			PreviewForm = Nothing
 		Else
 			pdc1.PrinterSettings = New System.Drawing.Printing.PrinterSettings
@@ -129,6 +130,7 @@ Public Class frmS0042
 				PreviewForm.ptg1.Document.Print()
 			End If
 			PreviewForm.ptg1.Document = Nothing
+			PreviewForm.Dispose()
 			PreviewForm = Nothing
 		End If
 
@@ -207,12 +209,14 @@ Public Class frmS0042
 			Graphic.DrawString("搗精･加工年月日", fontSet, Brushes.Black, New RectangleF(25 + XP, 25 + YP, 35, 10), Align)	'日付ラベル
 			Graphic.DrawString("品位", fontSet, Brushes.Black, New RectangleF(85 + XP, 25 + YP, 10, 10), Align)	'品位ラベル
 
+			fontSet.Dispose()
 			fontSet = New Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)
 			Graphic.DrawString("米品質表示", fontSet, Brushes.Black, New RectangleF(25 + XP, 35 + YP, 105, 10), Align)
 			Graphic.DrawString("ﾀﾝﾊﾟｸ質含量", fontSet, Brushes.Black, New RectangleF(25 + XP, 45 + YP, 35, 10), Align)	'ﾀﾝﾊﾟｸ質ラベル
 			Graphic.DrawString("完全粒含量", fontSet, Brushes.Black, New RectangleF(60 + XP, 45 + YP, 35, 10), Align)
 			Graphic.DrawString("品種純度", fontSet, Brushes.Black, New RectangleF(95 + XP, 45 + YP, 35, 10), Align)	'品種純度
 
+			fontSet.Dispose()
 			fontSet = New Font("ＭＳ ゴシック", 10, FontStyle.Bold, GraphicsUnit.Point)
 
 			Graphic.DrawString(dateKakou.Text, fontSet, Brushes.Black, New RectangleF(60 + XP, 25 + YP, 25, 10), Align)	'日付
@@ -220,6 +224,7 @@ Public Class frmS0042
 			Graphic.DrawString(cmbHini.Text, fontSet, Brushes.Black, New RectangleF(96 + XP, 26 + YP, 34, 8), Align)
 			Align.Alignment = StringAlignment.Center
 
+			fontSet.Dispose()
 			fontSet = New Font("ＭＳ ゴシック", 11, FontStyle.Bold, GraphicsUnit.Point)
 
 			Graphic.DrawString(Format(MenuData8.sngTanpaku4, "0.0") & "%以下", fontSet, Brushes.Black, New RectangleF(25 + XP, 55 + YP, 35, 10), Align)	'タンパク質
@@ -233,6 +238,9 @@ Public Class frmS0042
 			Graphic.DrawString(Format(MenuData8.intHinsyu1, "0") & "%以上", fontSet, Brushes.Black, New RectangleF(95 + XP, 55 + YP, 35, 10), Align)	'品種
 			Graphic.DrawString(Format(MenuData8.intHinsyu3, "0") & "～" & Format(MenuData8.intHinsyu2, "0") & "%", fontSet, Brushes.Black, New RectangleF(95 + XP, 65 + YP, 35, 10), Align)	'品種
 			Graphic.DrawString(Format(MenuData8.intHinsyu4, "0") & "%以下", fontSet, Brushes.Black, New RectangleF(95 + XP, 75 + YP, 35, 10), Align)	'品種
+
+			fontSet.Dispose()
+			fontSet = Nothing
 
 			PenStyle.Width = 1
 			' Protein rows run low to high: at most Tanpaku4, then Tanpaku3 to Tanpaku2, then at
