@@ -310,6 +310,9 @@ Partial Public Class frmTanpyouPring
         g.DrawString("〇：サタケ独自項目", g_5, System.Drawing.Brushes.Black, New System.Drawing.Rectangle(130, 106, 60, 6), sf10)
 
         '解放
+        g_5.Dispose() : g_6.Dispose() : g_7.Dispose()
+        sf10.Dispose() : sf11.Dispose() : sf12.Dispose()
+        p_8.Dispose()
         g = Nothing
     End Sub
 #End Region
@@ -532,6 +535,9 @@ Partial Public Class frmTanpyouPring
         End If
 
         '解放
+        g_1.Dispose() : g_2.Dispose()
+        sf1.Dispose() : sf2.Dispose() : sf3.Dispose()
+        p.Dispose()
         g = Nothing
     End Sub
 #End Region
