@@ -181,6 +181,12 @@ Partial Public Class frmTanpyouPring
         ' This only clears the local reference. The Graphics belongs to the print event and is not
         ' disposed here.
         g = Nothing
+        FontItem_J.Dispose()
+        FontVal_S.Dispose()
+        p.Dispose()
+        sf.Dispose()
+        B_sf_VH.Dispose()
+        B_sf_TG.Dispose()
 
     End Sub
 
@@ -221,6 +227,7 @@ Partial Public Class frmTanpyouPring
 
         ' 表の描画 
 
+        Font_sy.Dispose()
         Font_sy = New Font("ＭＳ ゴシック", 12, FontStyle.Regular, GraphicsUnit.Point)
 
         ' The second table's label column sits 100 to the right of the first (88 to 188). Its
@@ -400,6 +407,9 @@ Partial Public Class frmTanpyouPring
         g.DrawString(dic("胴割粒"), Font_sy, Brushes.Black, baseX + 170, baseY2, sf)
 
         g = Nothing
+        Font_sy.Dispose()
+        p.Dispose()
+        sf.Dispose()
 
     End Sub
 
