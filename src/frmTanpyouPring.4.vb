@@ -215,6 +215,12 @@ Partial Public Class frmTanpyouPring
         ' This only clears the local reference. The Graphics object belongs to the print event and
         ' is not disposed here.
         g = Nothing
+        hFont.Dispose()
+        hFontsml.Dispose()
+        sfr.Dispose()
+        sfC.Dispose()
+        sfl.Dispose()
+        p.Dispose()
 
     End Sub
 
@@ -390,6 +396,14 @@ Partial Public Class frmTanpyouPring
         g.DrawString("〇：サタケ独自項目", hFont, b, New Rectangle(130, 106, 60, 6), sf)  ' 2021/11/10 Mod
 
         g = Nothing
+        hFont.Dispose()
+        hFont2.Dispose()
+        hFont3.Dispose()
+        hFont4Sml.Dispose()
+        sfr.Dispose()
+        sf.Dispose()
+        sfc.Dispose()
+        p.Dispose()
     End Sub
 
 End Class
