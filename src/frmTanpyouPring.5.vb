@@ -39,6 +39,7 @@ Partial Public Class frmTanpyouPring
 
             ' Every string on this sheet, including headers, labels and values, uses this 12pt
             ' regular font.
+            objWordFont.Dispose()
             objWordFont = New Font("ＭＳ ゴシック", 12, FontStyle.Regular, GraphicsUnit.Point)
 
             ' x and y offset the second block, placing it 100 to the right and 56 below the first.
@@ -207,6 +208,9 @@ Partial Public Class frmTanpyouPring
             w2 = w2 + h2
 
         End With
+
+        objWordFont.Dispose()
+        objPen.Dispose()
 
     End Sub
     '単票印刷 大分
@@ -496,6 +500,11 @@ Partial Public Class frmTanpyouPring
 
         End With
 
+        objWordFont.Dispose()
+        objNumFont.Dispose()
+        objPen.Dispose()
+        objDotPen.Dispose()
+
     End Sub
 
     '単票印刷 小分 
@@ -521,6 +530,7 @@ Partial Public Class frmTanpyouPring
             objPen = New Pen(Color.Black)
             objPen.Width = 0.1
 
+            objWordFont.Dispose()
             objWordFont = New Font("ＭＳ ゴシック", 12, FontStyle.Regular, GraphicsUnit.Point)
 
             ' With y=48, the second block's headers sit at 79.5, its boxes start at 84.5 and its
@@ -690,6 +700,9 @@ Partial Public Class frmTanpyouPring
             .DrawString(dic("胴割粒"), objWordFont, Brushes.Black, x + 170, w2, objStringFormat)
 
         End With
+
+        objWordFont.Dispose()
+        objPen.Dispose()
 
     End Sub
 
