@@ -76,10 +76,12 @@ Partial Public Class frmTanpyouPring
         'サンプルデータ項目
         '品位・品種・自由項目１・２・３・４・メモ・項目１・２・３・４
 
+        If fontSet IsNot Nothing Then fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 20, FontStyle.Bold, GraphicsUnit.Point)
 
         g1.DrawString(strTanpyou1, fontSet, Brushes.Black, 13, 10, Align)
 
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 18, FontStyle.Bold, GraphicsUnit.Point)
         ' When printing for image display, the device names in the header are left out. The title,
         ' frame and rows are still drawn.
@@ -116,6 +118,7 @@ Partial Public Class frmTanpyouPring
         ' 51, inside it.
         g1.DrawRectangle(PenStyle, 13, 20, 67, 176)
 
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)
 
         ' The value "1" of 使用ユニット種別 selects the layout with rice grading unit rows. The other
@@ -574,6 +577,7 @@ Partial Public Class frmTanpyouPring
 
             ' Only this layout switches to an 11 pt font for the memo and moves it 4 units higher,
             ' so the box spans Y 170 to 192. The other layout keeps 12 pt at Y 173.
+            fontSet.Dispose()
             fontSet = New Font("ＭＳ ゴシック", 11, FontStyle.Bold, GraphicsUnit.Point)
 
             If blnhmemo = True Then
