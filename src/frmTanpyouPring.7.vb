@@ -30,6 +30,7 @@ Partial Public Class frmTanpyouPring
         PenStyle.Color = Color.Black
         Align.Alignment = StringAlignment.Near
         Align.LineAlignment = StringAlignment.Near
+        If fontSet IsNot Nothing Then fontSet.Dispose()
         fontSet = New System.Drawing.Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)
         g.DrawLine(PenStyle, 82, 20, 82, 113)
         g.DrawLine(PenStyle, 82 + 194.5F, 20, 82 + 194.5F, 113)
@@ -331,6 +332,12 @@ Partial Public Class frmTanpyouPring
             g.DrawRectangle(PenStyle, 225, f, 30, 8)
 
         End If
+
+        PenStyle.Dispose()
+        fontSet.Dispose()
+        fontSet2.Dispose()
+        Align.Dispose()
+        Align2.Dispose()
 
         g = Nothing
     End Sub
