@@ -406,6 +406,7 @@ Partial Public Class frmTanpyouPring
             Graphic.DrawRectangle(ptTotal, 259, 114.8F, 15, 3.5F)
             Graphic.DrawRectangle(ptTotal, 227, 155.8F, 15, 3.5F)
             Graphic.DrawRectangle(ptTotal, 259, 155.8F, 15, 3.5F)
+            ptTotal.Dispose()
 
 
 
@@ -672,6 +673,7 @@ Partial Public Class frmTanpyouPring
             Graphic.DrawString(CatStr(3), fTitle2, Brushes.Black, 182, 155, Align)
 
             '平均値・標準偏差
+            fTitle2.Dispose()
             fTitle2 = New Font("MS ゴシック", 8, FontStyle.Regular, GraphicsUnit.Point)
 
             Graphic.DrawString("平均値", fTitle2, Brushes.Black, 120, 115, Align)
@@ -705,6 +707,7 @@ Partial Public Class frmTanpyouPring
 
             Graphic.DrawString(AvrStr(3), fTitle2, Brushes.Black, 240.5, 156, Align)
             Graphic.DrawString(StdDevStr(3), fTitle2, Brushes.Black, 273, 156, Align)
+            fTitle2.Dispose()
 
 
         End If
