@@ -283,6 +283,13 @@ Partial Public Class frmTanpyouPring2
 
 
         '破棄
+        fonKome.Dispose()
+        fonKomeVal.Dispose()
+        fonKomeKg.Dispose()
+        sfL.Dispose()
+        sfR.Dispose()
+        sfC.Dispose()
+        pn.Dispose()
         g = Nothing
 
         Exit Sub
@@ -486,6 +493,12 @@ Partial Public Class frmTanpyouPring2
         End If
 
         '破棄
+        fonSyu.Dispose()
+        fonSyu2.Dispose()
+        sfL.Dispose()
+        sfR.Dispose()
+        sfCL.Dispose()
+        pn.Dispose()
         g = Nothing
         Exit Sub
 
