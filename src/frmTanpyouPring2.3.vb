@@ -172,6 +172,12 @@ Partial Public Class frmTanpyouPring2
         ' This only clears the local reference. The Graphics belongs to the PrintPageEventArgs and
         ' is not disposed here.
         objGraphics = Nothing
+        SR_k.Dispose()
+        SR_k3.Dispose()
+        objLeft.Dispose()
+        objRight.Dispose()
+        objCenter.Dispose()
+        objPenB.Dispose()
 
     End Sub
 
@@ -192,6 +198,7 @@ Partial Public Class frmTanpyouPring2
         objPenB.Width = 0.1
 
         'objGraphicsの作成
+        sr_k.Dispose()
         sr_k = New Font("ＭＳ ゴシック", 12, FontStyle.Regular, GraphicsUnit.Point)
         Dim objRight As StringFormat = New StringFormat
 
@@ -364,6 +371,9 @@ Partial Public Class frmTanpyouPring2
         ' This only clears the local reference, and the Graphics stays with the
         ' PrintPageEventArgs.
         objGraphics = Nothing
+        sr_k.Dispose()
+        objRight.Dispose()
+        objPenB.Dispose()
 
     End Sub
 
