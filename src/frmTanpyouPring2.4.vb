@@ -168,6 +168,14 @@ Partial Public Class frmTanpyouPring2
         ' Only the local reference is cleared. The Graphics belongs to the print event and is left
         ' for it to manage.
         g = Nothing
+        fnt10.Dispose()
+        fnt11.Dispose()
+        fnt12.Dispose()
+        fnt10B.Dispose()
+        sf.Dispose()
+        sfL.Dispose()
+        sfR.Dispose()
+        p.Dispose()
     End Sub
 #End Region
 #Region "中部項目描画(中部2）"
@@ -323,6 +331,12 @@ Partial Public Class frmTanpyouPring2
             g.DrawRectangle(p, Lku)
         End If
         g = Nothing
+        fnt10.Dispose()
+        fnt10B.Dispose()
+        sf.Dispose()
+        sfL.Dispose()
+        sfR.Dispose()
+        p.Dispose()
     End Sub
 #End Region
 End Class
