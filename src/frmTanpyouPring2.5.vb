@@ -34,6 +34,7 @@ Partial Class frmTanpyouPring2
         pen1.Width = 0.1
 
         '文字（12）を用意
+        fontf.Dispose()
         fontf = New Drawing.Font("ＭＳ ゴシック", 12, FontStyle.Regular, GraphicsUnit.Point)
 
         '行間
@@ -190,6 +191,10 @@ Partial Class frmTanpyouPring2
         graphs.DrawString(dic("異物"), fontf, Brushes.Black, fir_x + 170, now_y, sf)
         now_y = now_y + kan_yyy
 
+        fontf.Dispose()
+        pen1.Dispose()
+        sf.Dispose()
+
         ' This only drops the local reference. e.Graphics belongs to the print event and is not
         ' disposed here.
         graphs = Nothing
@@ -305,6 +310,13 @@ Partial Class frmTanpyouPring2
         ' Steps from その他 at 82 to 97, which is 2 below the top of the count box at 95.
         kan_y = kan_y + 15
         graphs.DrawString(dic("測定粒数"), fontf3, Brushes.Black, 186, kan_y, sf)
+
+        fontf.Dispose()
+        fontf2.Dispose()
+        fontf3.Dispose()
+        pen1.Dispose()
+        pen2.Dispose()
+        sf.Dispose()
 
         graphs = Nothing
 
@@ -453,6 +465,13 @@ Partial Class frmTanpyouPring2
         kan_y = kan_y + 12
         graphs.DrawString(dic("測定粒数"), fontf14, System.Drawing.Brushes.Black, 186, kan_y, sf)
 
+        fontf14.Dispose()
+        fontf10.Dispose()
+        pen1.Dispose()
+        pen2.Dispose()
+        sf.Dispose()
+        sf2.Dispose()
+
         graphs = Nothing
 
     End Sub
@@ -483,6 +502,7 @@ Partial Class frmTanpyouPring2
         pen1.Width = 0.1
 
         '文字（12）を用意
+        fontf.Dispose()
         fontf = New Drawing.Font("ＭＳ ゴシック", 12, FontStyle.Regular, GraphicsUnit.Point)
 
         '行間
@@ -646,6 +666,10 @@ Partial Class frmTanpyouPring2
         graphs.DrawString(dic("部分着色粒"), fontf, Brushes.Black, fir_x + 170, now_y, sf)
         now_y = now_y + kan_yyy
         graphs.DrawString(dic("胴割粒"), fontf, Brushes.Black, fir_x + 170, now_y, sf)
+
+        fontf.Dispose()
+        pen1.Dispose()
+        sf.Dispose()
 
         graphs = Nothing
 
