@@ -39,6 +39,7 @@ Partial Public Class frmTanpyouPring2
         Align.LineAlignment = StringAlignment.Near '上寄せ
 
 
+        If fontSet IsNot Nothing Then fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 20, FontStyle.Bold, GraphicsUnit.Point)
 
         Dim strTitle As String = strTanpyou1
@@ -46,6 +47,7 @@ Partial Public Class frmTanpyouPring2
         Dim yTitle As Integer = 10
         Graph.DrawString(strTitle, fontSet, Brushes.Black, xTitle, yTitle, Align) '印刷文字列描画
 
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 18, FontStyle.Bold, GraphicsUnit.Point)
 
         ' タイトル
@@ -77,6 +79,7 @@ Partial Public Class frmTanpyouPring2
         ' edge.
         Graph.DrawRectangle(PenStyle, 13, 20, 67, 176)  '　印刷範囲の四角
 
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)
         Dim tmpY As Integer
         Dim tmpX As Integer
@@ -421,6 +424,7 @@ Partial Public Class frmTanpyouPring2
             End If
             ' This branch uses a smaller memo font and moves the memo block 4 units higher than
             ' the other branch. fontSet stays at size 11 after this point.
+            fontSet.Dispose()
             fontSet = New Font("ＭＳ ゴシック", 11, FontStyle.Bold, GraphicsUnit.Point)
             If blnhmemo = True Then
                 Graph.DrawString("メ　モ :", fontSet, Brushes.Black, 17, 165, Align)   '印刷文字列描画
