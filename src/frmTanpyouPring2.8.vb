@@ -30,6 +30,7 @@ Partial Public Class frmTanpyouPring2
         ' フォントの作成
         Align.Alignment = StringAlignment.Near
         Align.LineAlignment = StringAlignment.Near
+        If fontSet IsNot Nothing Then fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)
 
         'ラベルの外枠
@@ -339,6 +340,11 @@ Partial Public Class frmTanpyouPring2
             g.DrawRectangle(PenStyle, 225, pos_y, 30, 8)
         End If
 
+        font_Small.Dispose()
+        font_Big.Dispose()
+        sf2.Dispose()
+        sf.Dispose()
+        PenStyle.Dispose()
         g = Nothing
     End Sub
 
