@@ -253,6 +253,7 @@ Partial Public Class frmTanpyouPring2
             g.DrawRectangle(Pen, 259, 114.8F, 15, 3.5F)
             g.DrawRectangle(Pen, 227, 155.8F, 15, 3.5F) '4-4
             g.DrawRectangle(Pen, 259, 155.8F, 15, 3.5F)
+            Pen.Dispose()
 
             KeikoName = ""
             ' 完全粒 appears only with bSeiryu and cmdsw1 = 0. Without bSeiryu the label is 全粒.
@@ -449,6 +450,7 @@ Partial Public Class frmTanpyouPring2
             g.DrawString(strSuibun(1), fontGraphNormal, Brushes.Black, 182, 114.5, Align)
             g.DrawString(strSuibun(2), fontGraphNormal, Brushes.Black, 85, 155, Align)
             g.DrawString(strSuibun(3), fontGraphNormal, Brushes.Black, 182, 155, Align)
+            fontGraphNormal.Dispose()
             fontGraphNormal = New Font("MS ゴシック", 8, FontStyle.Regular, GraphicsUnit.Point)
             g.DrawString("平均値", fontGraphNormal, Brushes.Black, 120, 115, Align)
             g.DrawString("標準偏差", fontGraphNormal, Brushes.Black, 148 + 1.5, 115, Align)
@@ -472,6 +474,7 @@ Partial Public Class frmTanpyouPring2
             g.DrawString(strHaba(2), fontGraphNormal, Brushes.Black, 258 + 15, 114.8, Align)
             g.DrawString(strNagasa(3), fontGraphNormal, Brushes.Black, 225 + 15.5, 156, Align)
             g.DrawString(strHaba(3), fontGraphNormal, Brushes.Black, 258 + 15, 156, Align)
+            fontGraphNormal.Dispose()
         End If
 
         ' The outer frame uses PenStyle at the 0.1 width set above, and it is drawn even when the
