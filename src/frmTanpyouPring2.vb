@@ -376,7 +376,7 @@ Partial Public Class frmTanpyouPring2
             If Check1.Checked = bResult Then
 
 
-                PageSetting.ptg1.PrinterSettings.PrinterName = PaperKind.A4Rotated.ToString
+                PageSetting.ptg1.PrinterSettings.PrinterName = pdc2.PrinterSettings.PrinterName
 
                 pdc2.DefaultPageSettings.Landscape = True
 
