@@ -106,7 +106,7 @@ Partial Public Class frmTanpyouPring
             bx1 = 4 + 245 / (en + 1) * i
             ' For 10 bars (en=9), each slot is 24.5 wide and the gap is 83/9, about 9.2, leaving
             ' each bar about 15.3 wide.
-            bx2 = 4 + 245 / (en + 1) * (i + 1) - 83 / en
+            bx2 = 4 + 245 / (en + 1) * (i + 1) - 83 / Math.Max(en, 1)
 
             If cd(0, i) <> 0 Then
                 If val1 = 0 Then y = 0 Else y = cd(0, i) / val1                 ' 単位当たり高さを決定
