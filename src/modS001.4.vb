@@ -118,7 +118,7 @@ Partial Module modS001
         End If
 Exit_Renamed:
         '全てのレコードを閉じる
-        mRs1.Close()
+        If mRs1.State = ADODB.ObjectStateEnum.adStateOpen Then mRs1.Close()
         Exit Function
 Err_Renamed:
         getSokutei = 1
@@ -160,7 +160,7 @@ Err_Renamed:
         End If
 
 Exit_Renamed:
-        mRs10.Close()
+        If mRs10.State = ADODB.ObjectStateEnum.adStateOpen Then mRs10.Close()
         Exit Function
 Err_Renamed:
         getSamplenoW = 1
@@ -201,7 +201,7 @@ Err_Renamed:
         End If
 
 Exit_Renamed:
-        mRs11.Close()
+        If mRs11.State = ADODB.ObjectStateEnum.adStateOpen Then mRs11.Close()
         Exit Function
 Err_Renamed:
         getSamplenoB = 1
@@ -241,7 +241,7 @@ Err_Renamed:
         End If
 
 Exit_Renamed:
-        mRsJ22.Close()
+        If mRsJ22.State = ADODB.ObjectStateEnum.adStateOpen Then mRsJ22.Close()
         Exit Function
 Err_Renamed:
         getSamplenoJ = 1
@@ -315,7 +315,9 @@ Err_Renamed:
             Dim bitmap As Image = New Bitmap(pb.Width, pb.Height)
             ' The picture box takes the new image before drawing, so a caught exception leaves it
             ' blank or partly drawn, and the error only goes to the console.
+            Dim oldImage As Image = pb.Image
             pb.Image = bitmap
+            If oldImage IsNot Nothing Then oldImage.Dispose()
             Dim g As Graphics = Graphics.FromImage(pb.Image)
             sf.LineAlignment = StringAlignment.Near
             sf.Alignment = StringAlignment.Center
@@ -590,7 +592,7 @@ Err_Renamed:
     Public Function getQRコード選択(iKomeType As Integer, ByRef iButtonNum As Integer) As Boolean
 
         'VARIABLES
-        Dim typRs As ADODB.Recordset
+        Dim typRs As ADODB.Recordset = Nothing
         Dim strSQL As String
 
         Try
@@ -615,6 +617,8 @@ Err_Renamed:
             Console.WriteLine(ex.StackTrace)
             getQRコード選択 = False
             Exit Function
+        Finally
+            If typRs IsNot Nothing AndAlso typRs.State = ADODB.ObjectStateEnum.adStateOpen Then typRs.Close()
         End Try
 
         getQRコード選択 = True
