@@ -42,6 +42,8 @@ Partial Module modS001
         Dim strDB As String
         ' Holds the bit flags of 検査機フラグ.
         Dim lngSUM As Long
+        ' The writer currently open, so it can be closed if an error ends the export.
+        Dim objOpenWriter As StreamWriter = Nothing
 
         ' Everything, including writing the file, runs inside this Try, so the caller only ever
         ' sees True or False.
@@ -339,11 +341,11 @@ Partial Module modS001
                 Dim lngKItaiNo As Long
                 lngKItaiNo = fncNullDataL(cr1.Fields("機体番号").Value, "0")
                 ' The ID is 32 characters: nine literal zeros, then the last nine digits of 機体番号
-                ' padded with zeros, then the measurement date as yyMMddhhmmss (12 characters)
+                ' padded with zeros, then the measurement date as yyMMddHHmmss (12 characters)
                 ' left-padded with zeros to 14. A machine number of 1234567890 contributes
                 ' "234567890", and 4521 contributes "000004521". An empty date string yields
                 ' fourteen zeros.
-                strFNBuf(45) = "000000000" & Microsoft.VisualBasic.Right("000000000" & lngKItaiNo.ToString, 9) & Microsoft.VisualBasic.Right("00000000000000" & fncNullDateS(cr1.Fields("測定日付").Value, "yyMMddhhmmss", ""), 14) & ","
+                strFNBuf(45) = "000000000" & Microsoft.VisualBasic.Right("000000000" & lngKItaiNo.ToString, 9) & Microsoft.VisualBasic.Right("00000000000000" & fncNullDateS(cr1.Fields("測定日付").Value, "yyMMddHHmmss", ""), 14) & ","
                 strFNBuf(46) = String.Format("{0},", fncNullDataL(cr1.Fields("総平均回数").Value, "0"))
                 strFNBuf(47) = String.Format("{0},", fncNullDataL(cr1.Fields("現平均回数").Value, "0"))
 
@@ -415,6 +417,7 @@ Partial Module modS001
                 'fileオープン（Write専用)
                 '----------------------------------------------
                 objWriter = New StreamWriter(String.Format("{0}\B{1:000000}_{2}.CSV", MeasureDateCSVSaveFolder, nSampleNo, dtMeasure.ToString("yyyyMMdd")), False, System.Text.Encoding.GetEncoding("shift_jis"))
+                objOpenWriter = objWriter
 
                 ' The file opened above replaces any existing file of the same name (append is
                 ' False) and holds two Shift-JIS lines, header then data. Sample 42 gives a name
@@ -615,7 +618,7 @@ Partial Module modS001
 
                 ' Same 32-character ID as in the brown rice layout: nine zeros, nine machine
                 ' digits, fourteen date digits.
-                strFNBuf(41) = "000000000" & Microsoft.VisualBasic.Right("000000000" & lngKItaiNo.ToString, 9) & Microsoft.VisualBasic.Right("00000000000000" & fncNullDateS(cr1.Fields("測定日付").Value, "yyMMddhhmmss", ""), 14) & ","
+                strFNBuf(41) = "000000000" & Microsoft.VisualBasic.Right("000000000" & lngKItaiNo.ToString, 9) & Microsoft.VisualBasic.Right("00000000000000" & fncNullDateS(cr1.Fields("測定日付").Value, "yyMMddHHmmss", ""), 14) & ","
 
                 strFNBuf(42) = String.Format("{0},", fncNullDataL(cr1.Fields("総平均回数").Value, "0"))
                 strFNBuf(43) = String.Format("{0},", fncNullDataL(cr1.Fields("現平均回数").Value, "0"))
@@ -655,6 +658,7 @@ Partial Module modS001
                 'fileオープン（Write専用)
                 '----------------------------------------------
                 objWriter = New StreamWriter(String.Format("{0}\W{1:000000}_{2}.CSV", MeasureDateCSVSaveFolder, nSampleNo, dtMeasure.ToString("yyyyMMdd")), False, System.Text.Encoding.GetEncoding("shift_jis"))
+                objOpenWriter = objWriter
 
                 ' Milled rice files start with W and follow the same naming and overwrite rule as
                 ' brown rice.
@@ -864,7 +868,7 @@ Partial Module modS001
                 strData += String.Format("{0},", fncNullString(cr1.Fields("型式").Value, ""))
                 strData += String.Format("{0},", fncNullDataL(cr1.Fields("機体番号").Value, "0"))
                 strData += String.Format("{0},", fncNullDateS(cr1.Fields("精度確認日").Value, "yyyy/MM/dd", ""))
-                strData += "000000000" & Microsoft.VisualBasic.Right("000000000" & fncNullDataL(cr1.Fields("機体番号").Value, "0").ToString, 9) & Microsoft.VisualBasic.Right("00000000000000" & fncNullDateS(cr1.Fields("測定日付").Value, "yyMMddhhmmss", ""), 14) & ","
+                strData += "000000000" & Microsoft.VisualBasic.Right("000000000" & fncNullDataL(cr1.Fields("機体番号").Value, "0").ToString, 9) & Microsoft.VisualBasic.Right("00000000000000" & fncNullDateS(cr1.Fields("測定日付").Value, "yyMMddHHmmss", ""), 14) & ","
                 strData += String.Format("{0},", fncNullDataL(cr1.Fields("総平均回数").Value, "0"))
                 strData += String.Format("{0},", fncNullDataL(cr1.Fields("現平均回数").Value, "0"))
                 strData += String.Format("{0},", fncNullDataL(cr3.Fields("食味測定受付番号").Value, "0"))
@@ -891,6 +895,7 @@ Partial Module modS001
                 'fileオープン（Write専用)
                 '----------------------------------------------
                 objWriter = New StreamWriter(String.Format("{0}\J{1:000000}_{2}.CSV", MeasureDateCSVSaveFolder, nSampleNo, dtMeasure.ToString("yyyyMMdd")), False, System.Text.Encoding.GetEncoding("shift_jis"))
+                objOpenWriter = objWriter
 
                 ' Brewing rice files start with J and follow the same naming and overwrite rule.
                 objWriter.WriteLine(strHeders)
@@ -1016,7 +1021,7 @@ Partial Module modS001
                 strData += String.Format("{0},{1},{2},{3},{4},{5},", fncNullDataD(cr3.Fields("食味値").Value, "0.0"), fncNullDataD(cr3.Fields("タンパク質").Value, "0.0"), fncNullDataD(cr3.Fields("水分").Value, "0.0"), fncNullDataD(cr3.Fields("アミロース").Value, "0.0"), fncNullDataD(cr3.Fields("脂肪酸度").Value, "0.0"), fncNullString(cr3.Fields("DWA区分").Value, ""))
                 strData += String.Format("{0},", fncNullString(cr1.Fields("メモ").Value, ""))
                 strData += String.Format("{0},", fncNullString(cr1.Fields("ソフトNo").Value, ""))
-                strData += String.Format("{0}", fncNullDataL(cr1.Fields("メーカー").Value, "0"))
+                strData += String.Format("{0}", fncNullString(cr1.Fields("メーカー").Value, ""))
 
                 ' Only cr1 and cr3 are opened for the taste-only type.
                 cr1.Close()
@@ -1028,6 +1033,7 @@ Partial Module modS001
                 'fileオープン（Write専用)
                 '----------------------------------------------
                 objWriter = New StreamWriter(String.Format("{0}\O{1:000000}_{2}.CSV", MeasureDateCSVSaveFolder, nSampleNo, dtMeasure.ToString("yyyyMMdd")), False, System.Text.Encoding.GetEncoding("shift_jis"))
+                objOpenWriter = objWriter
 
                 ' Taste-only files start with O and follow the same naming and overwrite rule.
                 objWriter.WriteLine(strHeders)
@@ -1043,10 +1049,30 @@ Partial Module modS001
         Catch ex As Exception
             ' Any error ends with False, whether it comes from a missing sample row, a failed open
             ' or a file error; the exception itself is not kept.
+            CloseRecordsetIfOpen(cr1)
+            CloseRecordsetIfOpen(Cr2)
+            CloseRecordsetIfOpen(cr3)
+            CloseRecordsetIfOpen(cr4)
+            CloseRecordsetIfOpen(cr5)
+            CloseRecordsetIfOpen(cr6)
+            CloseRecordsetIfOpen(cr7)
+            If objOpenWriter IsNot Nothing Then
+                Try
+                    objOpenWriter.Close()
+                Catch
+                End Try
+            End If
             Return False
         End Try
 
 
     End Function
+
+    Private Sub CloseRecordsetIfOpen(ByVal rs As ADODB.Recordset)
+        Try
+            If rs IsNot Nothing AndAlso (rs.State And ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
+        Catch
+        End Try
+    End Sub
 
 End Module
