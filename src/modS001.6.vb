@@ -44,6 +44,7 @@ Partial Module modS001
 
 
         OutQRbitmap = scanWriter.Write(strQRdata)
+        Try
 
         Dim Filepath As String = String.Empty 'ファイルPath
         ' Any value other than 0 or 1 leaves Filepath empty, and the Save below then fails.
@@ -60,6 +61,9 @@ Partial Module modS001
         ' GDI+ opens the file itself, where MONO_IOMAP does not reach: give it the platform's separators.
         Filepath = Filepath.Replace("\"c, IO.Path.DirectorySeparatorChar)
         OutQRbitmap.Save(Filepath, System.Drawing.Imaging.ImageFormat.Png)
+        Finally
+            OutQRbitmap.Dispose()
+        End Try
     End Sub
 
     ''データ編集
