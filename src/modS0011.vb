@@ -200,8 +200,10 @@ Module modS0011
                     End If
                     sql += String.Format("項目{0}='{1}',", iKoumokuNo, arQRUnit(iKoumokuNo - 1).sName.Replace("'", "''"))
                 Next iKoumokuNo
-                sql = sql.TrimEnd(","c) & String.Format("WHERE ID={0}", (i - 1) * 4 + 2)
-                mCn2.Execute(sql, , ADODB.CommandTypeEnum.adCmdText)
+                If sql <> Query Then
+                    sql = sql.TrimEnd(","c) & String.Format("WHERE ID={0}", (i - 1) * 4 + 2)
+                    mCn2.Execute(sql, , ADODB.CommandTypeEnum.adCmdText)
+                End If
 
 
                 If bSyousaiOnly = False Then
@@ -233,8 +235,10 @@ Module modS0011
                     End If
                     sql += String.Format("項目{0}='{1}',", iKoumokuNo, arQRUnit(iKoumokuNo - 1).sName.Replace("'", "''"))
                 Next iKoumokuNo
-                sql = sql.TrimEnd(","c) & String.Format("WHERE ID={0}", (i - 1) * 4 + 2)
-                mCn4.Execute(sql, , ADODB.CommandTypeEnum.adCmdText)
+                If sql <> Query Then
+                    sql = sql.TrimEnd(","c) & String.Format("WHERE ID={0}", (i - 1) * 4 + 2)
+                    mCn4.Execute(sql, , ADODB.CommandTypeEnum.adCmdText)
+                End If
 
 
                 If bSyousaiOnly = False Then
@@ -834,7 +838,7 @@ Module modS0011
                 sSql = String.Format("SELECT 測定日付 FROM TDW_Main WHERE ソフトNo={0} AND サンプルNo={1};", lngSoftNo, lngSampleNo)
                 rs.Open(sSql, mCn2, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdUnspecified)
                 ' These 14 digits feed 穀粒判別器UUID.
-                dic("測定日付フル") = fncNullDateS(rs.Fields("測定日付").Value, "yyyyMMddhhmmss", "")
+                dic("測定日付フル") = fncNullDateS(rs.Fields("測定日付").Value, "yyyyMMddHHmmss", "")
                 rs.Close()
 
                 '長さ
@@ -924,7 +928,7 @@ Module modS0011
             ElseIf iKomeType = 1 Then
                 sSql = (String.Format("SELECT 測定日付 FROM TDB_Main WHERE ソフトNo={0} AND サンプルNo={1};", lngSoftNo, lngSampleNo))
                 rs.Open(sSql, mCn4, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdUnspecified)
-                dic("測定日付フル") = fncNullDateS(rs.Fields("測定日付").Value, "yyyyMMddhhmmss", "")
+                dic("測定日付フル") = fncNullDateS(rs.Fields("測定日付").Value, "yyyyMMddHHmmss", "")
                 rs.Close()
 
                 '長さ
@@ -1009,6 +1013,9 @@ Module modS0011
             'エラー処理
             Console.WriteLine(ex.Message)
             Console.WriteLine(ex.StackTrace)
+            If (rs.State And ObjectStateEnum.adStateOpen) <> 0 Then
+                rs.Close()
+            End If
         End Try
 
         Return False
