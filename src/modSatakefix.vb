@@ -763,7 +763,7 @@ Module modSatakefix
                 Return ReturnBuf
             Case "小分類粒数比"
                 If Row = 1 Then
-                    ReturnBuf = "完全粒,"
+                    ReturnBuf = "完全粒粒比,"
                     ReturnBuf = ReturnBuf & "胴割粒粒比,"
                     ReturnBuf = ReturnBuf & "全面着色粒粒比,"
                     ReturnBuf = ReturnBuf & "部分着色粒粒比,"
