@@ -31,6 +31,12 @@ Namespace ADODB
         adStateOpen = 1
     End Enum
 
+    Public Enum EditModeEnum
+        adEditNone = 0
+        adEditInProgress = 1
+        adEditAdd = 2
+    End Enum
+
     Public Enum DataTypeEnum
         adSmallInt = 2
         adInteger = 3
@@ -170,7 +176,7 @@ Namespace ADODB
     Public Class Recordset
         Friend Names As New List(Of String), Types As New List(Of DataTypeEnum)
         Private Data As List(Of Object()), Cn As Connection, Tbl As String, Sql As String, Src As String, K As Integer, Keyed As Boolean, Seen As Integer
-        Private Pos As Integer, Adding As Boolean, Dirty As New List(Of Integer)
+        Private Pos As Integer, Adding As Boolean, Dirty As New List(Of Integer), Before As Object()
 
         Public Sub Open(Source As Object, ActiveConnection As Connection, Optional CursorType As Integer = -1, Optional LockType As Integer = -1, Optional Options As Integer = -1)
             If Data IsNot Nothing Then Throw New InvalidOperationException("Operation is not allowed when the object is open.")
@@ -275,6 +281,7 @@ Namespace ADODB
                 Return Data(Pos)(i)
             End Get
             Set(v As Object)
+                If Not Adding AndAlso Dirty.Count = 0 Then Before = CType(Data(Pos).Clone(), Object())
                 Data(Pos)(i) = Jet.Coerce(v, Types(i))
                 If Not Dirty.Contains(i) Then Dirty.Add(i)
             End Set
@@ -320,6 +327,24 @@ Namespace ADODB
                 End Using
             ElseIf a.Length > 0 Then
                 Cn.Run("UPDATE [" & Tbl & "] SET " & String.Join(",", Dirty.Select(Function(i, j) "[" & Names(i) & "]=@p" & j)) & " WHERE rowid=" & CStr(v(Names.Count)), a)
+            End If
+            Dirty.Clear()
+            Adding = False
+        End Sub
+
+        Public ReadOnly Property EditMode As EditModeEnum
+            Get
+                Return If(Adding, EditModeEnum.adEditAdd, If(Dirty.Count > 0, EditModeEnum.adEditInProgress, EditModeEnum.adEditNone))
+            End Get
+        End Property
+
+        ' Drops the row that AddNew began, or gives back the values the current row had before its edit.
+        Public Sub CancelUpdate()
+            If Adding Then
+                Data.RemoveAt(Pos)
+                Pos = Data.Count
+            ElseIf Dirty.Count > 0 Then
+                Data(Pos) = Before
             End If
             Dirty.Clear()
             Adding = False
