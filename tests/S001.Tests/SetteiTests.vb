@@ -83,6 +83,16 @@ Public Class SetteiTests
         Assert.Contains("2行目のコードデータが、9桁以内の整数ではありません。", MessageBoxes.Shown)
         Assert.Equal("1,2,3,4,6,7,", Rows(mCn1, "SELECT コード FROM TM_品位 ORDER BY コード").Replace(";", ""))
         Assert.Equal("特Ａ,;", Rows(mCn1, "SELECT 名称 FROM TM_品位 WHERE コード = 6"))
+        ' A malformed last line is reported and skipped; the lines before it are still imported.
+        blnGetCSV = True
+        File.WriteAllText(csv, "9,優" & vbCrLf & """10,秀", Text.Encoding.GetEncoding("shift_jis"))
+        Dim m = Screens.frmS0036
+        m.Show()
+        m.Text1.Text = csv
+        m.SSCheck1.Checked = False
+        Run(m, "SSCommand1_Click", m.SSCommand1, EventArgs.Empty)
+        blnGetCSV = False
+        Assert.Equal("優,;", Rows(mCn1, "SELECT 名称 FROM TM_品位 WHERE コード = 9"))
     End Sub
 
     <Fact>
