@@ -168,6 +168,14 @@ Public Class PrintingTests
         Assert.False(Page(f, dark))
         Assert.InRange(dark, 500, Integer.MaxValue)
         f.Dispose()
+        ' A yes/no item as the only criterion: a saved 0 means "有", the samples that have features.
+        mCn2.Execute("UPDATE TDW_絞り込み SET サンプルNo = 0, 特徴量有無 = -1, 前特徴量有無 = 0")
+        mCn2.Execute("UPDATE TDW_Main SET 特徴量有無 = -1 WHERE サンプルNo < 3")
+        f = Screens.frmS003
+        f.Show()
+        Application.DoEvents()
+        Assert.Equal("2", f.Text1_0.Text)
+        f.Dispose()
     End Sub
 
     <Fact>
