@@ -190,6 +190,21 @@ Public Class SokuteiTests
         Assert.Equal("1", d(Array.IndexOf(h, "ソフトNo")))
     End Sub
 
+    ' Issue 26: an afternoon sample's 穀粒判別器UUID carries the 24-hour time, and the brown rice
+    ' 目視判定 pair (異種穀粒, 異物) keeps the row in line with its header.
+    <Fact>
+    Public Sub BrownCsvKeepsTheClockAndTheJudgementPair()
+        Dim f = Open(1, 1)
+        mCn4.Execute("UPDATE TDB_Main SET 測定日付 = #2024/05/06 15:04:05#")
+        mCn4.Execute("UPDATE TDB_米鑑定 SET 異種穀粒 = 1, 異物 = 2")
+        Run(f, "btnKobetsuDataSave_Click", f.btnKobetsuDataSave, EventArgs.Empty)
+        Dim csv = IO.File.ReadAllLines(IO.Directory.GetFiles(IO.Path.Combine(Root, "CSV")).Single(), Text.Encoding.GetEncoding("shift_jis"))
+        Dim h = csv(0).Split(","c), d = csv(1).Split(","c)
+        Assert.Equal(h.Length, d.Length)
+        Assert.EndsWith("240506150405", d(Array.IndexOf(h, "穀粒判別器UUID")))
+        Assert.Equal("基準値以下,基準値超過,1", d(Array.IndexOf(h, "異種穀粒")) & "," & d(Array.IndexOf(h, "異物")) & "," & d(Array.IndexOf(h, "ソフトNo")))
+    End Sub
+
     <Fact>
     Public Sub BadYearKeepsTheSampleWithTheProgramsMessage()
         Dim f = Open(0, 2)
