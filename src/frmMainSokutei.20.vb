@@ -71,6 +71,8 @@ Partial Public Class frmMainSokutei
             If Val(dic("現平均回数")) >= 2 Then
                 .DrawString(dic("現平均回数") & " 回平均", fnt, Brushes.Black, New Rectangle(10, 275, 80, w), sf_right)
             End If
+            fnt.Dispose() : fnt2.Dispose()
+            sf.Dispose() : sf_right.Dispose() : sf_left.Dispose()
         End With
     End Sub
 #End Region
@@ -145,6 +147,8 @@ Partial Public Class frmMainSokutei
             g.DrawString(dic("現平均回数") & " 回平均", fnt14, Brushes.Black, New Rectangle(10, 288, 80, 21), sfLeft)
         End If
         g.DrawString("●：農林水産省仕様確認項目", fnt14, Brushes.Black, New Rectangle(120, 288, 230, 21), sfLeft)
+        fnt14.Dispose() : fnt18.Dispose()
+        sfLeft.Dispose() : sfRight.Dispose()
     End Sub
 #End Region
 
