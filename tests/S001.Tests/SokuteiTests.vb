@@ -238,4 +238,20 @@ Public Class SokuteiTests
         Assert.EndsWith(",品位:三等,品種:ひとめぼれ,自由項目１:区分２,自由項目２:,自由項目３:,自由項目４:区分Ｂ", qr)
     End Sub
 
+    ' Issue 26: after two rounds the chosen second round stays chosen when the sample is shown again.
+    <Theory>
+    <InlineData(0, "btn精米2回目", "btn精米米鑑定2回目")>
+    <InlineData(1, "btn玄米2回目", "btn玄米米鑑定2回目")>
+    Public Sub SecondRoundStaysChosenAfterTwoRounds(kind As Short, round As String, kanteiRound As String)
+        Dim f = Samples(kind, 1)
+        Db(kind).Execute("UPDATE " & {"TDW", "TDB"}(kind) & "_Main SET 総平均回数 = 3, 現平均回数 = 2")
+        f.Show()
+        Dim b = {f.Controls.Find(round, True)(0), f.Controls.Find(kanteiRound, True)(0)}
+        For Each c As Object In b
+            c.Checked = True
+        Next
+        If kind = 0 Then getMeisaiW() : f.dspMeisaiW() Else getMeisaiB() : f.dspMeisaiB()
+        Assert.Equal({True, True}, b.Select(Function(c) CType(c, RadioButton).Checked))
+    End Sub
+
 End Class
