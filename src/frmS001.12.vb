@@ -189,10 +189,10 @@ Partial Public Class frmS001
 
 
         Catch ex As System.Exception
-            ' The error is only shown here. The function has no Return, so it yields 0 whether or
-            ' not the UPDATE ran.
+            ' The error is shown here and reported to the caller as -1.
             MsgBox(ex.Message)
             Console.WriteLine(ex.StackTrace)
+            Return -1
 
         End Try
     End Function
