@@ -357,7 +357,7 @@ Partial Public Class frmTanpyouPring
 
         ElseIf Check1.Checked = bool Then
 
-            frm.ptg1.PrinterSettings.PrinterName = Printing.PaperKind.A4Rotated.ToString()
+            frm.ptg1.PrinterSettings.PrinterName = pdc1.PrinterSettings.PrinterName
 
             pdc1.DefaultPageSettings.Landscape = True
 
