@@ -67,7 +67,8 @@ Public Class PrintingTests
     End Function
 
     ' Calls the form's PrintPage handler over an A4 landscape bitmap; returns whether more pages follow.
-    Private Shared Function Page(o As Object, Optional ByRef dark As Integer = 0) As Boolean
+    ' dark counts the dark pixels, red those of the charts' bars.
+    Private Shared Function Page(o As Object, Optional ByRef dark As Integer = 0, Optional ByRef red As Integer = 0) As Boolean
         Using bmp As New Bitmap(1169, 827)
             Dim e As PrintPageEventArgs
             Using g = Graphics.FromImage(bmp)
@@ -75,10 +76,11 @@ Public Class PrintingTests
                 e = New PrintPageEventArgs(g, New Rectangle(40, 40, 1089, 747), New Rectangle(0, 0, 1169, 827), New PageSettings())
                 Run(o, "pdc1_PrintPage", Nothing, e)
             End Using
-            dark = 0
+            dark = 0 : red = 0
             For x = 0 To bmp.Width - 1 Step 2
                 For y = 0 To bmp.Height - 1 Step 2
                     If bmp.GetPixel(x, y).GetBrightness() < 0.9 Then dark += 1
+                    If bmp.GetPixel(x, y).ToArgb() = Color.Red.ToArgb() Then red += 1
                 Next
             Next
             Return e.HasMorePages
@@ -189,6 +191,20 @@ Public Class PrintingTests
         Assert.InRange(dark, 500, Integer.MaxValue)
         f.Close()
         Assert.Equal(0, RsG1.State)
+        f.Dispose()
+    End Sub
+
+    ' A length distribution of one class charts one bar (two columns in DrawBarChart's array).
+    <Fact>
+    Public Sub SingleSheetChartsADistributionOfOneClass()
+        mCn2.Execute("UPDATE TDW_長さ分布 SET 長さ開始点 = 3.5, 長さ幅 = 0.1, 長さ個数 = 1, 長さ1 = 40")
+        Dim f = Screens.frmTanpyouPring
+        f.Show()
+        GraphGazo = 0 ' as the graph print button sets it
+        Dim red As Integer
+        Page(f, , red)
+        Assert.InRange(red, 100, Integer.MaxValue)
+        f.Close()
         f.Dispose()
     End Sub
 
