@@ -68,12 +68,12 @@ Public Class PrintingTests
 
     ' Calls the form's PrintPage handler over an A4 landscape bitmap; returns whether more pages follow.
     ' dark counts the dark pixels, red those of the charts' bars.
-    Private Shared Function Page(o As Object, Optional ByRef dark As Integer = 0, Optional ByRef red As Integer = 0) As Boolean
+    Private Shared Function Page(o As Object, Optional ByRef dark As Integer = 0, Optional ByRef red As Integer = 0, Optional settings As PageSettings = Nothing) As Boolean
         Using bmp As New Bitmap(1169, 827)
             Dim e As PrintPageEventArgs
             Using g = Graphics.FromImage(bmp)
                 g.Clear(Color.White)
-                e = New PrintPageEventArgs(g, New Rectangle(40, 40, 1089, 747), New Rectangle(0, 0, 1169, 827), New PageSettings())
+                e = New PrintPageEventArgs(g, New Rectangle(40, 40, 1089, 747), New Rectangle(0, 0, 1169, 827), If(settings, New PageSettings()))
                 Run(o, "pdc1_PrintPage", Nothing, e)
             End Using
             dark = 0 : red = 0
@@ -228,6 +228,28 @@ Public Class PrintingTests
             Run(f, "pdc1_EndPrint", Nothing, New PrintEventArgs())
         Next
         f.Close()
+    End Sub
+
+    ' Pages 1 to 5 of a list whose three rows fit on one page: the job ends after that page.
+    <Fact>
+    Public Sub ResultsListPageRangePastTheLastPageEndsWithTheRows()
+        Dim f = Screens.frmS0034
+        f.Show()
+        f.Option1_1.Checked = True
+        f.GetType().GetField("intInsatuSyori", Flags).SetValue(f, 2)
+        f.GetType().GetField("blnBtnInsatu", Flags).SetValue(f, True)
+        Dim settings As New PageSettings()
+        settings.PrinterSettings.PrintRange = PrintRange.SomePages
+        settings.PrinterSettings.FromPage = 1
+        settings.PrinterSettings.ToPage = 5
+        Run(f, "pdc1_BeginPrint", Nothing, New PrintEventArgs())
+        Dim pages = 1
+        While Page(f, settings:=settings)
+            pages += 1
+        End While
+        Run(f, "pdc1_EndPrint", Nothing, New PrintEventArgs())
+        f.Close()
+        Assert.Equal(1, pages)
     End Sub
 
     <Fact>
