@@ -252,6 +252,22 @@ Public Class PrintingTests
         Assert.Equal(1, pages)
     End Sub
 
+    ' A stored free item 4 condition with no codes: the filter page prints with its cells blank.
+    <Fact>
+    Public Sub FilterPageWithAnEmptyFreeItem4Condition()
+        mCn2.Execute("UPDATE TDW_絞り込み SET 自由項目４コード = -1, 前自由項目４コード = NULL, 後自由項目４コード = NULL")
+        Dim f = Screens.frmS0034
+        f.Show()
+        f.GetType().GetField("intInsatuSyori", Flags).SetValue(f, 3)
+        f.GetType().GetField("intSiboriCount", Flags).SetValue(f, 2)
+        Run(f, "pdc1_BeginPrint", Nothing, New PrintEventArgs())
+        Dim dark As Integer
+        Assert.False(Page(f, dark))
+        Assert.InRange(dark, 500, Integer.MaxValue)
+        Run(f, "pdc1_EndPrint", Nothing, New PrintEventArgs())
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub PrintWithoutPrinterShowsTheProgramsMessage()
         Screens.Form_Ryusen.Print_Proc()
