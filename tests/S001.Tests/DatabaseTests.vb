@@ -1,7 +1,7 @@
 Imports S001
 Imports Xunit
 
-' Issues 5 and 6: what the program writes through the ADODB/ADOX stand-in and reads back through its
+' What the program writes through the ADODB/ADOX stand-in and reads back through its
 ' own joins, with the NULL and dictionary rules of its readers, on polished-rice (TDW) samples.
 Public Class DatabaseTests
     Inherits DataTest
@@ -37,7 +37,7 @@ Public Class DatabaseTests
         Assert.Equal(Format(Today, "yyyy/MM/dd"), dic("受付日付"))
     End Sub
 
-    ' Issue 6: NULLs read as each reader's default; the average count chosen on the screen
+    ' NULLs read as each reader's default; the average count chosen on the screen
     ' replaces the one read from the row.
     <Fact>
     Public Sub NullsReadAsDefaultsAndAChoiceReplacesTheReadValue()

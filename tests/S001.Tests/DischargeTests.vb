@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 Imports S001
 Imports Xunit
 
-' Issue 10: discharge, as the measuring screen's F3 (after the licence check) and F6 run it: the
+' Discharge, as the measuring screen's F3 (after the licence check) and F6 run it: the
 ' grain discriminator and the taste analyzer on COM7 (TCP 20007, the test's own listener), the
 ' appraisal unit against the device stand-in.
 Public Class DischargeTests

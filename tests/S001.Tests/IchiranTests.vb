@@ -1,7 +1,7 @@
 Imports S001
 Imports Xunit
 
-' Issue 11: the list screen (frmMainIchiran) and its search dialog (frmMainKensaku), opened behind
+' The list screen (frmMainIchiran) and its search dialog (frmMainKensaku), opened behind
 ' the licence check as the measuring screen opens them, on five samples of one kind.
 Public Class IchiranTests
     Inherits DataTest

@@ -1,4 +1,4 @@
-' Issue 12: printing, images and reports, run behind the licence check on samples made here.
+' Printing, images and reports, run behind the licence check on samples made here.
 Imports System.Drawing
 Imports System.Drawing.Printing
 Imports System.IO

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports S001
 Imports Xunit
 
-' Issue 13: settings, maintenance, exports and the database update screen.
+' Settings, maintenance, exports and the database update screen.
 Public Class SetteiTests
     Inherits DataTest
 

@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 Imports S001
 Imports Xunit
 
-' Issue 10: the measurement forms against the device stand-ins (stubs/Devices), opened as the
+' The measurement forms against the device stand-ins (stubs/Devices), opened as the
 ' measuring screen opens them once the licence check has passed, on a sample made here.
 Public Class SokuteiFormsTests
     Inherits DataTest

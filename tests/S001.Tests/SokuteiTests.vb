@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports S001
 Imports Xunit
 
-' Issue 9: the measuring screen (frmMainSokutei) opened as Form_Main opens it once the licence check
+' The measuring screen (frmMainSokutei) opened as Form_Main opens it once the licence check
 ' has passed, on samples made through its own insData*; buttons behind the check run their work.
 Public Class SokuteiTests
     Inherits DataTest
@@ -177,7 +177,7 @@ Public Class SokuteiTests
         Assert.Equal(2, Screens.frmMainIchiran.vaSpread1_Sheet1.RowCount)
     End Sub
 
-    ' Issue 16: 個別データ保存 on a fresh install makes the CSV folder, and a new sample's unset 品位,
+    ' 個別データ保存 on a fresh install makes the CSV folder, and a new sample's unset 品位,
     ' 品種 and free items keep their columns.
     <Fact>
     Public Sub SingleRecordCsvKeepsEveryColumn()
@@ -190,7 +190,7 @@ Public Class SokuteiTests
         Assert.Equal("1", d(Array.IndexOf(h, "ソフトNo")))
     End Sub
 
-    ' Issue 26: an afternoon sample's 穀粒判別器UUID carries the 24-hour time, and the brown rice
+    ' An afternoon sample's 穀粒判別器UUID carries the 24-hour time, and the brown rice
     ' 目視判定 pair (異種穀粒, 異物) keeps the row in line with its header.
     <Fact>
     Public Sub BrownCsvKeepsTheClockAndTheJudgementPair()
@@ -216,7 +216,7 @@ Public Class SokuteiTests
         Assert.Equal({"年産の入力値が誤っています。", "年産の入力値が誤っています。"}, MessageBoxes.Shown)
     End Sub
 
-    ' Issue 16: the QR names the masters the screen shows; the template's codes 3 and 2 stand at
+    ' The QR names the masters the screen shows; the template's codes 3 and 2 stand at
     ' list places 2 and 1.
     <Fact>
     Public Sub QrCodeNamesTheMastersOnScreen()
@@ -238,7 +238,7 @@ Public Class SokuteiTests
         Assert.EndsWith(",品位:三等,品種:ひとめぼれ,自由項目１:区分２,自由項目２:,自由項目３:,自由項目４:区分Ｂ", qr)
     End Sub
 
-    ' Issue 26: after two rounds the chosen second round stays chosen when the sample is shown again.
+    ' After two rounds the chosen second round stays chosen when the sample is shown again.
     <Theory>
     <InlineData(0, "btn精米2回目", "btn精米米鑑定2回目")>
     <InlineData(1, "btn玄米2回目", "btn玄米米鑑定2回目")>

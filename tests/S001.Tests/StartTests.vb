@@ -5,10 +5,10 @@ Imports System.Windows.Forms
 Imports S001
 Imports Xunit
 
-' Issues 2 and 8: the program's start up to the licence refusal, and the LAN check.
+' The program's start up to the licence refusal, and the LAN check.
 Public Class StartTests
 
-    ' Job J1: Form_Main's Load copies the DATA_ORG templates into a fresh data folder, asks WMI for
+    ' Form_Main's Load copies the DATA_ORG templates into a fresh data folder, asks WMI for
     ' the USB key and refuses with the program's own message, then opens the databases, whose probe
     ' succeeds (no update screen), and reaches the disk check.
     <Fact>
@@ -35,7 +35,7 @@ Public Class StartTests
         End Try
     End Sub
 
-    ' Issue 8: the ping through %ComSpec% finds the device only while something answers on its address.
+    ' The ping through %ComSpec% finds the device only while something answers on its address.
     <Fact>
     Public Sub LanCheckFindsTheDeviceOnlyWhileItListens()
         Dim device As New TcpListener(IPAddress.Loopback, 80)
