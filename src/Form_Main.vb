@@ -148,8 +148,7 @@ Public Class Form_Main
 		Check_USBKEY()	'USBKEYチェック 2017/02/09
 
 		' 宣言
-		Dim ssm_ As New GrapeCity.Win.Buttons.GcShapeButton
-        ssm_ = CType(sender, GrapeCity.Win.Buttons.GcShapeButton)
+		Dim ssm_ As GrapeCity.Win.Buttons.GcShapeButton = CType(sender, GrapeCity.Win.Buttons.GcShapeButton)
         Dim sn As String
 
         'カーソルをビジー状態に変更します

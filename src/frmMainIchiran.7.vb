@@ -313,8 +313,8 @@ SSCommand1_End0:
 
         Try
             ' Extends both arrays to slots 0..60 with Preserve, so existing entries stay.
-            ReDim Preserve KensakuDatal(60)
-            ReDim Preserve KensakuDatar(60)
+            ReDim Preserve KensakuDatal(MAX_KOUMOKU_NUMBER)
+            ReDim Preserve KensakuDatar(MAX_KOUMOKU_NUMBER)
             Cn.BeginTrans()
             ' The delete and both inserts share one transaction, so a failed insert leaves the old
             ' layout in place.

@@ -55,7 +55,7 @@ Partial Public Class frmMainIchiran
 					End With
 				Next 
                 '60項目まで調べても末尾が見つからない場合、左側リスト項目数を60とする
-                If i > 60 And lngKencnt = 0 Then lngKencnt = MAX_KOUMOKU_NUMBER
+                If i > MAX_KOUMOKU_NUMBER And lngKencnt = 0 Then lngKencnt = MAX_KOUMOKU_NUMBER
                 ' This moves to the second record, which holds the right-hand list; the first
                 ' record held the left-hand list.
                 Rs.MoveNext()
@@ -84,7 +84,7 @@ Partial Public Class frmMainIchiran
 					End With
 				Next 
                 '60項目まで調べても末尾が見つからない場合、右側リスト項目数を60とする
-                If i > 60 And lngKencnt2 = 0 Then lngKencnt2 = MAX_KOUMOKU_NUMBER
+                If i > MAX_KOUMOKU_NUMBER And lngKencnt2 = 0 Then lngKencnt2 = MAX_KOUMOKU_NUMBER
             End If
 		Catch excep As Exception
 			MsgBox(excep.Message)

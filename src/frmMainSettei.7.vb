@@ -499,7 +499,7 @@ Partial Public Class frmMainSettei
         Dim bIsNotSetType As Boolean
         Dim kmk As clsQRCodeData
         '比較の都合上D以外を削除
-        For i As Integer = 0 To 119
+        For i As Integer = 0 To MAX_QR_KOUMOKU - 1
             kmk = arQRKoumoku(iKomeType, iQRCodeNo)(i)
             ' Entries marked "D" are left alone. Every other entry gets its Dst position (the
             ' third row gives "2"), or "" when its title is not in Dst.

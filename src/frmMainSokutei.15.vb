@@ -33,8 +33,7 @@ Partial Public Class frmMainSokutei
         Dim rc, rcV As RectangleF
         rc = New RectangleF(0, 0, 73, 25)
         rcV = New RectangleF(0, 0, 88, 24)
-        Dim rcOfs As New RectangleF
-        rcOfs = rcV
+        Dim rcOfs As RectangleF = rcV
         rcOfs.X += ofs + 2
         rcOfs.Y += ofsVal + 2
 

@@ -31,7 +31,7 @@ Partial Public Class frmS0034
         End If
 
         '明細行数分ループ
-        For i = CDbl(0) To Count2 - 1
+        For i = 0 To Count2 - 1
 
             With e.Graphics
 
