@@ -1,4 +1,0 @@
-Partial Public Class frmMainSettei
-    Inherits System.Windows.Forms.Form
-
-End Class
