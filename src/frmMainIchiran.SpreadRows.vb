@@ -109,9 +109,7 @@ Partial Public Class frmMainIchiran
                         ' かつ カスタマイズSWがオフの場合（20190705修正）
                         .Rows(intKnum).Visible = False
                     End If
-                ElseIf str = "米鑑定ユニット受付番号" OrElse str = "米鑑定ユニット測定日付" OrElse str = "容積重" _
-                OrElse str = "水分(米鑑定)" OrElse str = "水分標準偏差(米鑑定)" OrElse str = "米鑑定ユニット機体番号" OrElse str = "米鑑定ユニット精度確認日" _
-                    OrElse str = "米鑑定ユニットUUID" OrElse str = "目視判定" OrElse str = "米鑑定ユニット型式" Then
+                ElseIf IsKomeKanteiKoumoku(str) Then
 
                     .Cells(intKnum, 0).Text = KensakuDatal(intKnum + 1).Koumoku		'add 20190326 米鑑定ユニット連動対応
                     ' Grading-unit items are shown only while the USB mode is KANTEI_UNIT.
@@ -231,9 +229,7 @@ Partial Public Class frmMainIchiran
                     End If
                     .Cells(intKnum, 0).Text = KensakuDatar(intKnum + 1).Koumoku		'add 20140626 障害№817
 
-                ElseIf str = "米鑑定ユニット受付番号" OrElse str = "米鑑定ユニット測定日付" OrElse str = "容積重" _
-                OrElse str = "水分(米鑑定)" OrElse str = "水分標準偏差(米鑑定)" OrElse str = "米鑑定ユニット機体番号" OrElse str = "米鑑定ユニット精度確認日" _
-                    OrElse str = "米鑑定ユニットUUID" OrElse str = "目視判定" OrElse str = "米鑑定ユニット型式" Then
+                ElseIf IsKomeKanteiKoumoku(str) Then
 
                     .Cells(intKnum, 0).Text = KensakuDatar(intKnum + 1).Koumoku		'add 20190326 米鑑定ユニット連動対応
                     If mUsbMode <> USB_MODE.KANTEI_UNIT Then	'add 20190403
@@ -306,9 +302,7 @@ Partial Public Class frmMainIchiran
                     Else
                         .Rows(i).Visible = True			'add 20190604
                     End If
-                ElseIf (strWk = "米鑑定ユニット受付番号" OrElse strWk = "米鑑定ユニット測定日付" OrElse strWk = "容積重" _
-                OrElse strWk = "水分(米鑑定)" OrElse strWk = "水分標準偏差(米鑑定)" OrElse strWk = "米鑑定ユニット機体番号" OrElse strWk = "米鑑定ユニット精度確認日" _
-                    OrElse strWk = "米鑑定ユニットUUID" OrElse strWk = "目視判定" OrElse strWk = "米鑑定ユニット型式") AndAlso mUsbMode <> USB_MODE.KANTEI_UNIT Then
+                ElseIf IsKomeKanteiKoumoku(strWk) AndAlso mUsbMode <> USB_MODE.KANTEI_UNIT Then
                     .Rows(i).Visible = False
                 Else
                     ' Every other item is set visible. This does not depend on cmdsw1 or
@@ -392,9 +386,7 @@ Partial Public Class frmMainIchiran
                         .Rows(i).Visible = True			'add 20190604
                     End If
 
-                ElseIf (strWk = "米鑑定ユニット受付番号" OrElse strWk = "米鑑定ユニット測定日付" OrElse strWk = "容積重" _
-                OrElse strWk = "水分(米鑑定)" OrElse strWk = "水分標準偏差(米鑑定)" OrElse strWk = "米鑑定ユニット機体番号" OrElse strWk = "米鑑定ユニット精度確認日" _
-                    OrElse strWk = "米鑑定ユニットUUID" OrElse strWk = "目視判定" OrElse strWk = "米鑑定ユニット型式") AndAlso mUsbMode <> USB_MODE.KANTEI_UNIT Then
+                ElseIf IsKomeKanteiKoumoku(strWk) AndAlso mUsbMode <> USB_MODE.KANTEI_UNIT Then
                     .Rows(i).Visible = False
                 Else
                     .Rows(i).Visible = True				'add 20190604
@@ -428,4 +420,12 @@ Partial Public Class frmMainIchiran
     End Sub
 
 #End Region
+
+    ' The grading-unit items, which show only while the USB mode is KANTEI_UNIT.
+    Private Function IsKomeKanteiKoumoku(ByVal str As String) As Boolean
+        Return str = "米鑑定ユニット受付番号" OrElse str = "米鑑定ユニット測定日付" OrElse str = "容積重" _
+            OrElse str = "水分(米鑑定)" OrElse str = "水分標準偏差(米鑑定)" OrElse str = "米鑑定ユニット機体番号" OrElse str = "米鑑定ユニット精度確認日" _
+            OrElse str = "米鑑定ユニットUUID" OrElse str = "目視判定" OrElse str = "米鑑定ユニット型式"
+    End Function
+
 End Class
