@@ -49,6 +49,16 @@ Public MustInherit Class DataTest
         Return o.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(o, a)
     End Function
 
+    ' Runs the message loop, and eachTurn before each pass, until done holds or the seconds pass.
+    Protected Shared Sub PumpUntil(done As Func(Of Boolean), seconds As Integer, Optional eachTurn As Action = Nothing)
+        Dim t = Now.AddSeconds(seconds)
+        Do Until done() OrElse Now > t
+            If eachTurn IsNot Nothing Then eachTurn()
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
     ' The rows of a query as "v,v,;v,v,;" for comparing.
     Protected Shared Function Rows(cn As ADODB.Connection, sql As String) As String
         Dim s = "", rs = cn.Execute(sql)

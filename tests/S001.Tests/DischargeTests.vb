@@ -18,12 +18,7 @@ Public Class DischargeTests
     ''' <summary>Shows f as the measuring screen does and runs eachTurn until f closes.</summary>
     Private Shared Sub ShowUntilClosed(f As Form, Optional eachTurn As Action = Nothing)
         f.Show(Screens.frmMainSokutei)
-        Dim t = Now.AddSeconds(30)
-        Do Until f.IsDisposed OrElse Now > t
-            If eachTurn IsNot Nothing Then eachTurn()
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
+        PumpUntil(Function() f.IsDisposed, 30, eachTurn)
         Assert.True(f.IsDisposed)
     End Sub
 

@@ -230,11 +230,7 @@ Public Class SetteiTests
         d.Show()
         Run(d, "btnStart_Click", d.btnStart, EventArgs.Empty)
         ' The update runs as a task; the form shows its result panel when the task ends.
-        Dim t = Now.AddSeconds(60)
-        Do Until d.PanelSuccess.Visible OrElse d.PanelFailed.Visible OrElse Now > t
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
+        PumpUntil(Function() d.PanelSuccess.Visible OrElse d.PanelFailed.Visible, 60)
         Assert.True(d.PanelSuccess.Visible)
         Assert.Empty(Directory.GetFiles(Path.Combine(Root, "DATA"), "*_"))
         setConect()

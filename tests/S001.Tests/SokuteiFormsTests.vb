@@ -65,11 +65,7 @@ Public Class SokuteiFormsTests
     End Sub
 
     Private Shared Sub WaitClosed(f As Form)
-        Dim t = Now.AddSeconds(60)
-        Do Until f.IsDisposed OrElse Now > t
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
+        PumpUntil(Function() f.IsDisposed, 60)
         Assert.True(f.IsDisposed)
     End Sub
 
