@@ -170,6 +170,12 @@ Public Class frmHoshu
             Exit Sub
         End If
 
+        If S001.DataFolder = S001.filePath5 Then
+            setMessage(1, "すでに開かれているファイルなので選択できません。")
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
+
         ' ReDim(4) gives indices 0 to 4; only 0 to 3 are used, one per measurement kind.
         ReDim iImported(4)
         ReDim iTotal(4)
@@ -698,6 +704,10 @@ Public Class frmHoshu
             Exit Sub
         End If
 
+        If S001.DataFolder = S001.filePath5 Then
+            setMessage(1, "すでに開かれているファイルなので選択できません。")
+            Exit Sub
+        End If
 
         If RelpaceMasterDB() Then
             If setMessage(4, "マスタ読み込みに成功しました。" & Environment.NewLine & "移動元ファイルを削除しますか？") Then
