@@ -236,13 +236,13 @@ Public Class frmHoshu
 
         setMessage(2, sMsg)
 
-        ' Deletion runs for all four kinds, whatever each import returned. A kind whose .mdb is
-        ' absent returns 0 without deleting anything.
+        ' Deletion skips a kind whose import failed (-2), so its source is kept. A kind whose .mdb
+        ' is absent returns 0 without deleting anything.
         If setMessage(4, "移動元データを削除しますか？") Then
-            Me.DeleteGazouFile("W")
-            Me.DeleteGazouFile("B")
-            Me.DeleteGazouFile("J")
-            Me.DeleteGazouFile("O")
+            If iImported(0) <> -2 Then Me.DeleteGazouFile("W")
+            If iImported(1) <> -2 Then Me.DeleteGazouFile("B")
+            If iImported(2) <> -2 Then Me.DeleteGazouFile("J")
+            If iImported(3) <> -2 Then Me.DeleteGazouFile("O")
         End If
 
         Me.Cursor = Cursors.Default
