@@ -740,7 +740,7 @@ Public Class frmHoshu
     Private Function RelpaceMasterDB() As Boolean
         Try
             ' mCn1 is closed first so the connection does not hold the master file open during the
-            ' overwrite.
+            ' overwrite; a failure opens it again.
             If mCn1.State = ADODB.ObjectStateEnum.adStateOpen Then mCn1.Close()
 
             ' Overwrite is true, so the current master is replaced outright and no copy of the old
@@ -754,6 +754,7 @@ Public Class frmHoshu
         Catch x As Exception
             Console.WriteLine(x.Message)
             Console.WriteLine(x.StackTrace)
+            If mCn1.State = ADODB.ObjectStateEnum.adStateClosed Then mCn1.Open()
         End Try
         Return False
     End Function

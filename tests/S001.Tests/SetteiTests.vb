@@ -159,6 +159,15 @@ Public Class SetteiTests
     End Sub
 
     <Fact>
+    Public Sub AFailedMasterImportLeavesTheMasterOpen()
+        Dim f = Screens.frmHoshu
+        f.Show()
+        DataFolder = Root & "\"
+        Assert.False(Run(f, "RelpaceMasterDB"))
+        Assert.StartsWith("1,", Rows(mCn1, "SELECT * FROM TM_品位 WHERE コード = 1"))
+    End Sub
+
+    <Fact>
     Public Sub ListAndDetailCsvMatchTheRows()
         For Each t In {"Main", "重比測定値", "粒比測定値", "粒測定値", "整粒厚み分布", "整粒長さ分布", "整粒白度分布", "整粒幅分布", "長さ分布", "白度分布", "幅分布", "厚み分布", "食味判定", "米鑑定", "水分分布"}
             mCn2.Execute("INSERT INTO TDW_" & t & " (ソフトNo, サンプルNo) VALUES (1, 6)")
