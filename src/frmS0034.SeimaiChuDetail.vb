@@ -110,16 +110,16 @@ Partial Public Class frmS0034
                     Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中完全粒粒比").Value, "0.0"), "###0.0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)
                     xMdl = xMdl + 12
 
-                    Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中粉状質粒粒比").Value, "0.0"), "###0.0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)
+                    Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中着色粒粒比").Value, "0.0"), "###0.0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)
                     xMdl = xMdl + 12
 
                     Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中被害粒粒比").Value, "0.0"), "###0.0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)
                     xMdl = xMdl + 12
 
-                    Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中着色粒粒比").Value, "0.0"), "###0.0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)
+                    Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中砕粒粒比").Value, "0.0"), "###0.0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)
                     xMdl = xMdl + 12
 
-                    Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中砕粒粒比").Value, "0.0"), "###0.0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)
+                    Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中粉状質粒粒比").Value, "0.0"), "###0.0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)
                     xMdl = xMdl + 12
 
                     Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中異種異物粒比").Value, "0.0"), "###0.0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)

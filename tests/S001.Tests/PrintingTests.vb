@@ -67,19 +67,23 @@ Public Class PrintingTests
     End Function
 
     ' Calls the form's PrintPage handler over an A4 landscape bitmap; returns whether more pages follow.
-    ' dark counts the dark pixels, red those of the charts' bars.
-    Private Shared Function Page(o As Object, Optional ByRef dark As Integer = 0, Optional ByRef red As Integer = 0, Optional settings As PageSettings = Nothing) As Boolean
+    ' dark counts the dark pixels, red those of the charts' bars, ink the dark pixels of each x.
+    ' At a dpi of 25.4 (a pixel a millimetre) Mono also draws text laid out in millimetres, and
+    ' every pixel is counted.
+    Private Shared Function Page(o As Object, Optional ByRef dark As Integer = 0, Optional ByRef red As Integer = 0, Optional settings As PageSettings = Nothing, Optional ByRef ink() As Integer = Nothing, Optional dpi As Single = 0) As Boolean
         Using bmp As New Bitmap(1169, 827)
+            If dpi > 0 Then bmp.SetResolution(dpi, dpi)
             Dim e As PrintPageEventArgs
             Using g = Graphics.FromImage(bmp)
                 g.Clear(Color.White)
                 e = New PrintPageEventArgs(g, New Rectangle(40, 40, 1089, 747), New Rectangle(0, 0, 1169, 827), If(settings, New PageSettings()))
                 Run(o, "pdc1_PrintPage", Nothing, e)
             End Using
-            dark = 0 : red = 0
-            For x = 0 To bmp.Width - 1 Step 2
-                For y = 0 To bmp.Height - 1 Step 2
-                    If bmp.GetPixel(x, y).GetBrightness() < 0.9 Then dark += 1
+            dark = 0 : red = 0 : ink = New Integer(bmp.Width - 1) {}
+            Dim [step] = If(dpi > 0, 1, 2)
+            For x = 0 To bmp.Width - 1 Step [step]
+                For y = 0 To bmp.Height - 1 Step [step]
+                    If bmp.GetPixel(x, y).GetBrightness() < 0.9 Then dark += 1 : ink(x) += 1
                     If bmp.GetPixel(x, y).ToArgb() = Color.Red.ToArgb() Then red += 1
                 Next
             Next
@@ -250,6 +254,35 @@ Public Class PrintingTests
         Run(f, "pdc1_EndPrint", Nothing, New PrintEventArgs())
         f.Close()
         Assert.Equal(1, pages)
+    End Sub
+
+    ' The list of polished-rice medium classes by grain ratio: a value of one class shows under
+    ' that class's heading, 12 mm wide each from 48 mm (46 mm and the list's 2 mm shift).
+    <Fact>
+    Public Sub ResultsListOfMediumClassesPutsEachValueUnderItsHeading()
+        Dim f = Screens.frmS0034
+        f.Show()
+        f.Option1_1.Checked = True : f.Option2_2.Checked = True
+        f.GetType().GetField("intInsatuSyori", Flags).SetValue(f, 2)
+        f.GetType().GetField("blnBtnInsatu", Flags).SetValue(f, True)
+        Dim classes = {"完全粒", "着色粒", "被害粒", "砕粒", "粉状質粒", "異種異物"}
+        For Each kind In {"粒比"}
+            f.Option3_0.Checked = False : f.Option3_1.Checked = (kind <> "") : f.Option3_2.Checked = (kind = "")
+            Dim blank() As Integer = Nothing
+            For k = -1 To 5
+                mCn2.Execute("UPDATE TDW_" & If(kind = "", "粒測定値", "粒比測定値") & " SET " & String.Join(", ", classes.Select(Function(c, i) "中" & c & kind & " = " & If(i = k, 8, 0))))
+                Dim ink() As Integer = Nothing
+                Run(f, "pdc1_BeginPrint", Nothing, New PrintEventArgs())
+                Page(f, ink:=ink, dpi:=25.4F)
+                Run(f, "pdc1_EndPrint", Nothing, New PrintEventArgs())
+                If k < 0 Then blank = ink : Continue For
+                For c = 0 To 5
+                    Dim x0 = 48 + 12 * c
+                    Assert.True(Enumerable.Range(x0, 11).Any(Function(x) ink(x) <> blank(x)) = (c = k), classes(k) & kind & " in the column of " & classes(c))
+                Next
+            Next
+        Next
+        f.Close()
     End Sub
 
     ' A stored free item 4 condition with no codes: the filter page prints with its cells blank.
