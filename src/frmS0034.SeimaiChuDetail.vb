@@ -132,16 +132,16 @@ Partial Public Class frmS0034
                     Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中完全粒").Value, "0.0"), "###0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)
                     xMdl = xMdl + 12
 
-                    Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中粉状質粒").Value, "0.0"), "###0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)
+                    Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中着色粒").Value, "0.0"), "###0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)
                     xMdl = xMdl + 12
 
                     Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中被害粒").Value, "0.0"), "###0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)
                     xMdl = xMdl + 12
 
-                    Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中着色粒").Value, "0.0"), "###0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)
+                    Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中砕粒").Value, "0.0"), "###0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)
                     xMdl = xMdl + 12
 
-                    Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中砕粒").Value, "0.0"), "###0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)
+                    Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中粉状質粒").Value, "0.0"), "###0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)
                     xMdl = xMdl + 12
 
                     Gx2.DrawString(Format(fncNullDataD(RS3.Fields("中異種異物").Value, "0.0"), "###0"), pfont, Brushes.Black, New Rectangle(xMdl, yMdl, 11, intH), sft)

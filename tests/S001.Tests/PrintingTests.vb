@@ -256,7 +256,7 @@ Public Class PrintingTests
         Assert.Equal(1, pages)
     End Sub
 
-    ' The list of polished-rice medium classes by grain ratio: a value of one class shows under
+    ' The list of polished-rice medium classes by grain ratio and by grain count: a value of one class shows under
     ' that class's heading, 12 mm wide each from 48 mm (46 mm and the list's 2 mm shift).
     <Fact>
     Public Sub ResultsListOfMediumClassesPutsEachValueUnderItsHeading()
@@ -266,7 +266,7 @@ Public Class PrintingTests
         f.GetType().GetField("intInsatuSyori", Flags).SetValue(f, 2)
         f.GetType().GetField("blnBtnInsatu", Flags).SetValue(f, True)
         Dim classes = {"完全粒", "着色粒", "被害粒", "砕粒", "粉状質粒", "異種異物"}
-        For Each kind In {"粒比"}
+        For Each kind In {"粒比", ""}
             f.Option3_0.Checked = False : f.Option3_1.Checked = (kind <> "") : f.Option3_2.Checked = (kind = "")
             Dim blank() As Integer = Nothing
             For k = -1 To 5
