@@ -430,7 +430,20 @@ Partial Public Class frmS003
 					End If
 					ak = ak & " ORDER BY " & mstrAdd & "Main.Sort ASC;"
 				Case 3
+					' Other samples are taste only: Main and 食味判定 alone, tied on both keys, with no
+					' grain count to require.
+					If x1 = 0 Then
+						Select4 = Select4 & " WHERE " & mstrAdd & "Main.ソフトNo = " & mstrAdd & "食味判定.ソフトNo"
+					Else
+						Select4 = Select4 & " AND " & mstrAdd & "Main.ソフトNo = " & mstrAdd & "食味判定.ソフトNo"
+					End If
+					Select4 = Select4 & " AND " & mstrAdd & "Main.サンプルNo = " & mstrAdd & "食味判定.サンプルNo"
+					Select4 = Select4 & " AND " & mstrAdd & "Main.ソフトNo = " & DataKey(CInt(i + s)).SOFTNO
+					Select4 = Select4 & " AND " & mstrAdd & "Main.サンプルNo = " & DataKey(CInt(i + s)).SAMPLENO
 					ak = "SELECT " & Select5 & ", " & Select6 & ", " & Select1 & "." & Select2
+					ak = ak & " FROM " & mstrAdd & "Main, " & mstrAdd & "食味判定 "
+					ak = ak & Select3 & Select4
+					ak = ak & " ORDER BY " & mstrAdd & "Main.Sort ASC;"
 			End Select
 
 			Select Case cmdsw1
@@ -441,6 +454,8 @@ Partial Public Class frmS003
 					Rs2.Open(ak, mCn4, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockUnspecified)
 				Case 2
 					Rs2.Open(ak, mCn6, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockUnspecified)
+				Case 3
+					Rs2.Open(ak, mCn8, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockUnspecified)
 			End Select
 
 			' The array grows to i + 1 slots on every pass, but i only advances on a hit. A miss

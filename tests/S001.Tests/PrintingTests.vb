@@ -184,6 +184,23 @@ Public Class PrintingTests
         f.Dispose()
     End Sub
 
+    ' Other samples (taste only, no grains counted): the histogram of their taste values.
+    <Fact>
+    Public Sub HistogramOfOtherSamplesTasteValues()
+        cmdsw1 = 3
+        For i = 1 To 3
+            mCn8.Execute("INSERT INTO TDO_Main (ソフトNo, サンプルNo) VALUES (1, " & i & ")")
+            mCn8.Execute("INSERT INTO TDO_食味判定 (ソフトNo, サンプルNo, 食味値) VALUES (1, " & i & ", " & 60 + i * 5 & ")")
+        Next
+        mCn8.Execute("UPDATE TDO_絞り込み SET サンプルNo = -1, 前サンプルNo = 1, 後サンプルNo = 3")
+        Dim f = Screens.frmS003
+        f.Show()
+        Application.DoEvents()
+        Assert.Equal({"3", "70.00"}, {f.Text1_0.Text, f.Text1_1.Text})
+        Assert.NotNull(f.VSDraw1.Image)
+        f.Dispose()
+    End Sub
+
     <Fact>
     Public Sub SingleSheetLoadsGraphDataPrintsAndClosesIt()
         Dim f = Screens.frmTanpyouPring
