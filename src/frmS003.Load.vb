@@ -287,7 +287,7 @@ Partial Public Class frmS003
                 '中着色粒
                 SetSibori("中着色粒", SokuteiTime & ".中着色粒" & Genma4, "中着色粒", x1)
                 '中胴割粒
-                SetSibori("中胴割粒", SokuteiTime & ".胴割粒" & Genma4, "中胴割粒", x1)
+                SetSibori("中胴割粒", SokuteiTime & ".中胴割粒" & Genma4, "中胴割粒", x1)
                 '整粒
                 SetSibori("整粒", SokuteiTime & ".整粒" & Genma4, "整粒", x1)
                 '乳白粒

@@ -201,6 +201,26 @@ Public Class PrintingTests
         f.Dispose()
     End Sub
 
+    ' Brown rice filtered on the medium cracked grains (中胴割粒), not on all cracked grains.
+    <Fact>
+    Public Sub HistogramFiltersBrownRiceOnMediumCrackedGrains()
+        cmdsw1 = 1
+        For i = 1 To 3
+            For Each t In "Main 重比測定値 粒比測定値 粒測定値 長さ分布 幅分布 厚み分布 白度分布 整粒長さ分布 整粒幅分布 整粒厚み分布 整粒白度分布 食味判定".Split(" "c)
+                mCn4.Execute("INSERT INTO TDB_" & t & " (ソフトNo, サンプルNo) VALUES (1, " & i & ")")
+            Next
+        Next
+        mCn4.Execute("UPDATE TDB_Main SET 測定粒数 = 500")
+        mCn4.Execute("UPDATE TDB_重比測定値 SET 中整粒重比 = 70 + サンプルNo, 中胴割粒重比 = サンプルNo, 胴割粒重比 = 0")
+        mCn4.Execute("UPDATE TDB_粒比測定値 SET 中胴割粒粒比 = サンプルNo, 胴割粒粒比 = 0")
+        mCn4.Execute("UPDATE TDB_絞り込み SET 中胴割粒 = -1, 前中胴割粒 = 2, 後中胴割粒 = 3")
+        Dim f = Screens.frmS003
+        f.Show()
+        Application.DoEvents()
+        Assert.Equal({"2", "72.50"}, {f.Text1_0.Text, f.Text1_1.Text})
+        f.Dispose()
+    End Sub
+
     <Fact>
     Public Sub SingleSheetLoadsGraphDataPrintsAndClosesIt()
         Dim f = Screens.frmTanpyouPring
