@@ -222,25 +222,25 @@ Partial Public Class frmS003
 					Else
 						Select1 = "TDJ_粒比測定値"
 						If SSOption2_6.Checked = True Then
-							Call HyoKensakuSub(vbNullString, "中整粒比", "整　粒", "サンプル数", "整粒粒数比（％）", "玄米　中分類　整粒")
+							Call HyoKensakuSub(vbNullString, "中整粒粒比", "整　粒", "サンプル数", "整粒粒数比（％）", "玄米　中分類　整粒")
 						End If
 						If SSOption2_7.Checked = True Then
-							Call HyoKensakuSub(vbNullString, "中未熟粒比", "未熟粒", "サンプル数", "未熟粒粒数比（％）", "玄米　中分類　未熟粒")
+							Call HyoKensakuSub(vbNullString, "中未熟粒粒比", "未熟粒", "サンプル数", "未熟粒粒数比（％）", "玄米　中分類　未熟粒")
 						End If
 						If SSOption2_8.Checked = True Then
-							Call HyoKensakuSub(vbNullString, "中被害粒比", "被害粒", "サンプル数", "被害粒粒数比（％）", "玄米　中分類　被害粒")
+							Call HyoKensakuSub(vbNullString, "中被害粒粒比", "被害粒", "サンプル数", "被害粒粒数比（％）", "玄米　中分類　被害粒")
 						End If
 
 						If SSOption2_9.Checked = True Then
-							Call HyoKensakuSub(vbNullString, "中死米比", "死　米", "サンプル数", "死米粒数比（％）", "玄米　中分類　死米")
+							Call HyoKensakuSub(vbNullString, "中死米粒比", "死　米", "サンプル数", "死米粒数比（％）", "玄米　中分類　死米")
 						End If
 
 						If SSOption2_10.Checked = True Then
-							Call HyoKensakuSub(vbNullString, "中着色粒比", "着色粒", "サンプル数", "着色粒粒数比（％）", "玄米　中分類　着色粒")
+							Call HyoKensakuSub(vbNullString, "中着色粒粒比", "着色粒", "サンプル数", "着色粒粒数比（％）", "玄米　中分類　着色粒")
 						End If
 
 						If SSOption2_11.Checked = True Then
-							Call HyoKensakuSub(vbNullString, "中胴割粒比", "胴割粒", "サンプル数", "胴割粒粒数比（％）", "玄米　中分類　胴割粒")
+							Call HyoKensakuSub(vbNullString, "中胴割粒粒比", "胴割粒", "サンプル数", "胴割粒粒数比（％）", "玄米　中分類　胴割粒")
 						End If
 					End If
 				ElseIf SSActiveTabs1_1.SelectedIndex = 1 Then

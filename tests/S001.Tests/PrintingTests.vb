@@ -221,6 +221,27 @@ Public Class PrintingTests
         f.Dispose()
     End Sub
 
+    ' Brewing brown rice: the grain-count ratio of the medium whole grains (中整粒粒比).
+    <Fact>
+    Public Sub HistogramOfBrewingRiceGrainCountRatio()
+        cmdsw1 = 2
+        For i = 1 To 3
+            For Each t In "Main 重比測定値 粒比測定値 粒測定値 長さ分布 幅分布 厚み分布 白度分布 整粒長さ分布 整粒幅分布 整粒厚み分布 整粒白度分布 食味判定".Split(" "c)
+                mCn6.Execute("INSERT INTO TDJ_" & t & " (ソフトNo, サンプルNo) VALUES (1, " & i & ")")
+            Next
+        Next
+        mCn6.Execute("UPDATE TDJ_Main SET 測定粒数 = 500")
+        mCn6.Execute("UPDATE TDJ_粒比測定値 SET 中整粒粒比 = 60 + サンプルNo * 2")
+        mCn6.Execute("UPDATE TDJ_絞り込み SET サンプルNo = -1, 前サンプルNo = 1, 後サンプルNo = 3")
+        Dim f = Screens.frmS003
+        f.Show()
+        Application.DoEvents()
+        f.SSOption4_7.Checked = True
+        Run(f, "SSOption4_Click", f.SSOption4_7, EventArgs.Empty)
+        Assert.Equal({"3", "64.00", "整粒粒数比（％）"}, {f.Text1_0.Text, f.Text1_1.Text, f.Label3_1.Text})
+        f.Dispose()
+    End Sub
+
     <Fact>
     Public Sub SingleSheetLoadsGraphDataPrintsAndClosesIt()
         Dim f = Screens.frmTanpyouPring
