@@ -391,7 +391,8 @@ Public Class frmS0036
                         End Try
                     Next
                     '詳細データ移動
-                    If sn <> "O" Then
+                    ' The detail files are deleted only when the file copy above has copied them.
+                    If sn <> "O" And SSCheck3.Checked Then
                         Dim ffff As Byte = HashSelect.Item(key)
                         ' Format "00000000" produces the same 8-digit folder name as
                         ' ToString("D8") above.

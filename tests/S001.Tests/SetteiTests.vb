@@ -96,6 +96,44 @@ Public Class SetteiTests
     End Sub
 
     <Fact>
+    Public Sub MoveWithoutFileCopyKeepsTheDetailFiles()
+        For Each t In {"Main", "重比測定値", "粒比測定値", "粒測定値", "整粒厚み分布", "整粒長さ分布", "整粒白度分布", "整粒幅分布", "長さ分布", "白度分布", "幅分布", "厚み分布", "食味判定", "米鑑定", "水分分布"}
+            mCn2.Execute("INSERT INTO TDW_" & t & " (ソフトNo, サンプルNo) VALUES (1, 6)")
+        Next
+        Dim rec = Path.Combine(Root, "DATA", "00000001_00000006")
+        Directory.CreateDirectory(rec)
+        File.WriteAllText(Path.Combine(rec, "WDetail.mdb"), "")
+        File.WriteAllText(Path.Combine(rec, "W_1_1.jpg"), "")
+        getSyokiti()
+        getMaster()
+        Dim k = Screens.frmMainKensaku
+        Dim tm As New Timer With {.Interval = 200}
+        AddHandler tm.Tick, Sub()
+                                If k.Visible Then
+                                    tm.Stop()
+                                    k.Kensaku(True)
+                                End If
+                            End Sub
+        tm.Start()
+        Dim l = Screens.frmMainIchiran
+        l.Show()
+        l.vaSpread1_Sheet1.Cells(0, 0).Value = 1
+        l.sentakuData()
+        ' The move with the originals deleted and the files not copied (the button's licence check
+        ' refuses and asks for an exit, which returns, so the move goes on).
+        Dim d = Screens.frmS0036
+        d.Show()
+        DataFolder = Path.Combine(Root, "OUT")
+        Directory.CreateDirectory(DataFolder)
+        d.SSCheck1.Checked = True
+        d.SSCheck3.Checked = False
+        Run(d, "SSCommand1_Click", d.SSCommand1, EventArgs.Empty)
+        Assert.Equal("", Rows(mCn2, "SELECT * FROM TDW_Main"))
+        Assert.True(File.Exists(Path.Combine(rec, "WDetail.mdb")))
+        Assert.True(File.Exists(Path.Combine(rec, "W_1_1.jpg")))
+    End Sub
+
+    <Fact>
     Public Sub MeasurementDataIsImportedFromAnotherFolder()
         Dim imp = Path.Combine(Root, "IMP")
         Directory.CreateDirectory(Path.Combine(imp, "00000001_00000006"))
