@@ -31,8 +31,9 @@ Partial Public Class Form_DatabaseUpdate
 #End Region
     '------------------------------------------------------------------
     '   ソフトNoをコピーする
+    '   (戻値)   True:=正常終了  False:=エラー
     '------------------------------------------------------------------
-    Private Sub UpdateSoftNo(ByRef CN As ADODB.Connection, ByRef sTable As String, softNo As Integer, nMaxSoftNo As Integer)
+    Private Function UpdateSoftNo(ByRef CN As ADODB.Connection, ByRef sTable As String, softNo As Integer, nMaxSoftNo As Integer) As Boolean
 
         Dim RS As ADODB.Recordset
         Dim sSQL As String
@@ -43,10 +44,10 @@ Partial Public Class Form_DatabaseUpdate
         ' Tables with QRコード or 検索 in the name are left unchanged.
         If (sTable.IndexOf("QRコード") >= 0) Then
         Else
-            If (sTable.IndexOf("検索") >= 0) Then Return
+            If (sTable.IndexOf("検索") >= 0) Then Return True
             Try
                 ' For example, with nMaxSoftNo 5 and softNo 2, every row with ソフトNo 5 becomes 2.
-                ' Any error ends the loop silently, and rows already updated stay changed.
+                ' Any error ends the loop and returns False, and rows already updated stay changed.
                 sSQL = String.Format("SELECT ソフトNo FROM [{0}] WHERE ソフトNo={1} ORDER BY サンプルNo ASC;", sTable, nMaxSoftNo)
                 RS.Open(sSQL, CN, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic, CommandTypeEnum.adCmdText)
                 Do Until RS.EOF
@@ -55,11 +56,12 @@ Partial Public Class Form_DatabaseUpdate
                     RS.MoveNext()
                 Loop
             Catch ex As Exception
-
+                Return False
             Finally
                 If (RS.State And ObjectStateEnum.adStateOpen) <> 0 Then RS.Close()
             End Try
         End If
 
-    End Sub
+        Return True
+    End Function
 End Class

@@ -284,4 +284,14 @@ Public Class SetteiTests
         Assert.Equal("False,;", Rows(mCn1, "SELECT 表示米鑑定受付番号 FROM 初期値 WHERE ID=1"))
         Assert.Equal("", Rows(mCn2, "SELECT * FROM TDW_ロット集計"))
     End Sub
+
+    <Fact>
+    Public Sub SoftNoRewriteReportsAFailure()
+        mCn2.Execute("INSERT INTO TDW_Main (ソフトNo, サンプルNo) VALUES (5, 1)")
+        Dim d As New Form_DatabaseUpdate
+        Assert.Equal(True, Run(d, "UpdateSoftNo", mCn2, "TDW_Main", 2, 5))
+        Assert.Equal("2,;", Rows(mCn2, "SELECT ソフトNo FROM TDW_Main"))
+        ' A master table has no ソフトNo: the rewrite fails and says so.
+        Assert.Equal(False, Run(d, "UpdateSoftNo", mCn1, "TM_品位", 2, 5))
+    End Sub
 End Class
