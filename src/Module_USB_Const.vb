@@ -109,7 +109,7 @@ Module Module_USB_Const
         Dim bmiColors As RGBQUAD
     End Structure
 
-    Declare Function SetDIBitsToDevice Lib "gdi32" (ByVal hdc As IntPtr, ByVal X As Integer, ByVal Y As Integer, ByVal dx As Integer, ByVal dy As Integer, ByVal SrcX As Integer, ByVal SrcY As Integer, ByVal Scan As Integer, ByRef NumScans As Integer, ByVal Bits As Byte, ByRef BitsInfo As BITMAPINFO, ByVal wUsage As Integer) As Integer
+    Declare Function SetDIBitsToDevice Lib "gdi32" (ByVal hdc As IntPtr, ByVal X As Integer, ByVal Y As Integer, ByVal dx As Integer, ByVal dy As Integer, ByVal SrcX As Integer, ByVal SrcY As Integer, ByVal Scan As Integer, ByVal NumScans As Integer, ByVal Bits() As Byte, ByRef BitsInfo As BITMAPINFO, ByVal wUsage As Integer) As Integer
 
     Declare Function SetStretchBltMode Lib "gdi32" (ByVal hdc As Integer, ByVal nStretchMode As Integer) As Integer
 
