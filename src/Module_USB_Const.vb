@@ -217,6 +217,6 @@ Module Module_USB_Const
     '日本ＯＥＭコードページを得る=932 = 日本語
 
 
-    Declare Function FlushFileBuffers Lib "kernel32" (ByVal hFile As Long) As Long
+    Declare Function FlushFileBuffers Lib "kernel32" (ByVal hFile As IntPtr) As Integer
 
 End Module
