@@ -201,15 +201,20 @@ Public Class PrintingTests
         f.Dispose()
     End Sub
 
+    ' Samples 1-3 of soft 1 of one kind, a row in each of the tables that the histogram joins.
+    Private Shared Sub AddSamples(cn As ADODB.Connection, prefix As String)
+        For i = 1 To 3
+            For Each t In "Main 重比測定値 粒比測定値 粒測定値 長さ分布 幅分布 厚み分布 白度分布 整粒長さ分布 整粒幅分布 整粒厚み分布 整粒白度分布 食味判定".Split(" "c)
+                cn.Execute("INSERT INTO " & prefix & "_" & t & " (ソフトNo, サンプルNo) VALUES (1, " & i & ")")
+            Next
+        Next
+    End Sub
+
     ' Brown rice filtered on the medium cracked grains (中胴割粒), not on all cracked grains.
     <Fact>
     Public Sub HistogramFiltersBrownRiceOnMediumCrackedGrains()
         cmdsw1 = 1
-        For i = 1 To 3
-            For Each t In "Main 重比測定値 粒比測定値 粒測定値 長さ分布 幅分布 厚み分布 白度分布 整粒長さ分布 整粒幅分布 整粒厚み分布 整粒白度分布 食味判定".Split(" "c)
-                mCn4.Execute("INSERT INTO TDB_" & t & " (ソフトNo, サンプルNo) VALUES (1, " & i & ")")
-            Next
-        Next
+        AddSamples(mCn4, "TDB")
         mCn4.Execute("UPDATE TDB_Main SET 測定粒数 = 500")
         mCn4.Execute("UPDATE TDB_重比測定値 SET 中整粒重比 = 70 + サンプルNo, 中胴割粒重比 = サンプルNo, 胴割粒重比 = 0")
         mCn4.Execute("UPDATE TDB_粒比測定値 SET 中胴割粒粒比 = サンプルNo, 胴割粒粒比 = 0")
@@ -225,11 +230,7 @@ Public Class PrintingTests
     <Fact>
     Public Sub HistogramOfBrewingRiceGrainCountRatio()
         cmdsw1 = 2
-        For i = 1 To 3
-            For Each t In "Main 重比測定値 粒比測定値 粒測定値 長さ分布 幅分布 厚み分布 白度分布 整粒長さ分布 整粒幅分布 整粒厚み分布 整粒白度分布 食味判定".Split(" "c)
-                mCn6.Execute("INSERT INTO TDJ_" & t & " (ソフトNo, サンプルNo) VALUES (1, " & i & ")")
-            Next
-        Next
+        AddSamples(mCn6, "TDJ")
         mCn6.Execute("UPDATE TDJ_Main SET 測定粒数 = 500")
         mCn6.Execute("UPDATE TDJ_粒比測定値 SET 中整粒粒比 = 60 + サンプルNo * 2")
         mCn6.Execute("UPDATE TDJ_絞り込み SET サンプルNo = -1, 前サンプルNo = 1, 後サンプルNo = 3")

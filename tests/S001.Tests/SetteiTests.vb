@@ -95,17 +95,16 @@ Public Class SetteiTests
         Assert.Equal("優,;", Rows(mCn1, "SELECT 名称 FROM TM_品位 WHERE コード = 9"))
     End Sub
 
-    <Fact>
-    Public Sub MoveWithoutFileCopyKeepsTheDetailFiles()
+    ' Polished-rice sample 6 of soft 1, a row in each of its tables.
+    Private Shared Sub AddSample6()
         For Each t In {"Main", "重比測定値", "粒比測定値", "粒測定値", "整粒厚み分布", "整粒長さ分布", "整粒白度分布", "整粒幅分布", "長さ分布", "白度分布", "幅分布", "厚み分布", "食味判定", "米鑑定", "水分分布"}
             mCn2.Execute("INSERT INTO TDW_" & t & " (ソフトNo, サンプルNo) VALUES (1, 6)")
         Next
-        Dim rec = Path.Combine(Root, "DATA", "00000001_00000006")
-        Directory.CreateDirectory(rec)
-        File.WriteAllText(Path.Combine(rec, "WDetail.mdb"), "")
-        File.WriteAllText(Path.Combine(rec, "W_1_1.jpg"), "")
-        getSyokiti()
-        getMaster()
+    End Sub
+
+    ' The list opens with its search dialog; the search runs as the dialog's own search does, and
+    ' the first listed sample is ticked and taken as the selection.
+    Private Shared Sub ListAndTickTheSample()
         Dim k = Screens.frmMainKensaku
         Dim tm As New Timer With {.Interval = 200}
         AddHandler tm.Tick, Sub()
@@ -119,6 +118,18 @@ Public Class SetteiTests
         l.Show()
         l.vaSpread1_Sheet1.Cells(0, 0).Value = 1
         l.sentakuData()
+    End Sub
+
+    <Fact>
+    Public Sub MoveWithoutFileCopyKeepsTheDetailFiles()
+        AddSample6()
+        Dim rec = Path.Combine(Root, "DATA", "00000001_00000006")
+        Directory.CreateDirectory(rec)
+        File.WriteAllText(Path.Combine(rec, "WDetail.mdb"), "")
+        File.WriteAllText(Path.Combine(rec, "W_1_1.jpg"), "")
+        getSyokiti()
+        getMaster()
+        ListAndTickTheSample()
         ' The move with the originals deleted and the files not copied (the button's licence check
         ' refuses and asks for an exit, which returns, so the move goes on).
         Dim d = Screens.frmS0036
@@ -207,9 +218,7 @@ Public Class SetteiTests
 
     <Fact>
     Public Sub ListAndDetailCsvMatchTheRows()
-        For Each t In {"Main", "重比測定値", "粒比測定値", "粒測定値", "整粒厚み分布", "整粒長さ分布", "整粒白度分布", "整粒幅分布", "長さ分布", "白度分布", "幅分布", "厚み分布", "食味判定", "米鑑定", "水分分布"}
-            mCn2.Execute("INSERT INTO TDW_" & t & " (ソフトNo, サンプルNo) VALUES (1, 6)")
-        Next
+        AddSample6()
         mCn2.Execute("UPDATE TDW_Main SET 受付コード = 'R6'")
         mCn2.Execute("UPDATE TDW_食味判定 SET 食味値 = 76")
         Directory.CreateDirectory(Path.Combine(Root, "DATA", "00000001_00000006"))
@@ -221,20 +230,7 @@ Public Class SetteiTests
         getSyokiti()
         getMaster()
 
-        ' The list opens with its search dialog; the search runs as the dialog's own search does.
-        Dim k = Screens.frmMainKensaku
-        Dim tm As New Timer With {.Interval = 200}
-        AddHandler tm.Tick, Sub()
-                                If k.Visible Then
-                                    tm.Stop()
-                                    k.Kensaku(True)
-                                End If
-                            End Sub
-        tm.Start()
-        Dim l = Screens.frmMainIchiran
-        l.Show()
-        l.vaSpread1_Sheet1.Cells(0, 0).Value = 1
-        l.sentakuData()
+        ListAndTickTheSample()
         For Each detail In {False, True}
             Dim x = Screens.frmS0012
             x.Show()
